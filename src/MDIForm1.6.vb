@@ -45,7 +45,7 @@ Partial Public Class MDIForm1
         dbasePathxrd = GetSetting("LogplotMS", "Paths", "XRD", "c:\program files\geolbases\XRDdb.exe")
         Prec1 = GetSetting("LogplotMS", "Options", "Precision", 3)
         GraphSize1 = GetSetting("LogplotMS", "Options", "Size", "Medium")
-        DisplayLabels1 = GetSetting("LogplotMS", "Options", "DisplayLabels", False)
+        DisplayLabels1 = GetSetting("LogplotMS", "Options", "DisplayLabels", 0)
 
         DepthCol = GetSetting("LogplotMS", "Options", "DepthCol", 1)
         PatternCol = GetSetting("LogplotMS", "Options", "PatternCol", 2)
@@ -85,10 +85,10 @@ Partial Public Class MDIForm1
         MinXT1 = 1
         MaxXT1 = 100
         Cycles1 = 2
-        DTables = GetSetting("LogplotMS", "Options", "Tables", True)
+        DTables = GetSetting("LogplotMS", "Options", "Tables", -1)
         SymbolSolid = GetSetting("LogplotMS", "Options", "SymbolSolid", True)
-        Tickmarks1 = GetSetting("LogplotMS", "Options", "Tickmarks", True)
-        Fieldlines1 = GetSetting("LogplotMS", "Options", "FieldLines", True)
+        Tickmarks1 = GetSetting("LogplotMS", "Options", "Tickmarks", -1)
+        Fieldlines1 = GetSetting("LogplotMS", "Options", "FieldLines", -1)
 
         AxesTFont1 = GetSetting("LogplotMS", "Fonts", "AxesTFont1", "Arial")
         AxesTFontBold1 = GetSetting("LogplotMS", "Fonts", "AxesTFontBold1", False)
@@ -169,7 +169,7 @@ ErrHand:
         Skip1 = 0
         Call OpenTextFile(Filename1, Delimiter1, Skip1, Filter1)
     End Sub
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem2_Click_1(sender As Object, e As EventArgs)
         If Main IsNot Nothing Then
             ' The active control of the active child must be a Grid. Any other control type makes
             ' this implicit cast throw.
@@ -290,7 +290,7 @@ ErrHand:
         End If
     End Sub
 
-    Private Sub SortToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SortToolStripMenuItem_Click_1(sender As Object, e As EventArgs)
         If Main IsNot Nothing Then
             Dim col As Short
             Dim ix As Grid = ActiveMdiChild.ActiveControl
@@ -301,7 +301,7 @@ ErrHand:
         End If
     End Sub
 
-    Private Sub SearchToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SearchToolStripMenuItem_Click_1(sender As Object, e As EventArgs)
         Call GenSearch1(0)
     End Sub
 

@@ -198,14 +198,14 @@ Partial Public Class MDIForm1
                 ' the length is 13, so 8 characters remain: "C:\a.plt". A space after the dash
                 ' stays in the result.
                 retval = pathlength - z
-                Filename1 = Right(Filename1, retval)
+                Filename1 = Strings.Right(Filename1, retval)
                 Exit For
             End If
         Next z
         Dim qw As String
         ' The format is chosen from the last three characters of the name, in any case, so "x.plt"
         ' and "X.PLT" both match.
-        qw = Right(Filename1, 3)
+        qw = Strings.Right(Filename1, 3)
         qw = UCase(qw)
         If qw = "PLT" Then
             ' 2 is the 1-based index of the LogplotMS entry in the filter lists below. SaveAs1

@@ -5,6 +5,8 @@ Imports System.Deployment.Application
 Imports NetOffice
 
 Partial Public Class MDIForm1
+    Private Cn As OleDbConnection
+    Private Mydata, Mydata1, Lbplotname, Wellmarker As Object
 
     ''' <summary>
     ''' The query needs at least four columns: column 0 fills Mydata1, column 2 fills Lbplotname and

@@ -168,7 +168,6 @@ Module Module1
     Public Mean1 As Single
     Public GraphicsFile As String
     Public RockColor1 As Boolean
-    Public Symbols2 As Boolean
     Public Birefringence1 As Boolean
     Public SedSymbols1 As Boolean
     Public GeoAge1 As Boolean

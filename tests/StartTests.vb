@@ -1,0 +1,53 @@
+Imports Logplotms
+Imports Logplotms.My
+
+Public Class StartTests
+
+    ' The start refuses the licence: GetLIcenseInfo shows Expired1 with its message. The test
+    ' stops there, on a thread of its own, as the End that follows the dialog would end the test
+    ' process too.
+    <Fact>
+    Public Sub StartShowsTheExpiryDialog()
+        Dim shownText As String = Nothing
+        Dim t As New Threading.Thread(Sub()
+                                          Dim dialog = MyProject.Forms.Expired1
+                                          AddHandler dialog.Shown, Sub()
+                                                                       shownText = dialog.TextBox1.Text
+                                                                       Threading.Thread.CurrentThread.Abort()
+                                                                   End Sub
+                                          Try
+                                              Module1.GetLIcenseInfo()
+                                          Catch ex As Threading.ThreadAbortException
+                                              Threading.Thread.ResetAbort()
+                                          End Try
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(30000))
+        Assert.Contains("evaluation has expired", shownText)
+        Assert.Contains(Module1.MachCode, shownText)
+    End Sub
+
+    ' Behind the check: the main window loads and opens a blank sheet whose cells keep what is
+    ' typed into them.
+    <Fact>
+    Public Sub MainWindowOpensASheetThatKeepsTypedText()
+        Dim sheet As Main1 = Nothing
+        Dim view As DataGridView = Nothing
+        UiThread.Run(Sub()
+                         MyProject.Forms.MDIForm1.Show()
+                         sheet = DirectCast(MyProject.Forms.MDIForm1.ActiveMdiChild, Main1)
+                         Assert.Same(sheet.Grid1, sheet.ActiveControl)
+                         view = DirectCast(sheet.Grid1.Controls(0), DataGridView)
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Click(view, view.GetCellDisplayRectangle(0, 1, False))
+        UiThread.Xdotool("type abc")
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal("abc", sheet.Grid1.Cell(2, 1).Text)
+                         Assert.Equal("3", MyProject.Forms.MDIForm1.ToolStripStatusLabel3.Text)
+                     End Sub)
+    End Sub
+
+End Class
