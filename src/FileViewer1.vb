@@ -50,10 +50,9 @@ Friend Class FileViewer1
 
     Public Sub mnuOpen_Click(eventSender As Object, eventArgs As EventArgs) Handles mnuOpen.Click
         On Error GoTo diaerr1
-        CommonDialog1Open.Filter = "Plain text file (*.txt,*.dat,*.csv)|*.txt;*.dat;*.csv|All files (*.*)|*.*|"
+        CommonDialog1Open.Filter = "Plain text file (*.txt,*.dat,*.csv)|*.txt;*.dat;*.csv|All files (*.*)|*.*"
 
-        ' The chosen file name is not used, and nothing is loaded from it.
-        CommonDialog1Open.ShowDialog()
+        If CommonDialog1Open.ShowDialog() = DialogResult.OK Then Me.RichTextBoxPrintCtrl1.LoadFile(CommonDialog1Open.FileName, RichTextBoxStreamType.PlainText)
         Exit Sub
 diaerr1:
         Windows.Forms.Cursor.Current = Cursors.Default
@@ -107,10 +106,9 @@ diaerr1:
         Dim ValidFileName As String
         On Error GoTo diaerr1
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        CommonDialog1Save.Filter = "Plain text file (*.txt,*.dat,*.csv)|*.txt;*.dat;*.csv|All files (*.*)|*.*|"
+        CommonDialog1Save.Filter = "Plain text file (*.txt,*.dat,*.csv)|*.txt;*.dat;*.csv|All files (*.*)|*.*"
 
-        ' Only the dialog is shown here. No text is written to the chosen file.
-        CommonDialog1Save.ShowDialog()
+        If CommonDialog1Save.ShowDialog() = DialogResult.OK Then Me.RichTextBoxPrintCtrl1.SaveFile(CommonDialog1Save.FileName, RichTextBoxStreamType.PlainText)
 
         Exit Sub
 diaerr1:

@@ -51,7 +51,7 @@ Friend Class SymbLeg1
     Sub mnuOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuOpen.Click
         On Error GoTo ErrHandler
         CommonDialog1Open.Filter = "Rich text file (*.rtf)|*.rtf|All files (*.*)|*.*"
-        CommonDialog1Open.ShowDialog()
+        If CommonDialog1Open.ShowDialog() = DialogResult.OK Then RichTextBoxPrintCtrl1.LoadFile(CommonDialog1Open.FileName)
         Dim fname As Boolean = True
 
 Exit Sub
@@ -111,7 +111,7 @@ ErrHandler:
         Dim FileName As String
         Cursor.Current = Windows.Forms.Cursors.WaitCursor
         CommonDialog1Save.Filter = "Rich text file (*.rtf)|*.rtf|All Files (*.*)|*.*"
-        CommonDialog1Save.ShowDialog()
+        If CommonDialog1Save.ShowDialog() = DialogResult.OK Then RichTextBoxPrintCtrl1.SaveFile(CommonDialog1Save.FileName)
         Cursor.Current = Windows.Forms.Cursors.Default
 
         Exit Sub

@@ -1,0 +1,48 @@
+Imports Logplotms
+Imports Logplotms.My
+
+Public Class ViewerTests
+
+    ' FileViewer1 shows the curve file as plain text, and Save As writes that text back out.
+    <Fact>
+    Public Sub FileViewerShowsTheCurveFileAndSavesItAs()
+        Dim curve = Path.Combine(Path.GetTempPath(), "viewer-curve.las")
+        Dim copy = Path.Combine(Path.GetTempPath(), "viewer-copy.txt")
+        File.WriteAllText(curve, "~A" & vbLf & "10 1.5" & vbLf & "20 2.5" & vbLf)
+        File.Delete(copy)
+        Dim viewer As FileViewer1 = Nothing
+        UiThread.Run(Sub()
+                         Module2.CurveFile = curve
+                         viewer = MyProject.Forms.FileViewer1
+                         viewer.Show()
+                         Assert.Equal("~A" & vbLf & "10 1.5" & vbLf & "20 2.5", viewer.RichTextBoxPrintCtrl1.Text.TrimEnd())
+                         viewer.BeginInvoke(Sub() viewer._mnuFile1_1.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Xdotool("type --delay 20 " & copy)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() viewer.Close())
+        Assert.Equal(File.ReadAllLines(curve), File.ReadAllLines(copy))
+    End Sub
+
+    ' SymbLeg1's Open loads the chosen legend file as rich text.
+    <Fact>
+    Public Sub SymbolLegendOpensARichTextFile()
+        Dim legend = Path.Combine(Path.GetTempPath(), "legend.rtf")
+        File.WriteAllText(legend, "{\rtf1\ansi {\b Sandstone} dotted}")
+        Dim viewer As SymbLeg1 = Nothing
+        UiThread.Run(Sub()
+                         viewer = MyProject.Forms.SymbLeg1
+                         viewer.Show()
+                         viewer.BeginInvoke(Sub() viewer.mnuOpen.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Xdotool("type --delay 20 " & legend)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal("Sandstone dotted", viewer.RichTextBoxPrintCtrl1.Text.Trim())
+                         viewer.Close()
+                     End Sub)
+    End Sub
+
+End Class
