@@ -20,8 +20,8 @@ Namespace Steema.TeeChart.Styles
     Public Enum PointerStyles
         Rectangle = 0
         Circle = 1
-        Cross = 3
-        [Nothing] = 5
+        Cross = 2
+        [Nothing] = 3
     End Enum
 
     Public Enum MarksStyles

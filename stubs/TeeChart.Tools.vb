@@ -21,7 +21,7 @@ Namespace Steema.TeeChart.Tools
     End Enum
 
     Public Enum ScrollBarDrawStyle
-        WhenNeeded = 1
+        WhenNeeded = 0
     End Enum
 
     Public Enum ArrowHeadStyles
@@ -572,7 +572,7 @@ Namespace Steema.TeeChart.Tools
         End Sub
     End Class
 
-    ''' <summary>A text box (the plots' labels), framed by default.</summary>
+    ''' <summary>A text box (the plots' labels): the same as Annotation here.</summary>
     Public Class RectangleTool
         Inherits Annotation
 

@@ -23,11 +23,11 @@ Namespace Steema.TeeChart
 
     Public Enum ScrollModes
         None = 0
-        Both = 3
+        Both = 1
     End Enum
 
     Public Enum ZoomDirections
-        Both = 2
+        Both = 0
     End Enum
 
     Public Enum AxisLabelStyle
@@ -35,7 +35,7 @@ Namespace Steema.TeeChart
     End Enum
 
     Public Enum LegendAlignments
-        Right = 1
+        Right = 0
     End Enum
 
     Public NotInheritable Class Utils
