@@ -41,7 +41,7 @@ Namespace Steema.TeeChart.Styles
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
+        Friend ReadOnly Property Count As Integer
             Get
                 Return Values.Count
             End Get
@@ -405,12 +405,11 @@ Namespace Steema.TeeChart.Styles
         Inherits Line
     End Class
 
-    ''' <summary>Steps: each value drawn as a bar from the left of the plot down to the next point's depth.</summary>
+    ''' <summary>Steps: each value drawn as a bar outline from the left of the plot down to the next point's depth.</summary>
     Public Class HorizHistogram
         Inherits Series
 
         Public Property LinePen As New ChartPen()
-        Public Property Brush As New ChartBrush() With {.Visible = False}
 
         Private Function Bar(i As Integer) As GDI.Rectangle
             Dim y0 As Integer = CalcYPos(i)
@@ -424,11 +423,6 @@ Namespace Steema.TeeChart.Styles
                 Dim c As GDI.Color = PointColor(i)
                 If Not Shown(c) Then Continue For
                 Dim r As GDI.Rectangle = Bar(i)
-                If Brush.Visible Then
-                    Using b As New GDI.SolidBrush(c)
-                        g.FillRectangle(b, r)
-                    End Using
-                End If
                 If LinePen.Visible Then
                     Using p As GDI.Pen = LinePen.DrawingPen
                         p.Color = c
