@@ -20,3 +20,6 @@ Public Class patboxoptions2 : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
 End Class
+Public Class boxoptions1 : Inherits Form : End Class
+Public Class Font2 : Inherits Form : End Class
+Public Class ResizePlot1 : Inherits Form : End Class

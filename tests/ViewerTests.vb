@@ -45,4 +45,28 @@ Public Class ViewerTests
                      End Sub)
     End Sub
 
+    ' StrikeSymb1: OK keeps the chosen symbol, strike and size; Cancel sets Cancel1; a stored
+    ' strike outside 0-360 starts at 0.
+    <Fact>
+    Public Sub StrikeSymbolDialogKeepsItsChoiceOrCancels()
+        UiThread.Run(Sub()
+                         Module1.GlobStrikeVal = 400
+                         Dim dialog = MyProject.Forms.StrikeSymb1
+                         dialog.Show()
+                         Assert.Equal("0", dialog.TextBox1.Text)
+                         Assert.Equal(0, Module1.GlobStrikeVal)
+                         dialog.ComboBox1.SelectedIndex = 2
+                         dialog.TextBox1.Text = "45"
+                         dialog.ComboBox2.Text = "20"
+                         dialog.Button1.PerformClick()
+                         Assert.Equal(89, Module1.GlobStrikePat)
+                         Assert.Equal(45, Module1.GlobStrikeVal)
+                         Assert.Equal(20, Module1.GlobStrikeSize)
+                         Assert.Equal(0, Module1.Cancel1)
+                         MyProject.Forms.StrikeSymb1.Show()
+                         MyProject.Forms.StrikeSymb1.Button2.PerformClick()
+                         Assert.Equal(-1, Module1.Cancel1)
+                     End Sub)
+    End Sub
+
 End Class
