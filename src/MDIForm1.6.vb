@@ -66,8 +66,8 @@ Partial Public Class MDIForm1
         ZCol = GetSetting("LogplotMS", "Options", "ZCol", 8)
         DatumCol = GetSetting("LogplotMS", "Options", "DatumCol", 10)
 
-        BearCol = GetSetting("LogplotMS", "Options", "BearCol", 11)
-        InclCol = GetSetting("LogplotMS", "Options", "InclCol", 12)
+        BearCol = GetSetting("LogplotMS", "Options", "BearingCol", 11)
+        InclCol = GetSetting("LogplotMS", "Options", "InclinationCol", 12)
         LengthCol = GetSetting("LogplotMS", "Options", "LengthCol", 9)
 
         DefaultColor = GetSetting("LogplotMS", "Options", "DefaultColor", 0)
@@ -86,7 +86,7 @@ Partial Public Class MDIForm1
         MaxXT1 = 100
         Cycles1 = 2
         DTables = GetSetting("LogplotMS", "Options", "Tables", -1)
-        SymbolSolid = GetSetting("LogplotMS", "Options", "SymbolSolid", True)
+        SymbolSolid = GetSetting("LogplotMS", "Options", "Symbol Solid", True)
         Tickmarks1 = GetSetting("LogplotMS", "Options", "Tickmarks", -1)
         Fieldlines1 = GetSetting("LogplotMS", "Options", "FieldLines", -1)
 

@@ -1088,13 +1088,13 @@ line1:
                     text1 = DataB(XCol, row - 1)
                     Min1(row - 1) = Val(text1)
                 Else
-                    Min1(row) = 0
+                    Min1(row - 1) = 0
                 End If
                 If YCol > 0 Then
                     text1 = DataB(YCol, row - 1)
                     Min2(row - 1) = Val(text1)
                 Else
-                    Min2(row) = 0
+                    Min2(row - 1) = 0
                 End If
                 If ZCol > 0 Then
                     text1 = DataB(ZCol, row - 1)
@@ -1107,7 +1107,7 @@ line1:
                     text1 = DataB(DatumCol, row - 1)
                     Min4(row - 1) = Val(text1)
                 Else
-                    Min3(row - 1) = 0
+                    Min4(row - 1) = 0
                 End If
                 'Handles elevation value
 
@@ -1127,7 +1127,7 @@ line1:
                     CancelSelect = True
                     Exit Sub
                 End If
-                If Val(DataB(InclCol, row - 1)) < 0 And Val(DataB(InclCol, row - 1)) > 90 And Exitr <> True Then
+                If (Val(DataB(InclCol, row - 1)) < 0 Or Val(DataB(InclCol, row - 1)) > 90) And Exitr <> True Then
                     text2 = "Enter a positive inclination value <= 90 degrees, Check Data"
                     MsgBox(text2, MsgBoxStyle.Exclamation, "Error Reading Data")
                     Num = 0.0
@@ -1141,7 +1141,7 @@ line1:
                     CancelSelect = True
                     Exit Sub
                 End If
-                If Val(DataB(BearCol, row - 1)) < 0 And Val(DataB(BearCol, row - 1)) > 360 And Exitr <> True Then
+                If (Val(DataB(BearCol, row - 1)) < 0 Or Val(DataB(BearCol, row - 1)) > 360) And Exitr <> True Then
                     text2 = "Enter a positive bearing value <= 360 degrees and >= 0 degrees, Check Data"
                     MsgBox(text2, MsgBoxStyle.Exclamation, "Error Reading Data")
                     Num = 0.0
@@ -1338,13 +1338,13 @@ line1:
                     ' handler with Num still 0.
                     GlobDepth(row - 1) = CSng(text1)
                 Else
-                    GlobDepth(row) = 0
+                    GlobDepth(row - 1) = 0
                 End If
                 If PatternCol > 0 Then
                     text1 = DataB(PatternCol, row - 1)
                     GlobPattern(row - 1) = Val(text1)
                 Else
-                    GlobPattern(row) = 0
+                    GlobPattern(row - 1) = 0
                 End If
                 If Color2Col > 0 Then
                     text1 = DataB(Color2Col, row - 1)

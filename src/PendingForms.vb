@@ -1,22 +1,10 @@
 ' Placeholders for dialogs whose issues have not brought them in yet; each is deleted here when
 ' its real form is written.
 Public Class AboutBox1 : Inherits Form : End Class
-Public Class AppDipCalc1 : Inherits Form : End Class
-Public Class Colors1 : Inherits Form : End Class
-Public Class DefCols : Inherits Form : End Class
-Public Class DefColsLog : Inherits Form : End Class
-Public Class Format1 : Inherits Form : End Class
-Public Class Import1 : Inherits Form : End Class
 Public Class Logplotopt : Inherits Form : End Class
-Public Class SearchFor : Inherits Form : End Class
-Public Class Sort1 : Inherits Form : End Class
-Public Class Stats1 : Inherits Form : End Class
-Public Class Symbols2 : Inherits Form : End Class
-Public Class TrueDepth1 : Inherits Form : End Class
 Public Class Webconn : Inherits Form : End Class
 Public Class XYOpt : Inherits Form : End Class
 Public Class dbases : Inherits Form : End Class
-Public Class patboxoptions2 : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
 End Class

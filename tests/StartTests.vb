@@ -20,10 +20,13 @@ Public Class StartTests
                                           Catch ex As Threading.ThreadAbortException
                                               Threading.Thread.ResetAbort()
                                           End Try
+                                          dialog.Dispose()
                                       End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.Start()
         Assert.True(t.Join(30000))
+        ' The aborted modal loop leaves the other open windows disabled: enable them as it would.
+        UiThread.Run(Sub() Application.OpenForms.Cast(Of Form).ToList().ForEach(Sub(f) f.Enabled = True))
         Assert.Contains("evaluation has expired", shownText)
         Assert.Contains(Module1.MachCode, shownText)
     End Sub
@@ -36,6 +39,7 @@ Public Class StartTests
         Dim view As DataGridView = Nothing
         UiThread.Run(Sub()
                          MyProject.Forms.MDIForm1.Show()
+                         If MyProject.Forms.MDIForm1.MdiChildren.Length > 1 Then Module1.GenNew()
                          sheet = DirectCast(MyProject.Forms.MDIForm1.ActiveMdiChild, Main1)
                          Assert.Same(sheet.Grid1, sheet.ActiveControl)
                          view = DirectCast(sheet.Grid1.Controls(0), DataGridView)
