@@ -119,11 +119,11 @@ Err_Renamed:
         DrawColor = ColorTranslator.FromOle(DefaultColor)
         UseDefColor = True
         CancelPat = UseDefColor
-        PaintMode = HatchStyle.Horizontal
+        PaintMode = Drawing2D.HatchStyle.Horizontal
         PatDash = DashStyle.Solid
         LineThickness = 1
         HeadColor = ColorTranslator.FromOle(FontColor1)
-        FieldColor = Color.Black
+        FieldColor = System.Drawing.Color.Black
         ShowBorder = False
         LineSize = SymbSize1
         SymbFill = SymbolSolid
@@ -143,7 +143,7 @@ Err_Renamed:
         ChartMaxX1 = MaxXT1
         ChartMinY1 = MinYT1
         ChartMaxY1 = MaxYT1
-        SymbolFont2 = New Font("MinPlotting2", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+        SymbolFont2 = {"MinPlotting2"}
         XYStyle = True
         DigitalStyle = 2
 
@@ -413,7 +413,7 @@ Err_Renamed:
                     Annotations(NumAnnotations1).TextAlign = StringAlignment.Near
                     Annotations(NumAnnotations1).ClipText = True
                     Annotations(NumAnnotations1).Shape.Transparent = True
-                    Annotations(NumAnnotations1).Shape.Font.Color = Color.Black
+                    Annotations(NumAnnotations1).Shape.Font.Color = System.Drawing.Color.Black
                     Annotations(NumAnnotations1).Shape.Font.Name = "Arial"
                     Annotations(NumAnnotations1).Shape.Font.Size = 8
                     Annotations(NumAnnotations1).Shape.Font.Bold = False
@@ -445,7 +445,7 @@ Err_Renamed:
                     ReDim Preserve NewStartY(NumAnnotations1)
                     ReDim Preserve FirstTime(NumAnnotations1)
                     FirstTime(NumAnnotations1) = True
-                    AnnotColor(NumAnnotations1) = Color.Black
+                    AnnotColor(NumAnnotations1) = System.Drawing.Color.Black
                     AnnotFont(NumAnnotations1) = "Arial"
                     AnnotFontSize(NumAnnotations1) = 8
                     AFontBold(NumAnnotations1) = False

@@ -75,10 +75,10 @@ Partial Public Class Section1
         Points1.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
 
         'write axis font color
-        Points1.Chart.Axes.Bottom.Labels.Font.Color = AxesFontColor1
-        Points1.Chart.Axes.Right.Labels.Font.Color = AxesFontColor1
-        Points1.Chart.Axes.Left.Labels.Font.Color = AxesFontColor1
-        Points1.Chart.Axes.Top.Labels.Font.Color = AxesFontColor1
+        Points1.Chart.Axes.Bottom.Labels.Font.Color = ColorTranslator.FromOle(AxesFontColor1)
+        Points1.Chart.Axes.Right.Labels.Font.Color = ColorTranslator.FromOle(AxesFontColor1)
+        Points1.Chart.Axes.Left.Labels.Font.Color = ColorTranslator.FromOle(AxesFontColor1)
+        Points1.Chart.Axes.Top.Labels.Font.Color = ColorTranslator.FromOle(AxesFontColor1)
 
         'write axis title font
         Points1.Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
@@ -117,10 +117,10 @@ Partial Public Class Section1
         Points1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
         'write title color
-        Points1.Chart.Axes.Bottom.Title.Font.Color = AxesTFontColor1
-        Points1.Chart.Axes.Right.Title.Font.Color = AxesTFontColor1
-        Points1.Chart.Axes.Left.Title.Font.Color = AxesTFontColor1
-        Points1.Chart.Axes.Top.Title.Font.Color = AxesTFontColor1
+        Points1.Chart.Axes.Bottom.Title.Font.Color = ColorTranslator.FromOle(AxesTFontColor1)
+        Points1.Chart.Axes.Right.Title.Font.Color = ColorTranslator.FromOle(AxesTFontColor1)
+        Points1.Chart.Axes.Left.Title.Font.Color = ColorTranslator.FromOle(AxesTFontColor1)
+        Points1.Chart.Axes.Top.Title.Font.Color = ColorTranslator.FromOle(AxesTFontColor1)
 
         'title autosize
         Points1.Chart.Axes.Bottom.Title.AutoSize = True
@@ -142,13 +142,13 @@ Partial Public Class Section1
             ' The brush colour is set only when symbols are hollow. Filled symbols keep their
             ' current colour.
             Points1.Pointer.Brush.Visible = False
-            Points1.Pointer.Brush.ForegroundColor = Color.Black
+            Points1.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
         'Do axis color
-        Points1.Chart.Axes.Bottom.AxisPen.Color = AxesColor1
-        Points1.Chart.Axes.Left.AxisPen.Color = AxesColor1
-        Points1.Chart.Axes.Right.AxisPen.Color = AxesColor1
-        Points1.Chart.Axes.Top.AxisPen.Color = AxesColor1
+        Points1.Chart.Axes.Bottom.AxisPen.Color = ColorTranslator.FromOle(AxesColor1)
+        Points1.Chart.Axes.Left.AxisPen.Color = ColorTranslator.FromOle(AxesColor1)
+        Points1.Chart.Axes.Right.AxisPen.Color = ColorTranslator.FromOle(AxesColor1)
+        Points1.Chart.Axes.Top.AxisPen.Color = ColorTranslator.FromOle(AxesColor1)
 
         'Do ticks length
         Points1.Chart.Axes.Left.Ticks.Length = TickLength1

@@ -354,7 +354,7 @@ exit4:
 
            Annotation1.Shape.AutoSize = True
            Annotation1.TextAlign = System.Drawing.StringAlignment.Near
-           Annotation1.Shape.Color = Color.White
+           Annotation1.Shape.Color = System.Drawing.Color.White
            Annotation1.Shape.Transparency = 0
            Annotation1.Callout.ArrowHead = ArrowHeadStyles.Line
 
@@ -408,7 +408,7 @@ On error goto exit4
            If Undraw3 Then
                UndoDrawToolStripMenuItem.Enabled = False
                RectTools(UndoCount).Shape.Pen.Visible = True
-               RectTools(UndoCount).Shape.Pen.Color = Color.Black
+               RectTools(UndoCount).Shape.Pen.Color = System.Drawing.Color.Black
                RectTools(UndoCount).Shape.Pen.Visible = False
                RectTools(UndoCount).Shape.Transparent = True
 

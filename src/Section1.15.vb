@@ -19,8 +19,8 @@ Partial Public Class Section1
                 ' The tooltip's fore colour acts as a state flag. Switching it from Black to Blue
                 ' stops a later right click from reopening the editor until it is set back to
                 ' Black.
-                If TChart1.Chart.ToolTip.ForeColor = Color.Black Then
-                    TChart1.Chart.ToolTip.ForeColor = Color.Blue
+                If TChart1.Chart.ToolTip.ForeColor = System.Drawing.Color.Black Then
+                    TChart1.Chart.ToolTip.ForeColor = System.Drawing.Color.Blue
                     TChart1.Chart.ToolTip.Hide()
                     EditTextBox1()
                 End If

@@ -69,7 +69,7 @@ Partial Public Class Section1
         ' further down is shown highlighted.
         For m As Integer = 1 To gu
             [me](m).Shape.Pen.Visible = True
-            [me](m).Shape.Pen.Color = Color.Black
+            [me](m).Shape.Pen.Color = System.Drawing.Color.Black
             [me](m).Shape.Pen.Visible = False
             [me](m).Shape.Transparent = True
             ᣯ = False
@@ -153,7 +153,7 @@ Partial Public Class Section1
                     ᣯ = True
                     ᣰ = m
                     [me](m).Shape.Pen.Visible = True
-                    [me](m).Shape.Pen.Color = Color.Black
+                    [me](m).Shape.Pen.Color = System.Drawing.Color.Black
                     [me](m).Shape.Pen.Visible = True
                     [me](m).Shape.Transparent = False
                     Exit Sub

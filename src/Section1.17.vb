@@ -406,7 +406,7 @@ bye7:
 
                 TChart1.Chart.ToolTip.Text = "Edit Text"
                 ' Basic formatting
-                TChart1.Chart.ToolTip.ForeColor = Color.Black
+                TChart1.Chart.ToolTip.ForeColor = System.Drawing.Color.Black
                 TChart1.Chart.ToolTip.Show()
                 EditTextBox1()
 
@@ -470,8 +470,6 @@ bye7:
     End Sub
     Private Sub DrawLine7_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
-    End Sub
-    Private Sub DrawLine7_Selecting(ByVal sender As Steema.TeeChart.Tools.DrawLine, ByVal e As Steema.TeeChart.Tools.DrawLineItem, ByRef allow As Boolean)
     End Sub
     Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
 

@@ -72,7 +72,6 @@ Partial Class Section1
     Dim ᣪᙂ(6) As Boolean
     Dim ᣫᙂ(6) As String
     Dim ᣲᙂ(6) As Single
-    Dim my(6) As Single
     Dim nd(6) As Boolean
     Dim ᥳᙂ(20) As Single
     Dim ᥚᙂ(20) As Single

@@ -117,7 +117,7 @@ Partial Public Class Section1
         SubChart.Chart.Panel.MarginRight = 0
         SubChart.Chart.Panel.Gradient.Visible = False
         ' A transparent panel lets the main track show through the overlay.
-        SubChart.Chart.Panel.Color = Color.Transparent
+        SubChart.Chart.Panel.Color = System.Drawing.Color.Transparent
         SubChart.Chart.Panel.Height = Points1.Chart.Height
         SubChart.Chart.Header.Visible = False
         TChart1.Chart.Panel.Gradient.Visible = False
@@ -126,7 +126,7 @@ Partial Public Class Section1
         length_with_margin1 = TrackHeight + 225
         TChart1.Height = length_with_margin1
         Points1.Chart.Panel.Transparent = False
-        Points1.Chart.Panel.Color = Color.White
+        Points1.Chart.Panel.Color = System.Drawing.Color.White
         Points1.Chart.Zoom.Allow = False
         Points1.Chart.Panning.Allow = Steema.TeeChart.ScrollModes.None
         Points1.Chart.Walls.Visible = False
@@ -145,7 +145,7 @@ Partial Public Class Section1
                 If Pts(Index1, i) = LogNull1(Index1) Then
                 ElseIf WallType1(Index1, i) = LogNull1(Index1) Then
                 Else
-                    SubChart(0).Add(WallType1(Index1, i), Pts(Index1, i), "", Color.Black)
+                    SubChart(0).Add(WallType1(Index1, i), Pts(Index1, i), "", System.Drawing.Color.Black)
                 End If
             End If
 
@@ -287,7 +287,7 @@ Check1:
         SubChart.Chart.Panel.MarginLeft = 0
         SubChart.Chart.Panel.MarginRight = 0
         SubChart.Chart.Panel.Gradient.Visible = False
-        SubChart.Chart.Panel.Color = Color.Transparent
+        SubChart.Chart.Panel.Color = System.Drawing.Color.Transparent
         SubChart.Chart.Panel.Height = Points1.Chart.Height
         SubChart.Chart.Header.Visible = False
         TChart1.Chart.Panel.Gradient.Visible = False
@@ -295,7 +295,7 @@ Check1:
         length_with_margin1 = TrackHeight + 225
         TChart1.Height = length_with_margin1
         Points1.Chart.Panel.Transparent = False
-        Points1.Chart.Panel.Color = Color.White
+        Points1.Chart.Panel.Color = System.Drawing.Color.White
         Points1.Chart.Zoom.Allow = False
         Points1.Chart.Panning.Allow = Steema.TeeChart.ScrollModes.None
         Points1.Chart.Walls.Visible = False
@@ -312,7 +312,7 @@ Check1:
                 If Pts(Index1, i) = LogNull1(Index1) Then
                 ElseIf WallType1(Index1, i) = LogNull1(Index1) Then
                 Else
-                    SubChart(0).Add(WallType1(Index1, i), Pts(Index1, i), "", Color.Black)
+                    SubChart(0).Add(WallType1(Index1, i), Pts(Index1, i), "", System.Drawing.Color.Black)
                 End If
             End If
 

@@ -151,7 +151,7 @@ Partial Public Class Section1
         CommentX(CurveNum + 1) = -45  'x-pos
         ' ToOle turns the color into an OLE integer, the same form as the template's color line,
         ' stored as a Double. Black gives 0.
-        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 1) = GlobBoreHole1
         GlobHeader(CurveNum + 1) = "Arial"
         BMP1(CurveNum + 1) = False
@@ -159,7 +159,7 @@ Partial Public Class Section1
         ImageRev(CurveNum + 1) = False
         CommentY(CurveNum + 2) = 57.5 'y-pos
         CommentX(CurveNum + 2) = -36  'x-pos
-        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 2) = GlobLoc1
         GlobHeader(CurveNum + 2) = "Arial"
         BMP1(CurveNum + 2) = False
@@ -168,7 +168,7 @@ Partial Public Class Section1
         ' 06 is just 6. Logo positions run from date at y 6 up to logged-by at y 108.
         CommentY(CurveNum + 3) = 06 'y-pos
         CommentX(CurveNum + 3) = -16  'x-pos
-        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 3) = GlobDate1
         GlobHeader(CurveNum + 3) = "Arial"
         BMP1(CurveNum + 3) = False
@@ -176,7 +176,7 @@ Partial Public Class Section1
         ImageRev(CurveNum + 3) = False
         CommentY(CurveNum + 4) = 30 'y-pos
         CommentX(CurveNum + 4) = -16  'x-pos
-        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 4) = GlobGroundLev1
         GlobHeader(CurveNum + 4) = "Arial"
         BMP1(CurveNum + 4) = False
@@ -184,7 +184,7 @@ Partial Public Class Section1
         ImageRev(CurveNum + 4) = False
         CommentY(CurveNum + 5) = 108 'y-pos
         CommentX(CurveNum + 5) = -16  'x-pos
-        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 5) = GlobLogged1
         GlobHeader(CurveNum + 5) = "Arial"
         BMP1(CurveNum + 5) = False
@@ -210,7 +210,7 @@ ErrHand:
     ''' Loads template 2, then appends six fields: borehole, equipment, location, ground level,
     ''' client and date.
     ''' </summary>
-    Private Sub CoreLogToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CoreLogToolStripMenuItem_Click1(sender As System.Object, e As System.EventArgs)
         On Error GoTo ErrHand
         CoreEdit.ShowDialog()
 
@@ -226,7 +226,7 @@ ErrHand:
         ' positions in the logo layout.
         CommentY(CurveNum + 1) = 1 'y-pos
         CommentX(CurveNum + 1) = 02  'x-pos
-        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 1) = GlobBoreHole1
         GlobHeader(CurveNum + 1) = "Arial"
         BMP1(CurveNum + 1) = False
@@ -234,7 +234,7 @@ ErrHand:
         ImageRev(CurveNum + 1) = False
         CommentY(CurveNum + 2) = 1 'y-pos
         CommentX(CurveNum + 2) = 02  'x-pos
-        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 2) = GlobEquip1
         GlobHeader(CurveNum + 2) = "Arial"
         BMP1(CurveNum + 2) = False
@@ -242,7 +242,7 @@ ErrHand:
         ImageRev(CurveNum + 2) = False
         CommentY(CurveNum + 3) = 1 'y-pos
         CommentX(CurveNum + 3) = 2  'x-pos
-        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 3) = GlobLoc1
         GlobHeader(CurveNum + 3) = "Arial"
         BMP1(CurveNum + 3) = False
@@ -250,7 +250,7 @@ ErrHand:
         ImageRev(CurveNum + 3) = False
         CommentY(CurveNum + 4) = 1 'y-pos
         CommentX(CurveNum + 4) = 02  'x-pos
-        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 4) = GlobGroundLev1
         GlobHeader(CurveNum + 4) = "Arial"
         BMP1(CurveNum + 4) = False
@@ -258,7 +258,7 @@ ErrHand:
         ImageRev(CurveNum + 4) = False
         CommentY(CurveNum + 5) = 1 'y-pos
         CommentX(CurveNum + 5) = 02  'x-pos
-        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 5) = GlobClient1
         GlobHeader(CurveNum + 5) = "Arial"
         BMP1(CurveNum + 5) = False
@@ -266,7 +266,7 @@ ErrHand:
         ImageRev(CurveNum + 5) = False
         CommentY(CurveNum + 6) = 1 'y-pos
         CommentX(CurveNum + 6) = 02  'x-pos
-        CommentColor(CurveNum + 6) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 6) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 6) = GlobDate1
         GlobHeader(CurveNum + 6) = "Arial"
         BMP1(CurveNum + 6) = False
@@ -290,7 +290,7 @@ ErrHand:
         Drill1 = 9
         CommentY(CurveNum + 1) = 1 'y-pos
         CommentX(CurveNum + 1) = 02  'x-pos
-        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 1) = GlobBoreHole1
         GlobHeader(CurveNum + 1) = "Arial"
         BMP1(CurveNum + 1) = False
@@ -298,7 +298,7 @@ ErrHand:
         ImageRev(CurveNum + 1) = False
         CommentY(CurveNum + 2) = 1 'y-pos
         CommentX(CurveNum + 2) = 02  'x-pos
-        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 2) = GlobEquip1
         GlobHeader(CurveNum + 2) = "Arial"
         BMP1(CurveNum + 2) = False
@@ -306,7 +306,7 @@ ErrHand:
         ImageRev(CurveNum + 2) = False
         CommentY(CurveNum + 3) = 1 'y-pos
         CommentX(CurveNum + 3) = 2  'x-pos
-        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 3) = GlobLoc1
         GlobHeader(CurveNum + 3) = "Arial"
         BMP1(CurveNum + 3) = False
@@ -314,7 +314,7 @@ ErrHand:
         ImageRev(CurveNum + 3) = False
         CommentY(CurveNum + 4) = 1 'y-pos
         CommentX(CurveNum + 4) = 02  'x-pos
-        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 4) = GlobGroundLev1
         GlobHeader(CurveNum + 4) = "Arial"
         BMP1(CurveNum + 4) = False
@@ -322,7 +322,7 @@ ErrHand:
         ImageRev(CurveNum + 4) = False
         CommentY(CurveNum + 5) = 1 'y-pos
         CommentX(CurveNum + 5) = 02  'x-pos
-        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 5) = GlobClient1
         GlobHeader(CurveNum + 5) = "Arial"
         BMP1(CurveNum + 5) = False
@@ -330,7 +330,7 @@ ErrHand:
         ImageRev(CurveNum + 5) = False
         CommentY(CurveNum + 6) = 1 'y-pos
         CommentX(CurveNum + 6) = 02  'x-pos
-        CommentColor(CurveNum + 6) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 6) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 6) = GlobDate1
         GlobHeader(CurveNum + 6) = "Arial"
         BMP1(CurveNum + 6) = False
@@ -338,7 +338,7 @@ ErrHand:
         ImageRev(CurveNum + 6) = False
         CommentY(CurveNum + 7) = 1 'y-pos
         CommentX(CurveNum + 7) = 02  'x-pos
-        CommentColor(CurveNum + 7) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 7) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 7) = GlobProject1
         GlobHeader(CurveNum + 7) = "Arial"
         BMP1(CurveNum + 7) = False
@@ -346,7 +346,7 @@ ErrHand:
         ImageRev(CurveNum + 7) = False
         CommentY(CurveNum + 8) = 1 'y-pos
         CommentX(CurveNum + 8) = 02  'x-pos
-        CommentColor(CurveNum + 8) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 8) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 8) = GlobTitle1
         GlobHeader(CurveNum + 8) = "Arial"
         BMP1(CurveNum + 8) = False
@@ -354,7 +354,7 @@ ErrHand:
         ImageRev(CurveNum + 8) = False
         CommentY(CurveNum + 9) = 1 'y-pos
         CommentX(CurveNum + 9) = 02  'x-pos
-        CommentColor(CurveNum + 9) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 9) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 9) = GlobLogged1
         GlobHeader(CurveNum + 9) = "Arial"
         BMP1(CurveNum + 9) = False
@@ -378,7 +378,7 @@ ErrHand:
         Drill1 = 9
         CommentY(CurveNum + 1) = 1 'y-pos
         CommentX(CurveNum + 1) = 02  'x-pos
-        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 1) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 1) = GlobBoreHole1
         GlobHeader(CurveNum + 1) = "Arial"
         BMP1(CurveNum + 1) = False
@@ -386,7 +386,7 @@ ErrHand:
         ImageRev(CurveNum + 1) = False
         CommentY(CurveNum + 2) = 1 'y-pos
         CommentX(CurveNum + 2) = 02  'x-pos
-        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 2) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 2) = GlobEquip1
         GlobHeader(CurveNum + 2) = "Arial"
         BMP1(CurveNum + 2) = False
@@ -394,7 +394,7 @@ ErrHand:
         ImageRev(CurveNum + 2) = False
         CommentY(CurveNum + 3) = 1 'y-pos
         CommentX(CurveNum + 3) = 2  'x-pos
-        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 3) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 3) = GlobLoc1
         GlobHeader(CurveNum + 3) = "Arial"
         BMP1(CurveNum + 3) = False
@@ -402,7 +402,7 @@ ErrHand:
         ImageRev(CurveNum + 3) = False
         CommentY(CurveNum + 4) = 1 'y-pos
         CommentX(CurveNum + 4) = 02  'x-pos
-        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 4) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 4) = GlobGroundLev1
         GlobHeader(CurveNum + 4) = "Arial"
         BMP1(CurveNum + 4) = False
@@ -410,7 +410,7 @@ ErrHand:
         ImageRev(CurveNum + 4) = False
         CommentY(CurveNum + 5) = 1 'y-pos
         CommentX(CurveNum + 5) = 02  'x-pos
-        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 5) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 5) = GlobClient1
         GlobHeader(CurveNum + 5) = "Arial"
         BMP1(CurveNum + 5) = False
@@ -418,7 +418,7 @@ ErrHand:
         ImageRev(CurveNum + 5) = False
         CommentY(CurveNum + 6) = 1 'y-pos
         CommentX(CurveNum + 6) = 02  'x-pos
-        CommentColor(CurveNum + 6) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 6) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 6) = GlobDate1
         GlobHeader(CurveNum + 6) = "Arial"
         BMP1(CurveNum + 6) = False
@@ -426,7 +426,7 @@ ErrHand:
         ImageRev(CurveNum + 6) = False
         CommentY(CurveNum + 7) = 1 'y-pos
         CommentX(CurveNum + 7) = 02  'x-pos
-        CommentColor(CurveNum + 7) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 7) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 7) = GlobProject1
         GlobHeader(CurveNum + 7) = "Arial"
         BMP1(CurveNum + 7) = False
@@ -434,7 +434,7 @@ ErrHand:
         ImageRev(CurveNum + 7) = False
         CommentY(CurveNum + 8) = 1 'y-pos
         CommentX(CurveNum + 8) = 02  'x-pos
-        CommentColor(CurveNum + 8) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 8) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 8) = GlobTitle1
         GlobHeader(CurveNum + 8) = "Arial"
         BMP1(CurveNum + 8) = False
@@ -442,7 +442,7 @@ ErrHand:
         ImageRev(CurveNum + 8) = False
         CommentY(CurveNum + 9) = 1 'y-pos
         CommentX(CurveNum + 9) = 02  'x-pos
-        CommentColor(CurveNum + 9) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 9) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 9) = GlobLogged1
         GlobHeader(CurveNum + 9) = "Arial"
         BMP1(CurveNum + 9) = False
@@ -450,7 +450,7 @@ ErrHand:
         ImageRev(CurveNum + 9) = False
         CommentY(CurveNum + 10) = 1 'y-pos
         CommentX(CurveNum + 10) = 02  'x-pos
-        CommentColor(CurveNum + 10) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 10) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 10) = GlobMud1
         GlobHeader(CurveNum + 10) = "Arial"
         BMP1(CurveNum + 10) = False
@@ -458,7 +458,7 @@ ErrHand:
         ImageRev(CurveNum + 10) = False
         CommentY(CurveNum + 11) = 1 'y-pos
         CommentX(CurveNum + 11) = 02  'x-pos
-        CommentColor(CurveNum + 11) = ColorTranslator.ToOle(Color.Black)
+        CommentColor(CurveNum + 11) = ColorTranslator.ToOle(System.Drawing.Color.Black)
         Comment1(CurveNum + 11) = GlobRw1
         GlobHeader(CurveNum + 11) = "Arial"
         BMP1(CurveNum + 11) = False

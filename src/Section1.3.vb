@@ -172,7 +172,7 @@ Partial Public Class Section1
                         If CurveCHartResLine(CurveChartIndex1, i) <> CurveChartNullValue(CurveChartIndex1) Then
                             ' X is the reading and Y the depth, which fits the horizontal series
                             ' styles.
-                            .Item(0).Add(CurveCHartResLine(CurveChartIndex1, i), CurveChartResDepth(CurveChartIndex1, i), "", Color.Black)
+                            .Item(0).Add(CurveCHartResLine(CurveChartIndex1, i), CurveChartResDepth(CurveChartIndex1, i), "", System.Drawing.Color.Black)
                         End If
                     End If
                 End If
@@ -362,7 +362,7 @@ ErrorHandler:
                 If CurveChartResDepth(CurveChartIndex1, i) >= CurveStartDepth(CurveChartIndex1) And CurveChartResDepth(CurveChartIndex1, i) <= CurveEndDepth(CurveChartIndex1) Then
                     If CurveChartResDepth(CurveChartIndex1, i) <> CurveChartNullValue(CurveChartIndex1) Then
                         If CurveCHartResLine(CurveChartIndex1, i) <> CurveChartNullValue(CurveChartIndex1) Then
-                            .Item(0).Add(CurveCHartResLine(CurveChartIndex1, i), CurveChartResDepth(CurveChartIndex1, i), "", Color.Black)
+                            .Item(0).Add(CurveCHartResLine(CurveChartIndex1, i), CurveChartResDepth(CurveChartIndex1, i), "", System.Drawing.Color.Black)
                         End If
                     End If
                 End If

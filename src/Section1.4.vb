@@ -22,7 +22,7 @@ Partial Public Class Section1
 
     Private AxisTitles() As String
     Private GraphSize As String
-    Private LineColor As System.Drawing.Color
+    Private LineColor() As System.Drawing.Color
     Private IsModified As Boolean
 
     Private TopDepth As Single
@@ -183,7 +183,7 @@ Partial Public Class Section1
         mychart4.Chart.Panel.MarginLeft = 0
         mychart4.Chart.Panel.MarginRight = 0
         mychart4.Chart.Panel.Gradient.Visible = False
-        mychart4.Chart.Panel.Color = Color.Transparent
+        mychart4.Chart.Panel.Color = System.Drawing.Color.Transparent
         mychart4.Chart.Panel.Height = Points1.Chart.Height
         mychart4.Chart.Header.Visible = False
 
@@ -191,7 +191,7 @@ Partial Public Class Section1
         ' Leaves 225 pixels beyond the plot height, e.g. 1200 + 225 = 1425 with the defaults.
         TChart1.Height = ChartHeight + 225
         Points1.Chart.Panel.Transparent = False
-        Points1.Chart.Panel.Color = Color.White
+        Points1.Chart.Panel.Color = System.Drawing.Color.White
 
         Points1.Chart.Zoom.Allow = False
         Points1.Chart.Panning.Allow = Steema.TeeChart.ScrollModes.None
@@ -211,7 +211,7 @@ Partial Public Class Section1
                     If LogValues(LogIndex, i) <> LogNullValues(LogIndex) Then
                         ' The value goes on the horizontal axis and the depth on the vertical
                         ' axis.
-                        mychart4(0).Add(LogValues(LogIndex, i), LogDepths(LogIndex, i), "", Color.Black)
+                        mychart4(0).Add(LogValues(LogIndex, i), LogDepths(LogIndex, i), "", System.Drawing.Color.Black)
                     End If
                 End If
             End If
@@ -397,7 +397,7 @@ EH:
         DepthUnit = GlobUnit2
 
         ShowFrame = False
-        LineColor = Color.Black
+        LineColor = {System.Drawing.Color.Black}
         PageNumber = 1
         ' TemplateTracks is a String, so this stores "1". It stays "1" unless GlobTemplate is
         ' "Single" or "Two".

@@ -236,7 +236,7 @@ L0:
 
         t0.Item(0).Add(0, 0, "", System.Drawing.Color.Transparent)
 
-        t0.Chart.Tools.Add(DrawLine4(0))
+        t0.Chart.Tools.Add(DrawLine(0))
 
         ' The handler starts only here, so an error while the sub chart is being set up goes to
         ' the caller.
@@ -248,34 +248,34 @@ L0:
         Dim t6 As Single
 
         Temp2 = 0
-        For i6 = DrawLine4(0).Lines.Count - 1 To 1 Step -1
-            DrawLine4(0).Lines.RemoveAt(i6)
+        For i6 = DrawLine(0).Lines.Count - 1 To 1 Step -1
+            DrawLine(0).Lines.RemoveAt(i6)
         Next
 
-        DrawLine4(0).Lines.Clear()
-        DrawLine4(0).Style = Steema.TeeChart.Tools.DrawLineStyle.Rectangle
-        DrawLine4(0).Pen.Width = 2
-        DrawLine4(0).Active = True
-        DrawLine4(0).EnableSelect = False
-        DrawLine4(0).Lines.Clear()
+        DrawLine(0).Lines.Clear()
+        DrawLine(0).Style = Steema.TeeChart.Tools.DrawLineStyle.Rectangle
+        DrawLine(0).Pen.Width = 2
+        DrawLine(0).Active = True
+        DrawLine(0).EnableSelect = False
+        DrawLine(0).Lines.Clear()
 
         For k = 0 To NoOfHeadSym1 - 1
-            DrawLine4(0).Pen.Color = System.Drawing.ColorTranslator.FromOle(CInt(HSColour(k)))
+            DrawLine(0).Pen.Color = System.Drawing.ColorTranslator.FromOle(CInt(HSColour(k)))
             ReDim Preserve LineTool1(0 To Temp2)
             t3 = HeadSymX(k)
             t4 = HeadSymY(k)
             t5 = HSXAdd(k)
             t6 = HSYAdd(k)
-            LineTool1(Temp2) = New Steema.TeeChart.Tools.DrawLineItem(DrawLine4(0))
+            LineTool1(Temp2) = New Steema.TeeChart.Tools.DrawLineItem(DrawLine(0))
             LineTool1(Temp2).Style = Steema.TeeChart.Tools.DrawLineStyle.Rectangle
             LineTool1(Temp2).Pen.Width = 2
             LineTool1(Temp2).StartPos = New Steema.TeeChart.Drawing.PointDouble(t3, t4)
             LineTool1(Temp2).EndPos = New Steema.TeeChart.Drawing.PointDouble(t5, t6)
-            DrawLine4(0).EnableDraw = False
+            DrawLine(0).EnableDraw = False
             Temp2 = Temp2 + 1
         Next
-        DrawLine4(0).EnableDraw = False
-        DrawLine4(0).EnableSelect = False
+        DrawLine(0).EnableDraw = False
+        DrawLine(0).EnableSelect = False
 
         '------------ DRAW HEADER  ------------
         Temp = NoOfHeadTxts + NoOfLines1
@@ -385,7 +385,7 @@ L0:
 
         ' TextColour and PenSize must hold at least 16 entries.
         For i = 0 To 15
-            TextColour(i) = Color.Blue
+            TextColour(i) = System.Drawing.Color.Blue
             PenSize(i) = 45
         Next
 

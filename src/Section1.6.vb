@@ -386,8 +386,8 @@ PComp:
 		
 		' Two transparent points at opposite corners of the range give the series data that spans
 		' the axes without showing any markers.
-		Points1.Add(ᝄᙂ, ᝆᙂ, "", Color.Transparent)
-		Points1.Add(ᝃᙂ, ᝅᙂ, "", Color.Transparent)
+		Points1.Add(ᝄᙂ, ᝆᙂ, "", System.Drawing.Color.Transparent)
+		Points1.Add(ᝃᙂ, ᝅᙂ, "", System.Drawing.Color.Transparent)
 		
 		Select Case ᙔᙂ
 			

@@ -570,7 +570,7 @@ line220:
         ' called.
         Me.AxesTextTool.Active = False
 
-        AxesTColor1 = UndoColor
+        AxesTColor1 = ColorTranslator.ToOle(UndoColor)
 
         AxesTFont1 = Me.FontDialog1.Font.Name
         AxesTFontSize1 = Me.FontDialog1.Font.Size
@@ -578,9 +578,9 @@ line220:
         AxesTFontBold1 = Me.FontDialog1.Font.Bold
         AxesTFontUnderline1 = Me.FontDialog1.Font.Underline
         AxesTFontStrikeOut1 = Me.FontDialog1.Font.Strikeout
-        ' ColorTranslator.ToOle turns the colour into the OLE integer form that AxesTFontColor1
-        ' holds.
-        AxesTFontColor1 = ColorTranslator.ToOle(AxesTColor1)
+        ' AxesTColor1 holds the colour in the OLE integer form (ColorTranslator.ToOle above), as
+        ' AxesTFontColor1 does.
+        AxesTFontColor1 = AxesTColor1
         InitXY()
 
 100:    Exit Sub

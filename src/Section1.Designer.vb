@@ -300,8 +300,6 @@ Partial Class Section1
     Private floatValue16 As Single
     Private font1 As System.Drawing.Font
     Private floatValue17 As Single
-    Private font2 As System.Drawing.Font
-    Private color1 As System.Drawing.Color
     Private color2 As System.Drawing.Color
     Private hatchStyle1 As System.Drawing.Drawing2D.HatchStyle
     Private text7 As String
@@ -830,4 +828,343 @@ Partial Class Section1
     Private floatValue133 As Single
     Private floatArray137 As Single()
     Private floatArray138 As Single()
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton3 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton5 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton6 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton7 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton8 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripLabel3 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripLabel4 = New System.Windows.Forms.ToolStripLabel()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem10 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem11 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem12 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem14 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem15 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem16 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem17 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem18 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem19 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem20 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem21 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem22 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem23 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem24 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem25 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem26 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem27 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem28 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem29 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem30 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem31 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem32 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem33 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem34 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FontDialog1 = New System.Windows.Forms.FontDialog()
+        Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
+        Me.ToolStripMenuItem35 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripButton9 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton10 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripMenuItem36 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
+        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
+        Me.PrintDocument2 = New System.Drawing.Printing.PrintDocument()
+        Me.PrintPreviewDialog1 = New System.Windows.Forms.PrintPreviewDialog()
+        Me.PageSetupDialog1 = New System.Windows.Forms.PageSetupDialog()
+        Me.ToolStripButton11 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem37 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem38 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem39 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem40 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripButton12 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripButton13 = New System.Windows.Forms.ToolStripButton()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.ToolStripMenuItem41 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem42 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem43 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem44 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem45 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem46 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.ToolStripMenuItem47 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
+        Me.ToolStripButton14 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripMenuItem48 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem49 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem50 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem51 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem52 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem53 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem54 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem55 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripButton15 = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripMenuItem56 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem57 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem58 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem59 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem60 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem61 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem62 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem63 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem64 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem65 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem66 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem67 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem68 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem69 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem70 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem71 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.VScrollBar1 = New System.Windows.Forms.VScrollBar()
+        Me.ToolStripMenuItem72 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem73 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem74 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem75 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem76 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem77 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem78 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripMenuItem79 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem80 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.XToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
+        Me.YToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
+        Me.XToolStripTextBox1 = New System.Windows.Forms.ToolStripLabel()
+        Me.YToolStripTextBox1 = New System.Windows.Forms.ToolStripLabel()
+        Me.OpenTemplateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SaveDiagramAsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrintDiagramToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CloseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UndoDrawToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DeleteAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CopyDiagramToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AxesFontToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AxesLabelFontToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FontsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DiagramColorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DrawColorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SetTitleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BoxDraToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LineDrawToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InsertTextToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SymbolToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SymbolPenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BorderSizeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ShowGridToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ContentsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator()
+        Me.RockClassificationWizardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator23 = New System.Windows.Forms.ToolStripSeparator()
+        Me.AboutContourMSToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ChartEditorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DChartToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.DipCalculatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.NoneToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BlankToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CoreLogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EnvironmentalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OilToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LogoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.NoneToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StandardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Graph1ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Graph2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Graph3ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Graph4ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MmToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CmToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InchesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FeetToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MetersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MilesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KilometersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ImportLASToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ImportTextDataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LogPatternsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TChart1 = New Steema.TeeChart.TChart()
+        Me.Points1 = New Steema.TeeChart.Styles.Points()
+        Me.SuspendLayout()
+        Me.FileToolStripMenuItem.Text = "&File"
+        Me.ToolStripMenuItem22.Text = "&Open Log..."
+        Me.ToolStripMenuItem21.Text = "&Save Log..."
+        Me.OpenTemplateToolStripMenuItem.Text = "Open &Template..."
+        Me.ToolStripMenuItem20.Text = "Import"
+        Me.ImportLASToolStripMenuItem.Text = "Import &LAS..."
+        Me.ImportTextDataToolStripMenuItem.Text = "Import Te&xt Data..."
+        Me.LogPatternsToolStripMenuItem.Text = "Log &Patterns..."
+        Me.ToolStripMenuItem20.DropDownItems.AddRange(New ToolStripItem() {Me.ImportLASToolStripMenuItem, Me.ImportTextDataToolStripMenuItem, Me.LogPatternsToolStripMenuItem})
+        Me.SaveDiagramAsToolStripMenuItem.Text = "Save Diagram &As..."
+        Me.PrintDiagramToolStripMenuItem.Text = "&Print Diagram..."
+        Me.CloseToolStripMenuItem.Text = "&Close"
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem22, Me.ToolStripMenuItem21, Me.ToolStripSeparator1, Me.OpenTemplateToolStripMenuItem, Me.ToolStripMenuItem20, Me.ToolStripSeparator2, Me.SaveDiagramAsToolStripMenuItem, Me.PrintDiagramToolStripMenuItem, Me.ToolStripSeparator3, Me.CloseToolStripMenuItem})
+        Me.EditToolStripMenuItem.Text = "&Edit"
+        Me.UndoDrawToolStripMenuItem.Text = "&Undo Draw"
+        Me.ToolStripMenuItem11.Text = "&Redo"
+        Me.DeleteAllToolStripMenuItem.Text = "&Delete All"
+        Me.CopyDiagramToolStripMenuItem.Text = "&Copy Diagram"
+        Me.ChartEditorToolStripMenuItem.Text = "Chart &Editor..."
+        Me.EditToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.UndoDrawToolStripMenuItem, Me.ToolStripMenuItem11, Me.DeleteAllToolStripMenuItem, Me.ToolStripSeparator4, Me.CopyDiagramToolStripMenuItem, Me.ChartEditorToolStripMenuItem})
+        Me.ToolStripMenuItem28.Text = "&Draw"
+        Me.LineDrawToolStripMenuItem.Text = "&Line"
+        Me.BoxDraToolStripMenuItem.Text = "&Box"
+        Me.ToolStripMenuItem16.Text = "&Filled Box"
+        Me.ToolStripMenuItem15.Text = "Filled &Ellipse"
+        Me.ToolStripMenuItem19.Text = "&Pattern Box"
+        Me.InsertTextToolStripMenuItem.Text = "Insert &Text"
+        Me.SymbolToolStripMenuItem.Text = "&Symbol"
+        Me.SymbolPenToolStripMenuItem.Text = "Symbol P&en"
+        Me.ToolStripMenuItem23.Text = "St&rike Symbol"
+        Me.ToolStripMenuItem4.Text = "Symbol &Legend"
+        Me.ToolStripMenuItem28.DropDownItems.AddRange(New ToolStripItem() {Me.LineDrawToolStripMenuItem, Me.BoxDraToolStripMenuItem, Me.ToolStripMenuItem16, Me.ToolStripMenuItem15, Me.ToolStripMenuItem19, Me.ToolStripSeparator5, Me.InsertTextToolStripMenuItem, Me.SymbolToolStripMenuItem, Me.SymbolPenToolStripMenuItem, Me.ToolStripMenuItem23, Me.ToolStripMenuItem4})
+        Me.OptionsToolStripMenuItem.Text = "&Options"
+        Me.ToolStripMenuItem29.Text = "&Header"
+        Me.NoneToolStripMenuItem.Text = "&None"
+        Me.BlankToolStripMenuItem.Text = "&Blank"
+        Me.CoreLogToolStripMenuItem.Text = "&Core Log"
+        Me.EnvironmentalToolStripMenuItem.Text = "&Environmental"
+        Me.OilToolStripMenuItem.Text = "&Oil"
+        Me.LogoToolStripMenuItem.Text = "&Logo"
+        Me.ToolStripMenuItem18.Text = "Show Lo&go"
+        Me.ToolStripMenuItem29.DropDownItems.AddRange(New ToolStripItem() {Me.NoneToolStripMenuItem, Me.BlankToolStripMenuItem, Me.CoreLogToolStripMenuItem, Me.EnvironmentalToolStripMenuItem, Me.OilToolStripMenuItem, Me.LogoToolStripMenuItem, Me.ToolStripSeparator6, Me.ToolStripMenuItem18})
+        Me.ToolStripMenuItem30.Text = "Graph &Template"
+        Me.NoneToolStripMenuItem1.Text = "&None"
+        Me.StandardToolStripMenuItem.Text = "&Standard"
+        Me.Graph1ToolStripMenuItem.Text = "Graph &1"
+        Me.Graph2ToolStripMenuItem.Text = "Graph &2"
+        Me.Graph3ToolStripMenuItem.Text = "Graph &3"
+        Me.Graph4ToolStripMenuItem.Text = "Graph &4"
+        Me.ToolStripMenuItem30.DropDownItems.AddRange(New ToolStripItem() {Me.NoneToolStripMenuItem1, Me.StandardToolStripMenuItem, Me.Graph1ToolStripMenuItem, Me.Graph2ToolStripMenuItem, Me.Graph3ToolStripMenuItem, Me.Graph4ToolStripMenuItem})
+        Me.ToolStripMenuItem31.Text = "Depth &Units"
+        Me.MmToolStripMenuItem.Text = "mm"
+        Me.CmToolStripMenuItem.Text = "cm"
+        Me.InchesToolStripMenuItem.Text = "Inches"
+        Me.FeetToolStripMenuItem.Text = "Feet"
+        Me.MetersToolStripMenuItem.Text = "Meters"
+        Me.MilesToolStripMenuItem.Text = "Miles"
+        Me.KilometersToolStripMenuItem.Text = "Kilometers"
+        Me.ToolStripMenuItem31.DropDownItems.AddRange(New ToolStripItem() {Me.MmToolStripMenuItem, Me.CmToolStripMenuItem, Me.InchesToolStripMenuItem, Me.FeetToolStripMenuItem, Me.MetersToolStripMenuItem, Me.MilesToolStripMenuItem, Me.KilometersToolStripMenuItem})
+        Me.ToolStripMenuItem17.Text = "Show &Depth Title"
+        Me.AxesFontToolStripMenuItem.Text = "Axes &Title Font..."
+        Me.AxesLabelFontToolStripMenuItem.Text = "Axes &Label Font..."
+        Me.FontsToolStripMenuItem.Text = "&Fonts..."
+        Me.DiagramColorToolStripMenuItem.Text = "Diagram &Colour..."
+        Me.DrawColorToolStripMenuItem.Text = "D&raw Colour..."
+        Me.SetTitleToolStripMenuItem.Text = "Set T&itle..."
+        Me.BorderSizeToolStripMenuItem.Text = "&Border Size"
+        Me.ToolStripMenuItem5.Text = "1"
+        Me.ToolStripMenuItem6.Text = "2"
+        Me.ToolStripMenuItem7.Text = "3"
+        Me.ToolStripMenuItem8.Text = "4"
+        Me.ToolStripMenuItem9.Text = "5"
+        Me.BorderSizeToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9})
+        Me.ShowGridToolStripMenuItem.Text = "Show &Grid"
+        Me.DChartToolStripMenuItem.Text = "&3D"
+        Me.ToolStripMenuItem10.Text = "Re&size..."
+        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem29, Me.ToolStripMenuItem30, Me.ToolStripMenuItem31, Me.ToolStripMenuItem17, Me.ToolStripSeparator7, Me.AxesFontToolStripMenuItem, Me.AxesLabelFontToolStripMenuItem, Me.FontsToolStripMenuItem, Me.DiagramColorToolStripMenuItem, Me.DrawColorToolStripMenuItem, Me.SetTitleToolStripMenuItem, Me.BorderSizeToolStripMenuItem, Me.ShowGridToolStripMenuItem, Me.DChartToolStripMenuItem, Me.ToolStripMenuItem10})
+        Me.ToolStripMenuItem32.Text = "&Tools"
+        Me.DipCalculatorToolStripMenuItem.Text = "&Dip Calculator..."
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Text = "&True Vertical Depth Calculator..."
+        Me.ToolStripMenuItem32.DropDownItems.AddRange(New ToolStripItem() {Me.DipCalculatorToolStripMenuItem, Me.TrueVerticalDepthCalculatorToolStripMenuItem})
+        Me.HelpToolStripMenuItem.Text = "&Help"
+        Me.ContentsToolStripMenuItem.Text = "&Contents"
+        Me.RockClassificationWizardToolStripMenuItem.Text = "&Rock Classification Wizard"
+        Me.AboutContourMSToolStripMenuItem.Text = "&About"
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator22, Me.RockClassificationWizardToolStripMenuItem, Me.ToolStripSeparator23, Me.AboutContourMSToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New ToolStripItem() {Me.FileToolStripMenuItem, Me.EditToolStripMenuItem, Me.ToolStripMenuItem28, Me.OptionsToolStripMenuItem, Me.ToolStripMenuItem32, Me.HelpToolStripMenuItem})
+        Me.ToolStripButton1.Text = "Select"
+        Me.ToolStripButton2.Text = "Undo"
+        Me.ToolStripButton3.Text = "Pen"
+        Me.ToolStripButton4.Text = "Box"
+        Me.ToolStripButton5.Text = "Line"
+        Me.ToolStripButton6.Text = "Symbol"
+        Me.ToolStripButton7.Text = "Text"
+        Me.ToolStripButton8.Text = "Fonts"
+        Me.ToolStripButton12.Text = "Filled Box"
+        Me.ToolStripButton13.Text = "Filled Ellipse"
+        Me.ToolStripButton14.Text = "Strike"
+        Me.ToolStripButton15.Text = "Pattern Box"
+        Me.XToolStripLabel1.Text = "X:"
+        Me.YToolStripLabel1.Text = "Y:"
+        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripSeparator9, Me.ToolStripButton3, Me.ToolStripButton5, Me.ToolStripButton4, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton15, Me.ToolStripSeparator10, Me.ToolStripButton7, Me.ToolStripButton6, Me.ToolStripButton8, Me.ToolStripButton14, Me.ToolStripSeparator11, Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1})
+        ' The chart's tools in the order the code indexes them: Tools(5) is Rotate1.
+        Me.DrawLine1 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine2 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.Annotation1 = New Steema.TeeChart.Tools.Annotation(Me.TChart1.Chart)
+        Me.RectangleTool1 = New Steema.TeeChart.Tools.RectangleTool(Me.TChart1.Chart)
+        Me.AxesTextTool = New Steema.TeeChart.Tools.Annotation(Me.TChart1.Chart)
+        Me.Rotate1 = New Steema.TeeChart.Tools.Rotate(Me.TChart1.Chart)
+        Me.DrawLine3 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine4 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine5 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine6 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine7 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine8 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine9 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.DrawLine10 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
+        Me.LegendScrollBar1 = New Steema.TeeChart.Tools.LegendScrollBar(Me.TChart1.Chart)
+        Me.AxisScroll1 = New Steema.TeeChart.Tools.AxisScroll(Me.TChart1.Chart)
+        Me.PageNumber1 = New Steema.TeeChart.Tools.PageNumber(Me.TChart1.Chart)
+        Me.SubChartTool1 = New Steema.TeeChart.Tools.SubChartTool(Me.TChart1.Chart)
+        Me.SubChartTool2 = New Steema.TeeChart.Tools.SubChartTool(Me.TChart1.Chart)
+        Me.SubChartTool3 = New Steema.TeeChart.Tools.SubChartTool(Me.TChart1.Chart)
+        Me.SubChartTool4 = New Steema.TeeChart.Tools.SubChartTool(Me.TChart1.Chart)
+        Me.SubChartTool5 = New Steema.TeeChart.Tools.SubChartTool(Me.TChart1.Chart)
+        Me.SubChartTool6 = New Steema.TeeChart.Tools.SubChartTool(Me.TChart1.Chart)
+        Me.TChart1.Series.Add(Me.Points1)
+        Me.TChart1.Location = New Point(0, 50)
+        Me.TChart1.Size = New Size(600, 700)
+        Me.VScrollBar1.Dock = DockStyle.Right
+        Me.PrintDialog1.Document = Me.PrintDocument1
+        Me.PrintPreviewDialog1.Document = Me.PrintDocument1
+        Me.PageSetupDialog1.Document = Me.PrintDocument1
+        Me.ClientSize = New Size(800, 760)
+        Me.Controls.Add(Me.TChart1)
+        Me.Controls.Add(Me.VScrollBar1)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.MenuStrip1)
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Text = "Log Plot"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
 End Class
