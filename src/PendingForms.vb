@@ -1,7 +1,6 @@
 ' Placeholders for dialogs whose issues have not brought them in yet; each is deleted here when
 ' its real form is written.
 Public Class AboutBox1 : Inherits Form : End Class
-Public Class Logplotopt : Inherits Form : End Class
 Public Class Webconn : Inherits Form : End Class
 Public Class XYOpt : Inherits Form : End Class
 Public Class dbases : Inherits Form : End Class

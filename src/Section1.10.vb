@@ -219,6 +219,7 @@ Err_Renamed:
         Counter = 1
         Cancel1 = 0
         Total = Num
+        ᢛ = Total
 
         ' Any border size outside 1 to 5 falls back to 3, so exactly one of the five menu items
         ' below ends up checked.
@@ -367,7 +368,7 @@ Err_Renamed:
                 DrawingStyle(NumPatBoxes) = "PatBox"
                 XHatchStyle(NumPatBoxes) = XHatchStyle(j)
                 ReDim Preserve ForeColor(NumPatBoxes)
-                ForeColor(NumPatBoxes) = ColorTranslator.FromOle(GlobColor(j))
+                ForeColor(NumPatBoxes) = ColorTranslator.FromOle(ᢕ(j))
                 ReDim Preserve PBrushSize(NumPatBoxes)
                 PBrushSize(NumPatBoxes) = 1
                 ReDim Preserve PBrushStyle(NumPatBoxes)
@@ -472,6 +473,9 @@ Err_Renamed:
         ' Cuts XHatchStyle down to the number of pattern boxes, dropping the per-row entries past
         ' that count.
         ReDim Preserve XHatchStyle(NumPatBoxes)
+        ' AfterDraw paints the boxes from these names.
+        CatNumber = NumPatBoxes
+        RectLeft = ValStartY : RectRight = ValEndY : HatchStyle2 = XHatchStyle : PointerBrushColor2 = ForeColor
         TChart1.Draw()
 
     End Sub

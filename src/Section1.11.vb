@@ -135,7 +135,7 @@ LogXLog:
         npm = Points1.Count
         ' With no data, a single transparent point is added so the series is not empty.
         If npts = 0 Then
-            Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
+            Points1.Add(33, 33, "", Drawing.Color.Transparent)
         End If
 
         PlotTitle()

@@ -2,16 +2,19 @@
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>Sets up the depth axis of the log: the left axis runs from YMin at the top to YMax
-    ''' at the bottom, titled with the depth unit when ShowDepth is on.</summary>
+    ''' <summary>Sets up the log for PlotXY: x 0 to 100 across, depth YMin to YMax down the
+    ''' inverted left axis in ten steps, titled with the depth unit when ShowDepth is on.</summary>
     Public Sub PlotNewLog()
-        On Error GoTo L0
-        Points1.Clear()
-        Points1.Chart.Axes.Left.Inverted = True
-        Points1.Chart.Axes.Left.SetMinMax(YMin, YMax)
-        Points1.Chart.Axes.Left.Title.Text = AxisTitles(1)
+        ᝃᙂ = 0 : ᝄᙂ = 100
+        ᝅᙂ = YMin : ᝆᙂ = YMax : ᢏᙂ = YMax : ln = 10
+        AxesInverted1 = True
+        Points1.Chart.Axes.Left.Inverted = AxesInverted1
+        ig(1) = AxisTitles(1)
+        Points1.Chart.Axes.Left.Title.Text = ig(1)
         Points1.Chart.Axes.Left.Title.Visible = ShowDepth
-L0:
+        ' Notes are made for depths in VName2 to VName1, and AfterDraw keeps the boxes in this range.
+        VName2 = YMin : VName1 = YMax
+        ZTSPlelYAxis2Min2 = YMin : ZTSPlelYAxis2Max2 = YMax
     End Sub
 
     ''' <summary>Shows the plot title (Title1) in the title font the options hold.</summary>

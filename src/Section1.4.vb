@@ -20,7 +20,7 @@ Partial Public Class Section1
     Private CurveColors() As System.Drawing.Color
 
 
-    Private AxisTitles() As String
+    Private AxisTitles(4) As String
     Private GraphSize As String
     Private LineColor() As System.Drawing.Color
     Private IsModified As Boolean
@@ -388,8 +388,7 @@ EH:
     End Sub
 
     ''' <summary>
-    ''' Resets the plot settings from the global values. AxisTitles must already have an element at
-    ''' index 1.
+    ''' Resets the plot settings from the global values.
     ''' </summary>
     Public Sub InitVariablesLog()
 

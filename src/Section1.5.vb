@@ -619,6 +619,8 @@ L0:
         ' These keep the paper size in pixels before the chart width is set to its height.
         TChartWidth1 = TChart1.Width
         TChartHeight1 = TChart1.Height
+        ' ResizeLog1 sizes the chart from TChart1Height.
+        TChart1Height = TChartHeight1
 
         TChart1.Width = TChart1.Height
 

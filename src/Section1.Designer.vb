@@ -1119,10 +1119,10 @@ Partial Class Section1
         Me.ToolStripButton6.Text = "Symbol"
         Me.ToolStripButton7.Text = "Text"
         Me.ToolStripButton8.Text = "Fonts"
-        Me.ToolStripButton12.Text = "Filled Box"
-        Me.ToolStripButton13.Text = "Filled Ellipse"
+        Me.ToolStripButton12.Text = "Fill Box"
+        Me.ToolStripButton13.Text = "Fill Ellipse"
         Me.ToolStripButton14.Text = "Strike"
-        Me.ToolStripButton15.Text = "Pattern Box"
+        Me.ToolStripButton15.Text = "Pattern"
         Me.XToolStripLabel1.Text = "X:"
         Me.YToolStripLabel1.Text = "Y:"
         Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripSeparator9, Me.ToolStripButton3, Me.ToolStripButton5, Me.ToolStripButton4, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton15, Me.ToolStripSeparator10, Me.ToolStripButton7, Me.ToolStripButton6, Me.ToolStripButton8, Me.ToolStripButton14, Me.ToolStripSeparator11, Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1})
@@ -1157,12 +1157,13 @@ Partial Class Section1
         Me.PrintDialog1.Document = Me.PrintDocument1
         Me.PrintPreviewDialog1.Document = Me.PrintDocument1
         Me.PageSetupDialog1.Document = Me.PrintDocument1
-        Me.ClientSize = New Size(800, 760)
+        Me.ClientSize = New Size(900, 760)
         Me.Controls.Add(Me.TChart1)
         Me.Controls.Add(Me.VScrollBar1)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
+        Me.MenuStrip1.AllowMerge = False
         Me.Text = "Log Plot"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -34,7 +34,7 @@ Partial Class Section1
     Private LineWidthY, LithoScale, LogFac, LogHeight, LogHeight1, LogScale1, lWidth, LYMax, LYMin, ManualXMax As Single
     Private ManualXMin, ManualYMax, ManualYMin, NewTextSize, NoDepthCol, numCircle, numEdraw, numline As Single
     Private NumOfColumns, NumOfEventLines, NumOfItems, NumOfLogBars, NumOfSubcharts, numRect, pHoriVal As Single
-    Private PixPCm1, RectLineWidth, RHS, Rhs1, SampleFill, ScaleF, ScaleFactor2, SelectChar1, SelectPat As Single
+    Private PixPCm1, RectLineWidth, RHS, Rhs1, SampleFill, ScaleFactor2, SelectChar1, SelectPat As Single
     Private SizeBoundScaleH, SpotCounter, StepChange, StrikeSymbSize, SubChartNum, SymbBoxSize, SymolSize As Single
     Private TCol, TeeChartSCnumO, TemplateIndex1, TernaryAxesValue, TernarySideValue, TracerNo, TTitleFont6 As Single
     Private VName1, VName2, XBCol, Xpi, YBCol, Ypi, ᙗᙂ, ᣓ As Single
@@ -55,8 +55,8 @@ Partial Class Section1
     Private ScXwidth(), ScYHeight(), ScYupper(), SelSymSize(), SPosX(), SPosY(), SymbolHeight(), SymbolHor() As Single
     Private SymbolRot(), SymbolVer(), SymbolWidth(), TArr2X(), TArr2Y(), TarrayC2X(), TarrayC2Y(), TeeChartTitleSize() As Single
     Private TemplateHeight1(), TemplateWidth1(), TemplateX1(), TemplateY1(), TextLeft1(), TextRot(), TextSize() As Single
-    Private TextValue1(), TxtPosX1(), TxtPosY1(), UnDoFontSize(), UnDoLineRedX(), ValEndX(), ValEndY() As Single
-    Private ValStartX(), ValStartY(), ValX1(), ValX2(), ValY1(), ValY2(), XH(), XH2(), XOneDx(), XPosA4() As Single
+    Private TextValue1(), TxtPosX1(), TxtPosY1(), UnDoFontSize(), UnDoLineRedX(), ValEndX() As Single
+    Private ValStartX(), ValX1(), ValX2(), ValY1(), ValY2(), XH(), XH2(), XOneDx(), XPosA4() As Single
     Private XTwoDx(), YH(), YH2(), YOneDx(), YPosA4(), YTwoDx(), ᣡ() As Single
     Private LinePath(,), ScPointX(,), ScPointY(,), TextPathXfinish(,), TextPathXstart(,), TextPathYfinish(,) As Single
     Private TextPathYstart(,), TextXscale(,) As Single
@@ -69,7 +69,7 @@ Partial Class Section1
     Private FName1(), HeaderText(), HeadF(), HeadF2(), LineComment(), LineName1(), LineName2(), LineText1() As String
     Private LineText2(), LineText4(), LogBarName(), PatBoxList(), ScComment(), ScdefChartType(), ScLabel() As String
     Private ScTitle(), SymbFormNam1(), SymbolName(), teeChart2Title(), TeeChartTitleName(), TeeChartTitleNUMBER() As String
-    Private TextText(), Titel(), TxtFontName(), TxtStr(), Undo(), UnDoFont(), UnDoLineText1(), UndoStatusList() As String
+    Private TextText(), TxtFontName(), TxtStr(), Undo(), UnDoFont(), UnDoLineText1(), UndoStatusList() As String
     Private ដᙂ() As String
     Private AxesTFontColor, BoxLinePatCol, ColorChoice, FieldColor, FontPickerColor, FrontColor4, HeadColor As Color
     Private PatBoxLineCol, PatLineCol, TickColor1, TitleFontColor, TTitleFont8, TTitleFontColor, TTitleFontColor2 As Color
@@ -89,4 +89,8 @@ Partial Class Section1
     Private DrawLine() As Steema.TeeChart.Tools.DrawLine
     Friend AxesTextTool As Steema.TeeChart.Tools.Annotation
     Private TypeTextArray() As Object
+    Private ValStartY(), ValEndY() As Double
+    Private Titel(4) As String
+    ' The paper scale GetLogHeight sets after GetPapSize1 has used it.
+    Private ScaleF As Single = 1
 End Class
