@@ -17,10 +17,19 @@ Partial Public Class Section1
         ZTSPlelYAxis2Min2 = YMin : ZTSPlelYAxis2Max2 = YMax
     End Sub
 
-    ''' <summary>Shows the plot title (Title1) in the title font the options hold.</summary>
+    ''' <summary>Shows the plot title (Title1) in the title font InitVariables took from the
+    ''' options (TTitleFont5 name, TTitleFont6 size, TTitleFont8 colour).</summary>
     Public Sub PlotTitle()
-        TChart1.Chart.Header.Text = Title1
-        TChart1.Chart.Header.Visible = True
+        With TChart1.Chart.Header
+            .Text = Title1
+            .Font.Name = TTitleFont5
+            .Font.Size = TTitleFont6
+            .Font.Color = TTitleFont8
+            .Font.Bold = TitleFontBold1
+            .Font.Italic = TitleFontItalic1
+            .Font.Underline = TitleFontUnderline1
+            .Visible = True
+        End With
     End Sub
 
     ''' <summary>Puts label slot n at pixel x, y with the given text.</summary>
@@ -35,20 +44,16 @@ Partial Public Class Section1
         LabelTools(n).Active = True
     End Sub
 
-    ''' <summary>The selectable fill patterns: pattern number n + 1 is hatch style n.</summary>
+    ''' <summary>A new plot starts with no pattern selected and no pattern box.</summary>
     Public Sub InitSelPatterns()
-        ReDim HatchStyle(52)
-        For i = 0 To 52
-            HatchStyle(i) = CType(i, Drawing2D.HatchStyle)
-        Next
+        SelectPat = 0
+        NumPatBoxes = 0
     End Sub
 
-    ''' <summary>The field pattern colours: ColSet1 numbers 1 to 14 as colours.</summary>
+    ''' <summary>A new plot starts with the field fill off, in black.</summary>
     Public Sub InitFieldPatterns()
-        ReDim PointerBrushColor(14)
-        For i = 1 To 14
-            PointerBrushColor(i) = ColorTranslator.FromOle(ColSet1(i))
-        Next
+        FieldFill = 0
+        FieldColor = System.Drawing.Color.Black
     End Sub
 
     ''' <summary>Asks before a log file replaces the plot; No sets Cancel1.</summary>

@@ -17,9 +17,10 @@ Public Class SectionTests
         Return GetType(Section1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(plot)
     End Function
 
-    ''' <summary>Fills a new sheet with the rows, runs Logplotopt with its OK button and returns
-    ''' the log window it opened (call on the UI thread).</summary>
-    Private Shared Function PlotSheet(rows As String()()) As Section1
+    ''' <summary>Fills a new sheet with the rows, runs Logplotopt with its OK button (top and
+    ''' bottom depth as given, else as the sheet has them) and returns the log window it opened
+    ''' (call on the UI thread).</summary>
+    Private Shared Function PlotSheet(rows As String()(), Optional top As String = Nothing, Optional bottom As String = Nothing) As Section1
         Main.Show()
         Module1.GenNew()
         Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
@@ -32,6 +33,7 @@ Public Class SectionTests
         Dim opt = MyProject.Forms.Logplotopt
         opt.Show()
         opt.TextBox1.Text = "Test log"
+        If top IsNot Nothing Then opt.TextBox2.Text = top : opt.TextBox3.Text = bottom
         opt.Button1.PerformClick()
         Dim plot = DirectCast(Main.ActiveMdiChild, Section1)
         FState(Val(sheet.Tag)).Edit1 = False
@@ -65,6 +67,26 @@ Public Class SectionTests
                              Dim notes = plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active AndAlso t.Text <> "").ToList()
                              Assert.Equal({"Topsoil", "Clay"}, notes.Select(Function(t) t.Text))
                              Assert.True(notes(0).Top < notes(1).Top)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' The depth range chosen in Logplotopt is the axis range, and notes above its top are left out.
+    <Fact>
+    Public Sub LogPlotKeepsToTheChosenDepthRange()
+        UiThread.Run(Sub()
+                         Dim plot = PlotSheet({
+                             New String() {"Depth", "Pattern", "Color", "Text"},
+                             New String() {"0", "10", "2", "Topsoil"},
+                             New String() {"4", "21", "3", "Clay"},
+                             New String() {"8", "", "", ""}}, "3", "8")
+                         Try
+                             Assert.Equal({3.0, 8.0}, {plot.Points1.Chart.Axes.Left.Minimum, plot.Points1.Chart.Axes.Left.Maximum})
+                             Assert.True(plot.Points1.Chart.Axes.Left.Inverted)
+                             Dim notes = plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active AndAlso t.Text <> "")
+                             Assert.Equal({"Clay"}, notes.Select(Function(t) t.Text))
                          Finally
                              plot.Dispose()
                          End Try
