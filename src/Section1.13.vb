@@ -223,12 +223,12 @@ ErrorHandler:
         Me.Points1.Chart.Axes.Top.Grid.DrawingPen.Width = 1
         Me.Points1.Chart.Axes.Bottom.Grid.Visible = True
         Me.Points1.Chart.Axes.Left.Grid.Visible = True
+        Me.Points1.Chart.Axes.Right.Grid.Visible = True
         Me.Points1.Chart.Axes.Top.Grid.Visible = True
-        Me.Points1.Chart.Axes.Top.Grid.Visible = True
-        GetPlotType()
+        ' InitXY calls this with the grid on, so a replot (GetPlotType runs InitXY) would not end.
+        TChart1.Draw()
 
-        ' The handler is empty, so an error here skips the rest without notice, including
-        ' GetPlotType.
+        ' The handler is empty, so an error here skips the rest without notice.
         Exit Sub
 ErrorHandler:
     End Sub

@@ -172,6 +172,7 @@ Partial Public Class Section1
         NumOfTemplateBoxes1 = Dimcount
         s.Close()
         flow.Close()
+        TemplateBoxes()
 
         PlotTemplate()
 
@@ -266,6 +267,8 @@ BadFile1:
             Cancel1 = 0
             Exit Sub
         End If
+        ' The chart takes the shape of the plot size the dialog set: height over width.
+        IncludeWidth = YPlotSize / XplotSize
         ResizePlots1()
 
         Exit Sub
@@ -281,6 +284,8 @@ DrawingResizeError1:
 
         On Error GoTo L9
 
+        ' A header strip makes the plot intercalated: 100 px taller, the log axis from 245 px.
+        IntercalateFlag = Header2Plot1
         TChart1.Width = 800
         GetLogHeight()
 

@@ -150,6 +150,7 @@ err_Renamed:
     Private Sub NoneToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NoneToolStripMenuItem.Click
         TemplateType = "None"
         ShowHeader = False
+        Header2Plot1 = False
         SubChartTool1.Active = False
         Dim i As Short
         ' The loop runs on the old counts, so the counts may only be zeroed after it.
@@ -550,6 +551,9 @@ err_Renamed:
         HeadSize(NumHeader + 6) = 12
         ParamYN2(NumHeader + 6) = False
 
+        ' The first block of the file is the frames, as GetHeader reads it (x, y, x2, y2, colour).
+        HeaderFrames(NumHeadLines2, XH2, YH2, iHC2, HeadF2, HeadSize2)
+        HeaderTexts(NumHeader + NumHeadLines1, XH, YH, iHC, HeaderText, HeadF, HeadSize, ParamYN, ParamYN2)
         PlotHeader()
         Exit Sub
 err_Renamed:

@@ -275,6 +275,8 @@ bye:
 
 
         ' Called only after the template lines and the appended entries are all filled in.
+        HeaderFrames(GlobRecordCount1, GlobX1, GlobY1, GlobDepth1, GlobValue1, GlobPointColor1)
+        HeaderTexts(GlobLineCount1 + GlobTextCount, GlobTextSize1, GlobTextRotation1, GlobTextColor1, GlobText1, GlobTextFont1, GlobTextHatch1, GlobTextBold1)
         PlotHeader()
         Exit Sub
 bye:
@@ -484,6 +486,8 @@ bye:
         GlobTextHatch1(GlobLineCount1 + 10) = 12.0!
         GlobTextUnderline1(GlobLineCount1 + 10) = False
 
+        HeaderFrames(GlobRecordCount1, GlobX1, GlobY1, GlobDepth1, GlobValue1, GlobPointColor1)
+        HeaderTexts(GlobLineCount1 + GlobTextCount, GlobTextSize1, GlobTextRotation1, GlobTextColor1, GlobText1, GlobTextFont1, GlobTextHatch1, GlobTextBold1)
         PlotHeader()
         Exit Sub
 bye:

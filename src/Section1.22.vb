@@ -191,7 +191,9 @@ Partial Public Class Section1
         ImageYear(CurveNum + 5) = 12
         ImageRev(CurveNum + 5) = False
         ' Draws the header from the parallel arrays, covering both the template entries and the
-        ' five filled-in fields.
+        ' five filled-in fields. CommentY holds the across position and CommentX the down one.
+        HeaderFrames(HeaderNum, HeaderTopDepth, HeaderBaseDepth, HeaderDepth, CurveIndex1, CurveStart)
+        HeaderTexts(CurveNum + Drill1, CommentY, CommentX, CommentColor, Comment1, GlobHeader, ImageYear, ImageRev)
         PlotHeader()
 Exit Sub
 ErrHand:
@@ -530,6 +532,7 @@ ErrHand:
             End Select
             ' The curve dialog starts from the sheet's depth range, with base depth as the Y
             ' minimum and top depth as the Y maximum.
+            GlobBaseDepth = YMin : GlobTopDepth = YMax
             GlobYMin = GlobBaseDepth
             GlobYMax = GlobTopDepth
             Curveplot2.ShowDialog()

@@ -29,6 +29,7 @@ Partial Public Class Section1
         Next
         NoOfLines1 = 0
         NoOfHeadTxts = 0
+        HeaderArrays()
 
         TempStr = My.Application.Info.DirectoryPath & "\Templates\Blank.hdr"
         TemplateIndex1 = Index
@@ -61,7 +62,7 @@ Partial Public Class Section1
             Case 4
                 Header2Plot1 = True
                 SubChartTool1.Active = True
-                TempStr = My.Application.Info.DirectoryPath & "\Templates\Oillog1.hdr"
+                TempStr = My.Application.Info.DirectoryPath & "\Templates\OilLog1.hdr"
             Case 5
                 Header2Plot1 = True
                 SubChartTool1.Active = True
@@ -259,7 +260,7 @@ L0:
         DrawLine(0).EnableSelect = False
         DrawLine(0).Lines.Clear()
 
-        For k = 0 To NoOfHeadSym1 - 1
+        For k = 1 To NoOfHeadSym1
             DrawLine(0).Pen.Color = System.Drawing.ColorTranslator.FromOle(CInt(HSColour(k)))
             ReDim Preserve LineTool1(0 To Temp2)
             t3 = HeadSymX(k)
@@ -281,6 +282,8 @@ L0:
         Temp = NoOfHeadTxts + NoOfLines1
         ' Slot 0 stays Nothing. Entries 1..Temp of the text arrays must have been filled.
         ReDim Ann4(Temp)
+        ' The None header menu takes these texts down as HeaderAnnot(1 to NumHeader + NumHeadLines1).
+        HeaderAnnot = Ann4 : NumHeader = Temp : NumHeadLines1 = 0
         For i = 1 To Temp
             Ann4(i) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
 
@@ -355,6 +358,7 @@ L0:
     Public Sub RemoveHeader()
         Dim i, Temp As Short
 
+        HeaderArrays()
         Header2Plot1 = False
         SubChartTool1.Active = False
 
@@ -677,6 +681,39 @@ L0:
 
         ' Item 5 sets the thinnest border, 1.
         BordSize1 = 1
+        TChart1.Draw()
+    End Sub
+
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = True
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = False
+        ToolStripMenuItem9.Checked = False
+
+        BordSize1 = 2
+        TChart1.Draw()
+    End Sub
+
+    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = False
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = True
+        ToolStripMenuItem9.Checked = False
+
+        BordSize1 = 4
+        TChart1.Draw()
+    End Sub
+
+    Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = False
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = False
+        ToolStripMenuItem9.Checked = True
+
+        BordSize1 = 5
         TChart1.Draw()
     End Sub
 

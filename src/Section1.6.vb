@@ -17,7 +17,7 @@ Partial Public Class Section1
 	Dim ᤈ As Boolean
 	Dim ha() As Double
 	Dim ᤑ() As Double
-	Dim ih As System.Drawing.Color
+	Dim ih As System.Drawing.Color = System.Drawing.Color.Black
 	Dim ᥑ() As Single
 	Dim ᥒ() As Single
 	Dim ᥓ() As Single

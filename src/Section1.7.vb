@@ -51,6 +51,8 @@ Partial Public Class Section1
 
         'Delete any previous line
         Dim i As Integer
+        ' The template the menu chose (GraphB), its segments running the log's depth range.
+        ᣭᙂ = GraphB : ᣋ = YMin : ᣊ = YMax
         ' Removing from the highest index down keeps the remaining indices valid while the list
         ' shrinks. Clear then also drops index 0.
         For i = DrawLine9.Lines.Count - 1 To 1 Step -1

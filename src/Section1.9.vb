@@ -588,4 +588,24 @@ line220:
 1000:
 
     End Sub
+
+    Private Sub AxesLabelFontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
+        On Error GoTo 1000
+
+        ' The label colour is chosen here with the font; InitXY reads it in the OLE form.
+        Me.FontDialog1.ShowColor = True
+        If Me.FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+
+        AxesFont1 = Me.FontDialog1.Font.Name
+        AxesFontSize1 = Me.FontDialog1.Font.Size
+        AxesFontItalic1 = Me.FontDialog1.Font.Italic
+        AxesFontBold1 = Me.FontDialog1.Font.Bold
+        AxesFontUnderline1 = Me.FontDialog1.Font.Underline
+        AxesFontStrikeOut1 = Me.FontDialog1.Font.Strikeout
+        AxesFontColor1 = ColorTranslator.ToOle(Me.FontDialog1.Color)
+        InitXY()
+        TChart1.Draw()
+
+1000:
+    End Sub
 End Class

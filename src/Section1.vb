@@ -57,6 +57,7 @@ Partial Public Class Section1
             Call MsgBox(lou, MsgBoxStyle.Exclamation, "Plotting Error")
             Exit Sub
         End If
+        CurveArrays()
         ' This marks the slot as holding a curve. DeleteSubChart and DeleteSubChart2 clear the
         ' mark.
         rsd(PlotCol) = True
@@ -428,6 +429,7 @@ errcur:
     ''' PlotSubChart5. Any other value draws nothing.
     ''' </summary>
     Public Sub GetSubChart()
+        CurveToTracks()
 
         If rsg(PlotCol) = 1 Then
 
