@@ -15,7 +15,7 @@ Public Class Curveplot1
         TextBox6.Text = StepDepth1
         TextBox7.Text = "-999.25"
         ComboBox1.SelectedIndex = Math.Max(PlotCol1, 1) - 1
-        ComboBox2.SelectedIndex = Math.Max(ComboBox2.Items.IndexOf(CurveChartType1), 0)
+        ComboBox2.SelectedIndex = Math.Max(ComboBox2.Items.IndexOf(CurveChartType1 & ""), 0)
         CheckBox1.Checked = CurveGrid1
         CheckBox2.Checked = PlotTitle1
         CheckBox3.Checked = PlotUnits1

@@ -136,6 +136,7 @@ Partial Public Class Section1
                         Next
 
                         kra = 0
+                        sz = False
 
                         ' Space-separated tokens are counted, and token CurveCol2 + 1 is the
                         ' value, because the depth is token 1. For "100.5  2.3  7.1" with

@@ -63,4 +63,183 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
+    ''' <summary>Runs a menu item whose dialog is modal and lets the dialog come up.</summary>
+    Private Shared Sub StartModal(plot As Section1, item As ToolStripMenuItem)
+        UiThread.Run(Sub() plot.BeginInvoke(Sub() item.PerformClick()))
+        UiThread.Pump()
+    End Sub
+
+    ''' <summary>A file in the temp folder with the given lines.</summary>
+    Private Shared Function TempFile(name As String, ParamArray lines As String()) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), name)
+        IO.File.WriteAllLines(path, lines)
+        Return path
+    End Function
+
+    ''' <summary>The points of the curve in sub chart tool t as "depth:value".</summary>
+    Private Shared Function CurvePoints(t As Steema.TeeChart.Tools.SubChartTool) As String()
+        Dim s = t.Charts(0)(0)
+        Return Enumerable.Range(0, s.Count).Select(Function(i) s.YValues(i) & ":" & s.XValues(i)).ToArray()
+    End Function
+
+    ' Import LAS: the file typed into the open dialog, Curveplot1's track 1; the rows after ~A
+    ' are the curve in track 1, less the null row, on the log's depth axis.
+    <Fact>
+    Public Sub LasCurveIsDrawnInTrackOne()
+        Dim las = TempFile("sechdr1.las", "~Version", " VERS. 2.0 :", "~Curve", " DEPT.M :", " GR.API :", " RES.OHMM :",
+                           "~A DEPTH GR RES", "1.0 45.5 3.0", "2.0 -999.25 4.0", "3.0 60.25 5.5")
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.ImportLASToolStripMenuItem)
+        UiThread.Xdotool("type --delay 20 " & las)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Dim dlg = MyProject.Forms.Curveplot1
+                         dlg.TextBox1.Text = "Gamma"
+                         dlg.TextBox3.Text = "1"
+                         dlg.ComboBox1.SelectedIndex = 0
+                         dlg.ComboBox2.SelectedItem = "Line"
+                         dlg.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Try
+                             Assert.True(plot.SubChartTool2.Active)
+                             Assert.Equal({"1:45.5", "3:60.25"}, CurvePoints(plot.SubChartTool2))
+                             Dim depth = plot.SubChartTool2.Charts(0).Chart.Axes.Left
+                             Assert.Equal({0.0, 10.0}, {depth.Minimum, depth.Maximum})
+                             Assert.Contains("Gamma", Texts(plot))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Import Text Data: a tab-delimited file (the dialog's first filter) read as text after its
+    ' header line, depth in field 1 and the curve in field 3, drawn in track 2 as points.
+    <Fact>
+    Public Sub TextCurveIsDrawnInItsTrack()
+        Dim txt = TempFile("sechdr2.txt", "Depth" & vbTab & "GR" & vbTab & "RES", "2" & vbTab & "50" & vbTab & "7.5", "5" & vbTab & "55" & vbTab & "8.25")
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.ImportTextDataToolStripMenuItem)
+        UiThread.Xdotool("type --delay 20 " & txt)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Dim dlg = MyProject.Forms.Curveplot2
+                         dlg.TextBox3.Text = "1"
+                         dlg.TextBox4.Text = "3"
+                         dlg.TextBox5.Text = "1"
+                         dlg.ComboBox1.SelectedIndex = 1
+                         dlg.ComboBox2.SelectedItem = "Points"
+                         dlg.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal({"2:7.5", "5:8.25"}, CurvePoints(plot.SubChartTool3))
+                             Assert.IsType(Of Steema.TeeChart.Styles.Points)(plot.SubChartTool3.Charts(0)(0))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A LAS file with no ~A section gives the track no rows, and the plot goes on.
+    <Fact>
+    Public Sub LasFileWithoutDataGivesAnEmptyTrack()
+        UiThread.Run(Sub()
+                         Dim plot = NewPlot()
+                         Try
+                             CurveFile = TempFile("sechdr3.las", "~Version", " VERS. 2.0 :", "~Curve", " DEPT.M :")
+                             Filter1 = 1 : PlotCol1 = 1 : CurveCol1 = 1 : CurveChartType1 = "Line" : PlotOverlay1 = False
+                             plot.PlotCurve1()
+                             Assert.Equal(0.0F, DirectCast(Field(plot, "Filur"), Single())(1))
+                             Assert.Equal(0, plot.SubChartTool2.Charts(0)(0).Count)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Graph 2 frames the log and two tracks beside it over its depth range; None takes them away.
+    <Fact>
+    Public Sub GraphTemplateAddsItsFrames()
+        UiThread.Run(Sub()
+                         Dim plot = NewPlot()
+                         Try
+                             plot.Graph2ToolStripMenuItem.PerformClick()
+                             Dim frames = plot.DrawLine9.Lines
+                             Assert.Equal(3, frames.Count)
+                             Assert.Equal({0.0, 10.0}, {frames(0).StartPos.Y, frames(0).EndPos.Y})
+                             plot.NoneToolStripMenuItem1.PerformClick()
+                             Assert.Equal(0, plot.DrawLine9.Lines.Count)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Open Template: each "x,width,y,height" line of the .dht file is a box drawn on the log.
+    <Fact>
+    Public Sub OpenTemplateDrawsItsBoxes()
+        Dim dht = TempFile("sechdr4.dht", "10,20,1,3", "50,10,4,2")
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.OpenTemplateToolStripMenuItem)
+        UiThread.Xdotool("type --delay 20 " & dht)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Try
+                             Dim boxes = plot.DrawLine5.Lines
+                             Assert.Equal(2, boxes.Count)
+                             Assert.Equal({10.0, 1.0, 30.0, 4.0}, {boxes(0).StartPos.X, boxes(0).StartPos.Y, boxes(0).EndPos.X, boxes(0).EndPos.Y})
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Depth unit, border width and grid from the Options menu.
+    <Fact>
+    Public Sub AxesOptionsChangeThePlot()
+        UiThread.Run(Sub()
+                         Dim plot = NewPlot()
+                         Try
+                             plot.FeetToolStripMenuItem.PerformClick()
+                             Assert.Equal("Depth (ft)", plot.Points1.Chart.Axes.Left.Title.Text)
+                             plot.ToolStripMenuItem8.PerformClick()
+                             Assert.Equal(4.0F, BordSize1)
+                             Assert.True(plot.ToolStripMenuItem8.Checked And Not plot.ToolStripMenuItem7.Checked)
+                             plot.ShowGridToolStripMenuItem.PerformClick()
+                             Assert.True(plot.Points1.Chart.Axes.Left.Grid.Visible)
+                             plot.ShowGridToolStripMenuItem.PerformClick()
+                             Assert.False(plot.Points1.Chart.Axes.Left.Grid.Visible)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Resize: the chart takes ResizePlot1's plot shape (width = client height * width / height).
+    <Fact>
+    Public Sub ResizeTakesThePlotShape()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.ToolStripMenuItem10)
+        UiThread.Run(Sub()
+                         MyProject.Forms.ResizePlot1.TextBox1.Text = "10"
+                         MyProject.Forms.ResizePlot1.TextBox2.Text = "20"
+                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(plot.ClientSize.Height \ 2, plot.TChart1.Width)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
 End Class
