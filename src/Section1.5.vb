@@ -662,8 +662,9 @@ L0:
         ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
-        ' BordSize1 is only stored here; Draw repaints the chart with the new value.
+        ' InitXY draws the axes in the new width.
         BordSize1 = 3
+        InitXY()
         TChart1.Draw()
 
 
@@ -681,6 +682,7 @@ L0:
 
         ' Item 5 sets the thinnest border, 1.
         BordSize1 = 1
+        InitXY()
         TChart1.Draw()
     End Sub
 
@@ -692,6 +694,7 @@ L0:
         ToolStripMenuItem9.Checked = False
 
         BordSize1 = 2
+        InitXY()
         TChart1.Draw()
     End Sub
 
@@ -703,6 +706,7 @@ L0:
         ToolStripMenuItem9.Checked = False
 
         BordSize1 = 4
+        InitXY()
         TChart1.Draw()
     End Sub
 
@@ -714,6 +718,7 @@ L0:
         ToolStripMenuItem9.Checked = True
 
         BordSize1 = 5
+        InitXY()
         TChart1.Draw()
     End Sub
 

@@ -210,6 +210,7 @@ Public Class SectionLayoutTests
                              Assert.Equal("Depth (ft)", plot.Points1.Chart.Axes.Left.Title.Text)
                              plot.ToolStripMenuItem8.PerformClick()
                              Assert.Equal(4.0F, BordSize1)
+                             Assert.Equal(4, plot.Points1.Chart.Axes.Left.AxisPen.Width)
                              Assert.True(plot.ToolStripMenuItem8.Checked And Not plot.ToolStripMenuItem7.Checked)
                              plot.ShowGridToolStripMenuItem.PerformClick()
                              Assert.True(plot.Points1.Chart.Axes.Left.Grid.Visible)
