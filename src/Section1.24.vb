@@ -95,9 +95,9 @@ Partial Public Class Section1
     End Sub
 
     ' The chart keeps its size and place in the window (and the header's room) when the window
-    ' is resized.
+    ' is resized, once Load has laid the plot out.
     Private Sub Section1_Resize(sender As Object, e As EventArgs) Handles Me.Resize, Me.ResizeBegin, Me.ResizeEnd, Me.SizeChanged
-        ResizeLog1()
+        If LoadFrom1 Then ResizeLog1()
     End Sub
 
 End Class
