@@ -64,7 +64,7 @@ Partial Class ResizePlot1
         Me.CheckBox1.Location = New System.Drawing.Point(150, 64)
         Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.TabIndex = 4
-        Me.CheckBox1.Text = "Size the plot to the window"
+        Me.CheckBox1.Text = "Fit the window"
         Me.CheckBox1.UseVisualStyleBackColor = True
         '
         'Button1

@@ -37,7 +37,8 @@ Public Class SectionLayoutTests
         Return plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).Select(Function(t) t.Text).ToList()
     End Function
 
-    ' Core Log: CoreEdit's fields, then Corelog1.hdr's labels and frames in the header strip.
+    ' Core Log: CoreEdit's fields, then Corelog1.hdr's labels in the header strip; None takes
+    ' them down.
     <Fact>
     Public Sub CoreHeaderShowsTheEnteredBorehole()
         Dim plot As Section1 = Nothing
@@ -57,6 +58,9 @@ Public Class SectionLayoutTests
                              Assert.Contains("BH-7", shown)
                              Assert.Contains("Borehole:", shown)
                              Assert.True(plot.SubChartTool1.Active)
+                             plot.NoneToolStripMenuItem.PerformClick()
+                             Assert.DoesNotContain("BH-7", Texts(plot))
+                             Assert.False(plot.SubChartTool1.Active)
                          Finally
                              plot.Dispose()
                          End Try
@@ -82,8 +86,8 @@ Public Class SectionLayoutTests
         Return Enumerable.Range(0, s.Count).Select(Function(i) s.YValues(i) & ":" & s.XValues(i)).ToArray()
     End Function
 
-    ' Import LAS: the file typed into the open dialog, Curveplot1's track 1; the rows after ~A
-    ' are the curve in track 1, less the null row, on the log's depth axis.
+    ' Import LAS: the file typed into the open dialog, shown by Curveplot1's View File; the rows
+    ' after ~A are the curve in track 1, less the null row, on the log's depth axis.
     <Fact>
     Public Sub LasCurveIsDrawnInTrackOne()
         Dim las = TempFile("sechdr1.las", "~Version", " VERS. 2.0 :", "~Curve", " DEPT.M :", " GR.API :", " RES.OHMM :",
@@ -93,6 +97,13 @@ Public Class SectionLayoutTests
         StartModal(plot, plot.ImportLASToolStripMenuItem)
         UiThread.Xdotool("type --delay 20 " & las)
         UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() MyProject.Forms.Curveplot1.BeginInvoke(Sub() MyProject.Forms.Curveplot1.Button3.PerformClick()))
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Assert.Contains("~A DEPTH GR RES", MyProject.Forms.FileViewer1.RichTextBoxPrintCtrl1.Text)
+                         MyProject.Forms.FileViewer1.Close()
+                     End Sub)
+        UiThread.Pump()
         UiThread.Run(Sub()
                          Dim dlg = MyProject.Forms.Curveplot1
                          dlg.TextBox1.Text = "Gamma"
@@ -237,6 +248,73 @@ Public Class SectionLayoutTests
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(plot.ClientSize.Height \ 2, plot.TChart1.Width)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Environmental: EnvironEdit's fields after Enviro1.hdr's labels, the frames from its first block.
+    <Fact>
+    Public Sub EnvironmentalHeaderShowsItsFields()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.EnvironmentalToolStripMenuItem)
+        UiThread.Run(Sub()
+                         MyProject.Forms.EnvironEdit.TextBox1.Text = "MW-3"
+                         MyProject.Forms.EnvironEdit.TextBox9.Text = "J. Smith"
+                         MyProject.Forms.EnvironEdit.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Try
+                             Dim shown = Texts(plot)
+                             Assert.Contains("MW-3", shown)
+                             Assert.Contains("J. Smith", shown)
+                             Assert.Contains("Logged", shown)
+                             Assert.Equal(3, DirectCast(Field(plot, "DrawLine"), Steema.TeeChart.Tools.DrawLine())(0).Lines.Count)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Logo: the positions Logo1.hdr and the menu give across then down; the borehole lies left of
+    ' the logged-by field and above it.
+    <Fact>
+    Public Sub LogoHeaderPlacesItsFields()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.LogoToolStripMenuItem)
+        UiThread.Run(Sub()
+                         MyProject.Forms.LogoEdit.TextBox1.Text = "BH-9"
+                         MyProject.Forms.LogoEdit.TextBox5.Text = "A. Jones"
+                         MyProject.Forms.LogoEdit.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Try
+                             Dim tools = plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).ToList()
+                             Dim hole = tools.First(Function(t) t.Text = "BH-9")
+                             Dim logged = tools.First(Function(t) t.Text = "A. Jones")
+                             Assert.True(hole.Left < logged.Left And hole.Top < logged.Top)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Axes Label Font: the font chosen in the font dialog is the depth axis labels' font.
+    <Fact>
+    Public Sub AxesLabelFontIsTheLabelsFont()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.AxesLabelFontToolStripMenuItem)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(plot.FontDialog1.Font.Name, AxesFont1)
+                             Assert.Equal(AxesFont1, plot.Points1.Chart.Axes.Left.Labels.Font.Name)
                          Finally
                              plot.Dispose()
                          End Try
