@@ -38,7 +38,7 @@ Public Class SectionLayoutTests
     End Function
 
     ' Core Log: CoreEdit's fields, then Corelog1.hdr's labels in the header strip; None takes
-    ' them down.
+    ' them down, and Core Log brings them back (CoreEdit keeps the entered fields).
     <Fact>
     Public Sub CoreHeaderShowsTheEnteredBorehole()
         Dim plot As Section1 = Nothing
@@ -61,6 +61,18 @@ Public Class SectionLayoutTests
                              plot.NoneToolStripMenuItem.PerformClick()
                              Assert.DoesNotContain("BH-7", Texts(plot))
                              Assert.False(plot.SubChartTool1.Active)
+                         Catch
+                             plot.Dispose()
+                             Throw
+                         End Try
+                         plot.BeginInvoke(Sub() plot.CoreLogToolStripMenuItem.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Contains("BH-7", Texts(plot))
                          Finally
                              plot.Dispose()
                          End Try
