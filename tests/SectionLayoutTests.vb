@@ -42,32 +42,23 @@ Public Class SectionLayoutTests
     <Fact>
     Public Sub CoreHeaderShowsTheEnteredBorehole()
         Dim plot As Section1 = Nothing
-        UiThread.Run(Sub()
-                         plot = NewPlot()
-                         plot.BeginInvoke(Sub() plot.CoreLogToolStripMenuItem.PerformClick())
-                     End Sub)
-        UiThread.Pump()
+        UiThread.Run(Sub() plot = NewPlot())
+        StartModal(plot, plot.CoreLogToolStripMenuItem)
         UiThread.Run(Sub()
                          MyProject.Forms.CoreEdit.TextBox1.Text = "BH-7"
                          MyProject.Forms.CoreEdit.Button1.PerformClick()
                      End Sub)
         UiThread.Pump()
         UiThread.Run(Sub()
-                         Try
-                             Dim shown = Texts(plot)
-                             Assert.Contains("BH-7", shown)
-                             Assert.Contains("Borehole:", shown)
-                             Assert.True(plot.SubChartTool1.Active)
-                             plot.NoneToolStripMenuItem.PerformClick()
-                             Assert.DoesNotContain("BH-7", Texts(plot))
-                             Assert.False(plot.SubChartTool1.Active)
-                         Catch
-                             plot.Dispose()
-                             Throw
-                         End Try
-                         plot.BeginInvoke(Sub() plot.CoreLogToolStripMenuItem.PerformClick())
+                         Dim shown = Texts(plot)
+                         Assert.Contains("BH-7", shown)
+                         Assert.Contains("Borehole:", shown)
+                         Assert.True(plot.SubChartTool1.Active)
+                         plot.NoneToolStripMenuItem.PerformClick()
+                         Assert.DoesNotContain("BH-7", Texts(plot))
+                         Assert.False(plot.SubChartTool1.Active)
                      End Sub)
-        UiThread.Pump()
+        StartModal(plot, plot.CoreLogToolStripMenuItem)
         UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
         UiThread.Pump()
         UiThread.Run(Sub()
@@ -79,10 +70,19 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
-    ''' <summary>Runs a menu item whose dialog is modal and lets the dialog come up.</summary>
+    ''' <summary>Runs a menu item whose dialog is modal and waits (up to 10 s) for the dialog.</summary>
     Private Shared Sub StartModal(plot As Section1, item As ToolStripMenuItem)
-        UiThread.Run(Sub() plot.BeginInvoke(Sub() item.PerformClick()))
-        UiThread.Pump()
+        Dim before As Integer
+        UiThread.Run(Sub()
+                         before = Application.OpenForms.Count
+                         plot.BeginInvoke(Sub() item.PerformClick())
+                     End Sub)
+        Dim now As Integer
+        For i = 1 To 50
+            UiThread.Pump()
+            UiThread.Run(Sub() now = Application.OpenForms.Count)
+            If now > before Then Exit For
+        Next
     End Sub
 
     ''' <summary>A file in the temp folder with the given lines.</summary>
