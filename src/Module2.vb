@@ -41,6 +41,7 @@ Module Module2
     Public GlobUsePatDepths As Boolean
     Public GlobBoxPatY1(), GlobBoxPatY2() As Single
     Public GlobNumPatBoxes As Integer
+    Public BoxLinePatCol As Color = System.Drawing.Color.Black
     Public GlobPages As Single
     Public GlobBoreHole1, GlobEquip1, GlobLoc1, GlobGroundLev1, GlobClient1, GlobDate1 As String
     Public GlobProject1, GlobTitle1, GlobField1, GlobLat1, GlobLong1, GlobMud1, GlobRw1, GlobLogged1 As String

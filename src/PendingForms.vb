@@ -7,8 +7,6 @@ Public Class dbases : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
 End Class
-Public Class boxoptions1 : Inherits Form : End Class
-Public Class Font2 : Inherits Form : End Class
 Public Class ResizePlot1 : Inherits Form : End Class
 Public Class CoreEdit : Inherits Form : End Class
 Public Class EnvironEdit : Inherits Form : End Class
@@ -16,5 +14,3 @@ Public Class OilEdit : Inherits Form : End Class
 Public Class LogoEdit : Inherits Form : End Class
 Public Class Curveplot1 : Inherits Form : End Class
 Public Class Curveplot2 : Inherits Form : End Class
-Public Class patboxoptions1 : Inherits Form : End Class
-Public Class TypeTextBox1 : Inherits Form : End Class

@@ -476,6 +476,9 @@ Err_Renamed:
         ' AfterDraw paints the boxes from these names.
         CatNumber = NumPatBoxes
         RectLeft = ValStartY : RectRight = ValEndY : HatchStyle2 = XHatchStyle : PointerBrushColor2 = ForeColor
+        ' They are also the log's pattern boxes and texts, saved, picked and edited as those.
+        ᡄᙂ = NumPatBoxes : ᣛ = ScrStartX : ᣝ = ScrStartY : ᣙ = ScrEndX : ᣞ = ScrEndY : ᣢ = ValStartX : ᣤ = ValStartY : ᣣ = ValEndX : ᣥ = ValEndY : ᣨ = XHatchStyle : ᣩ = ForeColor : ᣦ = PBrushStyle : ᣧ = DrawingStyle : ᣡ = PBrushSize : nb = JFlag
+        gu = NumAnnotations1 : [me] = Annotations : ᤚ = AnnotColor : ᤕ = AnnotFont : ᤖ = AnnotFontSize : ᤗ = AFontBold : ᤀ = AFontItalic : hb = AFontUnder : gw = AnnotText : ឍᙂ = NewStartX : ណᙂ = NewStartY : ᣑ = NewStartXSc : ᣒ = NewStartYSc : gz = FirstTime
         TChart1.Draw()
 
     End Sub

@@ -297,6 +297,7 @@ ErrorHandler:
     End Sub
 
     Private Sub Redo1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
+        RedoLast1()
         Redo1()
     End Sub
 

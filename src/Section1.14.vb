@@ -74,6 +74,10 @@ Partial Public Class Section1
     ''' </summary>
     Private Sub TChart1_AfterDraw(ByVal sender As System.Object, ByVal e As Steema.TeeChart.Drawing.Graphics3D) Handles TChart1.AfterDraw
 On Error GoTo expG
+        ' The drawn objects' records under the names painted from below.
+        CatNumber = ᡄᙂ : RectLeft = ᣤ : RectRight = ᣥ : HatchStyle2 = ᣨ : PointerBrushColor2 = ᣩ
+        Labels = ᙚᙂ : FNam = ᤝ : FSiz = ᤞ : ItalicStyle = hd : BoldStyle = hc : FontColor = hf : LabelsASCII = ᙖᙂ : FontRotate = hj : XValue = ᠮᙂ : YValue = ᠯᙂ
+        TubingBoxes = gv : BoxShape = ᣬ : HatchStyle = ᣳ : PointerBrushColor = ᣚ
 
         Dim VBar As Point
         Dim VBarNeg As Point
@@ -379,6 +383,8 @@ exit4:
    End Sub
    Private Sub TChart1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TChart1.KeyDown
 On error goto exit4
+       Undraw1 = ᣭ : Undraw2 = ᣮ : Undraw3 = ᣯ : UndoCount = ᣰ : TheStartRect = ᣱ : TheStartRect2 = ᣲ : TheStartRect4 = gz : RectTools = [me]
+       If Undraw2 And e.KeyCode = Keys.Delete Then DrawLine1.Selected = DrawLine1.Lines(ᣰ - 1)
        ' Delete undoes the object kind whose Undraw flag is set. It clears that flag and its start
        ' flag at UndoCount, recompacts, and lowers objcount by one.
        If e.KeyCode = Keys.Delete Then

@@ -6,6 +6,10 @@ Partial Public Class Section1
         ' Any runtime error jumps to lb_error at the end of the method, so the remaining steps of
         ' this click are skipped.
         On Error GoTo lb_error
+        ' The tools' settings under the names the records below are made from.
+        hk = NewTextFont : hl = NewTextSize : hm = NewTextBold : hn = NewTextItalic : ho = NewTextUnderline : ᥘ = FontPickerColor : ᙗᙂ = SelectChar1 : hp = GlobalStrike
+        ᣓ = LineWidth1 : ᣪ = LineStyle1 : ᥳ = ColorChoice : hv = FillPat1 : ᣆ = e.X : ᣇ = e.Y : ToolStripMenuItem11.Enabled = False
+        If DrawStrikeSymb Then ᙗᙂ = pPatCol : hp = pHoriVal : hl = StrikeSymbSize : hk = FormNam1 : ᥘ = PatLineCol
 
         ' While ផᙂ is set, a click only clears it and draws nothing. Pattern mode (ᢋᙂ) is exempt
         ' and goes on to add its box.

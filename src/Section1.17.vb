@@ -12,6 +12,16 @@ Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 
     Private Sub TChart1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.MouseUp
+        ' The shape pressed down on ends here; a plain click leaves no line on DrawLine1 and its
+        ' record is dropped. A pattern box ends at the release depth, or at the typed bottom.
+        If (gs Or បᙂ Or ᢨ Or jb Or នᙂ) And gv > 0 And DrawLine1.Lines.Count < gv Then gv = gv - 1 : ឋᙂ = ឋᙂ - 1
+        If (gs Or បᙂ Or ᢨ Or jb Or នᙂ) And gv > 0 Then ReDim Preserve ᣖ(gv), ᣀ(gv) : ᣖ(gv) = DrawLine1.Lines(gv - 1).EndPos.X : ᣀ(gv) = DrawLine1.Lines(gv - 1).EndPos.Y
+        If ᢋᙂ And ᡄᙂ > 0 Then
+            ReDim Preserve ᣙ(ᡄᙂ), ᣞ(ᡄᙂ), ᣣ(ᡄᙂ), ᣥ(ᡄᙂ)
+            ᣙ(ᡄᙂ) = 134 : ᣣ(ᡄᙂ) = Points1.XScreenToValue(134)
+            ᣥ(ᡄᙂ) = If(GlobUsePatDepths, GlobBotPatDepth, Points1.YScreenToValue(e.Y)) : ᣞ(ᡄᙂ) = Points1.CalcYPosValue(ᣥ(ᡄᙂ))
+            TChart1.Refresh()
+        End If
 
         ' A press and release at the same pixel counts as a click, not a drag, so the line counted
         ' for this press is dropped and the per-line arrays shrink back to match.
@@ -419,6 +429,12 @@ bye7:
     Private Sub Annotation1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Annotation1.KeyDown
     End Sub
     Public Sub EditTextBox1()
+        ' The texts' records under the names edited below; the text is the one under the pointer.
+        Annotations1 = [me] : UnDoTextFlag = gz : UnDoFrontColor = ᤚ : UnDoFont = ᤕ : UnDoFontSize = ᤖ : UnDoFontBold = ᤗ : UnDoFontItalic = ᤀ : UnDoLineRedX = hb : UnDoLineText1 = gw
+        TChart1.Chart.ToolTip.ForeColor = System.Drawing.Color.Black
+        CheckObject1(ᣆ, ᣇ)
+        If Not ᣯ Then Exit Sub
+        CurrentTextNum2 = ᣰ
 
         ' The dialog receives the current text through GlobTextLabel. After it closes, the label
         ' text is taken back from GlobTextLabel.

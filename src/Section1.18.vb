@@ -93,6 +93,7 @@ Partial Public Class Section1
         ' is truncated.
         Call GetPositions()
         Call CompactObjects()
+        ᤏ = Title1 : ᣮᙂ = GlobHead1 : hu = ColorTranslator.FromOle(AxesTFontColor1) : ia = TTitleFont8
         ' Output mode creates the file or empties an existing one. File number 1 is fixed, so this
         ' fails if number 1 is already open elsewhere.
         FileOpen(1, FileName, OpenMode.Output) 'open the file as ASCII/Text

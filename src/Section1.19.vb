@@ -528,6 +528,12 @@ Partial Public Class Section1
 
         FileClose(1)
         Cursor.Current = Cursors.Default
+        ' The sections read above are the log's lines, pattern boxes, texts and symbols.
+        gv = NumOfItems : ᣕ = XOneDx : ᣗ = XTwoDx : ᣖ = YOneDx : ᣀ = YTwoDx : ᣔ = LinePenSize : ᣚ = LineColor : ᣫ = LineStyle : ᣬ = LineComment : ᣳ = LineHatch
+        ᡄᙂ = NumOfSubcharts : ᣛ = sCtwoDx : ᣝ = sCtwoDy : ᣙ = sCtwoDLogx : ᣞ = sCtwoDLogy : ᣢ = ScXleft : ᣤ = ScXwidth : ᣣ = ScYupper : ᣥ = ScYHeight : ᣨ = ScHatch : ᣩ = ScColor : ᣦ = ScLineStyle : ᣧ = ScComment
+        gu = NumOfEventLines : ឍᙂ = EvntLnNumSc : ណᙂ = EvntLnMetSc : gw = EvntLnName : ᤚ = EvntLnCol : ᤕ = EvntLnSty : ᤗ = EvntLnOn : ᤖ = EvntLnWidth : ᤀ = EvntLnLabelOn
+        ᙚᙂ = NumOfLogBars : ᠮᙂ = LogBarStartx : ᠯᙂ = LogBarStartY : ᙖᙂ = LogBarWidth : hf = LogBarColor : ᤝ = LogBarName : hc = LogBarOn : ᤞ = LogBarShade : hd = LogBarShadeOn : hj = LogBarLength
+        Title1 = Ttitle1 : ᣮᙂ = DepthUnits
 
         ' Only sub-charts 1 to 5 are rebuilt. The current-chart globals must be set before each
         ' GetSubChart call. sCOnumo is overwritten with its slot number, replacing the value read

@@ -34,6 +34,7 @@ Partial Public Class Section1
         UnDoStatus()
         DrawStrikeSymb = True
         UndoStrike = True
+        ᙛᙂ = True
         pHoriVal = GlobStrikeVal
         pPatCol = GlobStrikePat
         FormNam1 = "DrillSymbol"
@@ -100,6 +101,7 @@ err_Renamed:
     Public Sub GetNumSymbols2()
         ''Finds the number of symbols drawn and stores for drawing a legend
         On Error GoTo err_Renamed
+        UND = ᙚᙂ : SNo2 = ᙖᙂ : SymbFormNam1 = ᤝ : StrikeSymbCol = hf
 
         Dim IF1(iVTU) As Single
         Dim U As Short
@@ -221,6 +223,7 @@ err_Renamed:
         UnDoStatus()
         DrawPatBox = True
         PatDraw = True
+        ᢋᙂ = True
         ' With typed depths the box is added at once and no mouse drawing is started.
         If GlobUsePatDepths = True Then
             UndoDrawToolStripMenuItem.Enabled = True
@@ -264,6 +267,8 @@ err_Renamed:
             PatBot(NumPatBoxes) = Points1.CalcYPosValue(GlobBotPatDepth)
             ReDim Preserve PatDBot(NumPatBoxes)
             PatDBot(NumPatBoxes) = GlobBotPatDepth
+            ' The mouse handlers record the box at the typed depths as if it were pressed on the log.
+            TChart1_MouseDown(TChart1, New MouseEventArgs(MouseButtons.Left, 1, 81, 0, 0)) : TChart1_MouseUp(TChart1, New MouseEventArgs(MouseButtons.Left, 1, 81, 0, 0)) : ᢋᙂ = False
             TChart1.Refresh()
             PatDraw = False
             Exit Sub

@@ -58,11 +58,12 @@ Partial Public Class Section1
 
     ''' <summary>Asks before a log file replaces the plot; No sets Cancel1.</summary>
     Public Sub AbortLoadProcedure()
-        If MsgBox("Opening a log file replaces the current plot. Continue?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Cancel1 = True
+        If MsgBox("Opening a log file replaces the current plot. Continue?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Cancel1 = True Else ToUndoNames() : DeleteAll2()
     End Sub
 
     ''' <summary>The select tool: ends every drawing mode.</summary>
     Private Sub ᙀ()
+        UnDoStatus() : ᤈ = True
         BoxDraw = False : RectDraw = False : EllipseDraw = False : CircleDraw = False : TextDraw = False
         SymbolDraw = False : FilledBoxDraw = False : FilledEllipseDraw = False : PatDraw = False
     End Sub

@@ -530,6 +530,7 @@ ErHandler:
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         Undo1()
+        FromUndoNames()
     End Sub
 
     'Call PenDraw subroutine

@@ -65,6 +65,7 @@ Partial Public Class Section1
         'Compacta objetos visible = false
         'You have to Resync all objects when you use TeeChart Editor to Delete Objets in the Chart
         On Error GoTo Err
+        ToCompactNames()
         Dim i, j, k, removed As Integer
         Dim oldCount As Integer = textCount
         removed = 0
@@ -193,6 +194,7 @@ Partial Public Class Section1
         ReDim Preserve symbolLeft(symbolCount), symbolFontSizes(symbolCount), symbolColors(symbolCount), symbolFontNames(symbolCount), symbolUnderline(symbolCount), symbolItalic(symbolCount), symbolBold(symbolCount), symbolActive(symbolCount), symbolLineWidths(symbolCount)
         TChart1.Refresh()
 Err:
+        FromCompactNames()
     End Sub
     Private Sub ToolStripButton4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         ' Seeds the shared dialog with the current width. Cancel1 = -1 marks a cancelled dialog.
@@ -235,6 +237,7 @@ Err:
         UnDoStatus()
         lineDrawMode = True
         isDrawing = True
+        gs = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = drawColor
         DrawLine1.Pen.Width = 1

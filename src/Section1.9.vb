@@ -22,6 +22,7 @@ Partial Public Class Section1
         ' Any runtime error jumps to the end and leaves the undo stack and arrays as far as they
         ' got.
         On Error GoTo line220
+        ToUndoNames()
 
 
         ' Undo holds one tag per drawing step, and Undopoin points at the newest one. An empty
@@ -32,7 +33,7 @@ Partial Public Class Section1
             Exit Sub
 
         End If
-119:    If Undo(Undopoin) = "UndoPattern" And PatDown(numRun) = False Then
+119:    If Undo(Undopoin) = "UndoPattern" AndAlso PatDown(numRun) = False Then
             ' This skips a pattern entry whose box is already marked as not drawn, so one click
             ' never spends itself on something already gone.
             Undopoin = Undopoin - 1
@@ -42,7 +43,7 @@ Partial Public Class Section1
             End If
             GoTo 119
         End If
-133:    If Undo(Undopoin) = "UndoText" And CType(Me.TypeTextArray(numtext), Steema.TeeChart.Tools.Tool).Active = False Then
+133:    If Undo(Undopoin) = "UndoText" AndAlso CType(Me.TypeTextArray(numtext), Steema.TeeChart.Tools.Tool).Active = False Then
             ' The same skip applies to a text entry whose annotation tool is no longer active.
             Undopoin = Undopoin - 1
             If Undopoin <= 0 Then
@@ -51,7 +52,7 @@ Partial Public Class Section1
             End If
             GoTo 133
         End If
-149:    If Undo(Undopoin) = "UndoLine" And LineDown(numline1) = False Then
+149:    If Undo(Undopoin) = "UndoLine" AndAlso LineDown(numline1) = False Then
             Undopoin = Undopoin - 1
             If Undopoin <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
@@ -59,7 +60,7 @@ Partial Public Class Section1
             End If
             GoTo 149
         End If
-163:    If Undo(Undopoin) = "UndoSymbol" And SymbolDown(numsymbol1) = False Then
+163:    If Undo(Undopoin) = "UndoSymbol" AndAlso SymbolDown(numsymbol1) = False Then
             Undopoin = Undopoin - 1
             If Undopoin <= 0 Then
                 Me.UndoDrawToolStripMenuItem.Enabled = False
@@ -380,6 +381,7 @@ line220:
         UnDoStatus()
         EllipseDraw = True
         CircleDraw = True
+        jb = True
         Me.DrawLine1.Active = True
         ' New outlines are drawn with the current UndoColor at a width of 1 pixel.
         Me.DrawLine1.Pen.Color = UndoColor
@@ -430,6 +432,7 @@ line220:
         UnDoStatus()
         TextFill = True
         StartSymbolEdit = True
+        ᙛᙂ = True
         NewTextFont = NewSymbolFont.Name
 
         NewTextSize = NewSymbolFont.Size
@@ -483,6 +486,7 @@ line220:
         UnDoStatus()
         BoxDraw = True
         RectDraw = True
+        ᢨ = True
         Me.DrawLine1.Active = True
         Me.DrawLine1.Pen.Color = UndoColor
 
@@ -500,6 +504,7 @@ line220:
         UnDoStatus()
         FilledBoxDraw = True
         RectDraw = True
+        បᙂ = True
         Me.DrawLine1.Active = True
         Me.DrawLine1.Pen.Color = UndoColor
 
@@ -517,6 +522,7 @@ line220:
         UnDoStatus()
         FilledEllipseDraw = True
         CircleDraw = True
+        នᙂ = True
         Me.DrawLine1.Active = True
         Me.DrawLine1.Pen.Color = UndoColor
 
@@ -549,10 +555,12 @@ line220:
         UnDoStatus()
         TextDraw = True
         StartTextEdit = True
+        ᢪ = True
     End Sub
 
     Private Sub UndoDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UndoDrawToolStripMenuItem.Click
         Undo1()
+        FromUndoNames()
     End Sub
     Private Sub AxesFontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AxesFontToolStripMenuItem.Click
         On Error GoTo 1000

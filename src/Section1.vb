@@ -522,7 +522,7 @@ errcur:
     ''' Same clearing as DeleteSubChart but without RedrawLog, so the caller must redraw.
     ''' </summary>
     Public Sub DeleteSubChart2()
-
+        On Error Resume Next
         SubChartTool2.Active = False
         mub(1).Active = False
         mub(2).Active = False

@@ -1,0 +1,203 @@
+Imports System.Reflection
+Imports FlexCell
+Imports Logplotms
+Imports Logplotms.My
+
+' The log window's drawing tools, undo and redo, Delete All, the .drl log files and the print page.
+Public Class SectionToolTests
+
+    Private Shared ReadOnly Property Main As MDIForm1
+        Get
+            Return MyProject.Forms.MDIForm1
+        End Get
+    End Property
+
+    Private Shared Function Field(plot As Section1, name As String) As Object
+        Return GetType(Section1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(plot)
+    End Function
+
+    ''' <summary>A log of two intervals from a new sheet, through Plot > Log Plot's options (UI thread).</summary>
+    Private Shared Function PlotLog() As Section1
+        Main.Show()
+        Module1.GenNew()
+        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
+        Dim rows = {"Depth,Pattern,Color,Text", "0,10,2,Topsoil", "5,24,3,", "10,,,"}
+        For r = 0 To rows.Length - 1
+            Dim cells = rows(r).Split(","c)
+            For c = 0 To cells.Length - 1
+                g.Cell(r + 1, c + 1).Text = cells(c)
+            Next
+        Next
+        Dim sheet = Main.ActiveMdiChild
+        MyProject.Forms.Logplotopt.Show()
+        MyProject.Forms.Logplotopt.Button1.PerformClick()
+        FState(Val(sheet.Tag)).Edit1 = False
+        sheet.Close()
+        Return DirectCast(Main.ActiveMdiChild, Section1)
+    End Function
+
+    ''' <summary>Presses (or moves, releases) the mouse on the chart at pixel x, y.</summary>
+    Private Shared Sub Mouse(plot As Section1, what As String, x As Integer, y As Integer)
+        GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    Private Shared Sub Drag(plot As Section1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+        Mouse(plot, "OnMouseDown", x1, y1)
+        Mouse(plot, "OnMouseMove", x2, y2)
+        Mouse(plot, "OnMouseUp", x2, y2)
+    End Sub
+
+    ''' <summary>Arms the text tool with the given text (its dialog answered OK), and a click then
+    ''' places it; the line tool (its options answered OK) and a drag draws a line.</summary>
+    Private Shared Sub DrawTextAndLine(plot As Section1)
+        plot.BeginInvoke(Sub()
+                             MyProject.Forms.TypeTextBox1.TextBox1.Text = "Sandstone"
+                             MyProject.Forms.TypeTextBox1.Button1.PerformClick()
+                         End Sub)
+        plot.ToolStripButton7.PerformClick()
+        Mouse(plot, "OnMouseDown", 300, 300)
+        Mouse(plot, "OnMouseUp", 300, 300)
+        plot.BeginInvoke(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
+        plot.ToolStripButton5.PerformClick()
+        Drag(plot, 250, 200, 400, 350)
+    End Sub
+
+    Private Shared Function Texts(plot As Section1) As String()
+        Return plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).Select(Function(t) t.Text).ToArray()
+    End Function
+
+    ''' <summary>Runs a menu item whose file dialog is answered with the path (and a Yes after).</summary>
+    Private Shared Sub FileMenu(plot As Section1, item As ToolStripMenuItem, file As String, Optional yes As Boolean = False)
+        UiThread.Run(Sub() plot.BeginInvoke(Sub() item.PerformClick()))
+        UiThread.Pump()
+        UiThread.Xdotool("type --delay 20 " & file)
+        UiThread.Xdotool("key Return")
+        If yes Then UiThread.Pump() : UiThread.Xdotool("key Return")
+        UiThread.Pump()
+    End Sub
+
+    ' A text placed with the text tool is a chart text at the clicked depth, and the saved .drl
+    ' holds it; the log opened again has the same text and line where they were.
+    <Fact>
+    Public Sub DrawnTextAndLineAreSavedAndOpenAgain()
+        Dim log = Path.Combine(Path.GetTempPath(), "tools-log.drl")
+        File.Delete(log)
+        Dim plot As Section1 = Nothing
+        Dim depth As Single
+        UiThread.Run(Sub()
+                         plot = PlotLog()
+                         DrawTextAndLine(plot)
+                         Assert.Contains("Sandstone", Texts(plot))
+                         depth = plot.Points1.YScreenToValue(300)
+                         Assert.Equal(depth, DirectCast(Field(plot, "ណᙂ"), Single())(2))
+                         Assert.Equal(1, plot.DrawLine1.Lines.Count)
+                     End Sub)
+        FileMenu(plot, plot.ToolStripMenuItem21, log)
+        Dim saved = File.ReadAllLines(log).Select(Function(l) l.Trim()).ToArray()
+        Dim at = Array.IndexOf(saved, "[Text]")
+        Assert.Equal({"2", "Topsoil"}, {saved(at + 1), saved(at + 4)})
+        Assert.Equal(depth, CSng(Val(saved(at + 11))), 3)
+        Assert.Equal("Sandstone", saved(at + 12))
+        Assert.Equal({"1", "Line"}, {saved(Array.IndexOf(saved, "[Lines]") + 1), saved(Array.IndexOf(saved, "[Lines]") + 9)})
+        UiThread.Run(Sub() DirectCast(Field(plot, "gw"), String())(2) = "changed")
+        FileMenu(plot, plot.ToolStripMenuItem22, log, yes:=True)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(2, CInt(Field(plot, "gu")))
+                             Assert.Equal({"Sandstone", "Topsoil"}, Texts(plot).Where(Function(t) t <> "").OrderBy(Function(t) t))
+                             Assert.Equal(1, plot.DrawLine1.Lines.Count)
+                             Assert.Equal(CInt(plot.Points1.CalcYPosValue(depth)), plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().First(Function(t) t.Active And t.Text = "Sandstone").Top)
+                             Assert.Equal(2, CInt(Field(plot, "ᡄᙂ")))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Undo takes the newest object off (the line, then the text) and Redo puts the last one back.
+    <Fact>
+    Public Sub UndoRemovesTheLastObjectAndRedoRestoresIt()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             DrawTextAndLine(plot)
+                             plot.ToolStripButton2.PerformClick()
+                             Assert.Equal(0, plot.DrawLine1.Lines.Count)
+                             Assert.Equal(0, CInt(Field(plot, "gv")))
+                             plot.UndoDrawToolStripMenuItem.PerformClick()
+                             Assert.DoesNotContain("Sandstone", Texts(plot))
+                             Assert.True(plot.ToolStripMenuItem11.Enabled)
+                             plot.ToolStripMenuItem11.PerformClick()
+                             Assert.Contains("Sandstone", Texts(plot))
+                             Assert.Equal(2, CInt(Field(plot, "gu")))
+                             Assert.False(plot.ToolStripMenuItem11.Enabled)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Delete All, once confirmed, clears the drawn lines and texts.
+    <Fact>
+    Public Sub DeleteAllClearsTheDrawings()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub()
+                         plot = PlotLog()
+                         DrawTextAndLine(plot)
+                         plot.BeginInvoke(Sub() plot.DeleteAllToolStripMenuItem.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(0, plot.DrawLine1.Lines.Count)
+                             Assert.Empty(Texts(plot).Where(Function(t) t <> ""))
+                             Assert.Equal(0, CInt(Field(plot, "gu")))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' The print page draws the chart inside the margins.
+    <Fact>
+    Public Sub PrintRendersTheDiagramOnAPage()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             ' Mono's Print wants an installed printer, so the page is raised as Print raises it.
+                             Dim page As New Bitmap(850, 1100)
+                             Using g = Graphics.FromImage(page)
+                                 g.Clear(System.Drawing.Color.White)
+                                 Dim args As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                                 GetType(Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.PrintDocument1, {args})
+                             End Using
+                             Dim inked = Enumerable.Range(0, 80).Count(Function(i) page.GetPixel(100 + i * 8, 300).ToArgb() <> System.Drawing.Color.White.ToArgb())
+                             Assert.True(inked > 0)
+                             Assert.Equal(System.Drawing.Color.White.ToArgb(), page.GetPixel(20, 20).ToArgb())
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A log file that does not read through (a colour name no converter knows) ends the Open
+    ' quietly and frees file number 1.
+    <Fact>
+    Public Sub OpenOfABadLogFileClosesIt()
+        Dim bad = Path.Combine(Path.GetTempPath(), "tools-bad.drl")
+        File.WriteAllLines(bad, {"Logplotms Log File", "now", "[Lines]", "1", "1", "2", "3", "4", "1", "NoSuchColour", "0", "Line", "0"})
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        FileMenu(plot, plot.ToolStripMenuItem22, bad, yes:=True)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(1, FreeFile())
+                             Assert.Equal(0, plot.DrawLine1.Lines.Count)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+End Class
