@@ -534,6 +534,7 @@ Partial Public Class Section1
         gu = NumOfEventLines : ឍᙂ = EvntLnNumSc : ណᙂ = EvntLnMetSc : gw = EvntLnName : ᤚ = EvntLnCol : ᤕ = EvntLnSty : ᤗ = EvntLnOn : ᤖ = EvntLnWidth : ᤀ = EvntLnLabelOn
         ᙚᙂ = NumOfLogBars : ᠮᙂ = LogBarStartx : ᠯᙂ = LogBarStartY : ᙖᙂ = LogBarWidth : hf = LogBarColor : ᤝ = LogBarName : hc = LogBarOn : ᤞ = LogBarShade : hd = LogBarShadeOn : hj = LogBarLength
         Title1 = Ttitle1 : ᣮᙂ = DepthUnits
+        ReDim Preserve hb(gu), he(ᙚᙂ), ᣡ(ᡄᙂ)
 
         ' Only sub-charts 1 to 5 are rebuilt. The current-chart globals must be set before each
         ' GetSubChart call. sCOnumo is overwritten with its slot number, replacing the value read

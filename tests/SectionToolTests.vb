@@ -59,7 +59,7 @@ Public Class SectionToolTests
         Mouse(plot, "OnMouseUp", 300, 300)
         plot.BeginInvoke(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
         plot.ToolStripButton5.PerformClick()
-        Drag(plot, 250, 200, 400, 350)
+        Drag(plot, 320, 420, 450, 520)
     End Sub
 
     Private Shared Function Texts(plot As Section1) As String()
@@ -131,6 +131,54 @@ Public Class SectionToolTests
                              Assert.Contains("Sandstone", Texts(plot))
                              Assert.Equal(2, CInt(Field(plot, "gu")))
                              Assert.False(plot.ToolStripMenuItem11.Enabled)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A pattern box with typed depths is added at once over the log column, and Undo takes it off.
+    <Fact>
+    Public Sub PatternBoxAtTypedDepthsIsAddedAtOnce()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             plot.BeginInvoke(Sub()
+                                                  With MyProject.Forms.patboxoptions1
+                                                      .CheckBox1.Checked = True
+                                                      .TextBox1.Text = "8" : .TextBox2.Text = "9.5"
+                                                      .ComboBox2.SelectedItem = "Cross"
+                                                      .Button1.PerformClick()
+                                                  End With
+                                              End Sub)
+                             plot.ToolStripButton15.PerformClick()
+                             Assert.Equal(3, CInt(Field(plot, "ᡄᙂ")))
+                             Assert.Equal({8.0, 9.5}, {DirectCast(Field(plot, "ᣤ"), Double())(3), DirectCast(Field(plot, "ᣥ"), Double())(3)})
+                             Assert.Equal(Drawing2D.HatchStyle.Cross, DirectCast(Field(plot, "ᣨ"), Drawing2D.HatchStyle())(3))
+                             plot.ToolStripButton2.PerformClick()
+                             Assert.Equal(2, CInt(Field(plot, "ᡄᙂ")))
+                         Finally
+                             Module2.GlobUsePatDepths = False
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A right click edits the text under the pointer, and the edit is what Save writes.
+    <Fact>
+    Public Sub RightClickEditsTheTextUnderThePointer()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             DrawTextAndLine(plot)
+                             plot.BeginInvoke(Sub()
+                                                  MyProject.Forms.TypeTextBox1.TextBox1.Text = "Wet sandstone"
+                                                  MyProject.Forms.TypeTextBox1.Button1.PerformClick()
+                                              End Sub)
+                             GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.TChart1, {New MouseEventArgs(MouseButtons.Right, 1, 305, 305, 0)})
+                             Assert.Contains("Wet sandstone", Texts(plot))
+                             Assert.Contains("Topsoil", Texts(plot))
+                             Assert.Equal("Wet sandstone", DirectCast(Field(plot, "gw"), String())(2))
                          Finally
                              plot.Dispose()
                          End Try
