@@ -383,7 +383,7 @@ exit4:
    End Sub
    Private Sub TChart1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TChart1.KeyDown
 On error goto exit4
-       Undraw1 = ᣭ : Undraw2 = ᣮ : Undraw3 = ᣯ : UndoCount = ᣰ : TheStartRect = ᣱ : TheStartRect2 = ᣲ : TheStartRect4 = gz : RectTools = [me]
+       Undraw1 = ᣭ : Undraw2 = ᣮ : Undraw3 = ᣯ : UndoCount = ᣰ : TheStartRect = ᣱ : TheStartRect2 = ᣲ : TheStartRect4 = gz : RectTools = [me] : ᣭ = False : ᣮ = False : ᣯ = False
        If Undraw2 And e.KeyCode = Keys.Delete Then DrawLine1.Selected = DrawLine1.Lines(ᣰ - 1)
        ' Delete undoes the object kind whose Undraw flag is set. It clears that flag and its start
        ' flag at UndoCount, recompacts, and lowers objcount by one.

@@ -185,6 +185,26 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
+    ' With the select tool, a click picks an object and the Delete key takes it off the log.
+    <Fact>
+    Public Sub DeleteKeyRemovesThePickedObject()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             DrawTextAndLine(plot)
+                             plot.ToolStripButton1.PerformClick()
+                             Mouse(plot, "OnMouseDown", 305, 305)
+                             Mouse(plot, "OnMouseUp", 305, 305)
+                             GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.TChart1, {New KeyEventArgs(Keys.Delete)})
+                             Assert.DoesNotContain("Sandstone", Texts(plot))
+                             Assert.Equal({"Topsoil"}, DirectCast(Field(plot, "gw"), String()).Skip(1).Take(CInt(Field(plot, "gu"))))
+                             Assert.Equal(1, plot.DrawLine1.Lines.Count)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
     ' Delete All, once confirmed, clears the drawn lines and texts.
     <Fact>
     Public Sub DeleteAllClearsTheDrawings()
