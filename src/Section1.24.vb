@@ -67,7 +67,19 @@ Partial Public Class Section1
         FromUndoNames()
     End Sub
 
-    Private Sub DrawColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DrawColorToolStripMenuItem.Click
+    ' The tool bar buttons with no code of their own: the ellipse the Draw menu lacks, the draw
+    ' colour and Delete All.
+    Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
+        LineWidth1 = LineWidthY
+        boxoptions1.ShowDialog()
+        If Cancel1 = -1 Then Cancel1 = 0 Else Ellipse1()
+    End Sub
+
+    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
+        DeleteAllToolStripMenuItem.PerformClick()
+    End Sub
+
+    Private Sub DrawColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DrawColorToolStripMenuItem.Click, ToolStripButton10.Click
         Color1()
     End Sub
 
