@@ -69,11 +69,32 @@ Public Class SectionToolTests
     ''' <summary>Runs a menu item whose file dialog is answered with the path (and a Yes after).</summary>
     Private Shared Sub FileMenu(plot As Section1, item As ToolStripMenuItem, file As String, Optional yes As Boolean = False)
         UiThread.Run(Sub() plot.BeginInvoke(Sub() item.PerformClick()))
-        UiThread.Pump()
+        Dim fileDialog = WaitForDialog(Nothing)
         UiThread.Xdotool("type --delay 20 " & file)
         UiThread.Xdotool("key Return")
-        If yes Then UiThread.Pump() : UiThread.Xdotool("key Return")
-        UiThread.Pump()
+        If yes Then WaitForDialog(fileDialog) : UiThread.Xdotool("key Return")
+        WaitGone()
+    End Sub
+
+    ''' <summary>Waits (up to 10 s) for a modal dialog other than the one given.</summary>
+    Private Shared Function WaitForDialog(other As Form) As Form
+        Dim shown As Form = Nothing
+        For i = 1 To 50
+            UiThread.Run(Sub() shown = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot other))
+            If shown IsNot Nothing Then Return shown
+            Threading.Thread.Sleep(200)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Waits (up to 10 s) until no modal dialog is up.</summary>
+    Private Shared Sub WaitGone()
+        For i = 1 To 50
+            Dim up As Boolean
+            UiThread.Run(Sub() up = Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible))
+            If Not up Then Exit Sub
+            Threading.Thread.Sleep(200)
+        Next
     End Sub
 
     ' A text placed with the text tool is a chart text at the clicked depth, and the saved .drl
@@ -214,8 +235,9 @@ Public Class SectionToolTests
                          DrawTextAndLine(plot)
                          plot.BeginInvoke(Sub() plot.DeleteAllToolStripMenuItem.PerformClick())
                      End Sub)
-        UiThread.Pump()
+        WaitForDialog(Nothing)
         UiThread.Xdotool("key Return")
+        WaitGone()
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(0, plot.DrawLine1.Lines.Count)
