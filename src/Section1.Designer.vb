@@ -1129,9 +1129,9 @@ Partial Class Section1
         Me.XToolStripLabel1.Text = "X:"
         Me.YToolStripLabel1.Text = "Y:"
         Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripSeparator9, Me.ToolStripButton3, Me.ToolStripButton5, Me.ToolStripButton4, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton15, Me.ToolStripSeparator10, Me.ToolStripButton7, Me.ToolStripButton6, Me.ToolStripButton8, Me.ToolStripButton14, Me.ToolStripSeparator11, Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1})
-        Me.ToolStrip1.Items.Insert(Me.ToolStrip1.Items.IndexOf(Me.ToolStripButton15) + 1, Me.ToolStripButton9)
-        Me.ToolStrip1.Items.Insert(Me.ToolStrip1.Items.IndexOf(Me.ToolStripButton14) + 1, Me.ToolStripButton10)
-        Me.ToolStrip1.Items.Insert(Me.ToolStrip1.Items.IndexOf(Me.ToolStripButton2) + 1, Me.ToolStripButton11)
+        ' Ellipse, Colour and Delete All wait in the tool bar's overflow, so the X/Y readout keeps its place.
+        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton9, Me.ToolStripButton10, Me.ToolStripButton11})
+        Me.ToolStripButton9.Overflow = ToolStripItemOverflow.Always : Me.ToolStripButton10.Overflow = ToolStripItemOverflow.Always : Me.ToolStripButton11.Overflow = ToolStripItemOverflow.Always
         ' The chart's tools in the order the code indexes them: Tools(5) is Rotate1.
         Me.DrawLine1 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
         Me.DrawLine2 = New Steema.TeeChart.Tools.DrawLine(Me.TChart1.Chart)
