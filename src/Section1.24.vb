@@ -41,6 +41,7 @@ Partial Public Class Section1
     ''' <summary>Counts the object Undo1 took off back in (its record is still in place), puts its
     ''' undo tag back and draws the texts and lines again; then Redo1 finds them where it looks.</summary>
     Private Sub RedoLast1()
+        Dim ShownTexts As Integer = gu
         Select Case ActionsRestart1
             Case "UndoLine" : gv = gv + 1 : ᣲ(gv) = True
             Case "UndoText" : gu = gu + 1 : gz(gu) = True
@@ -51,7 +52,7 @@ Partial Public Class Section1
         ឋᙂ = ឋᙂ + 1
         ReDim Preserve ដᙂ(ឋᙂ)
         ដᙂ(ឋᙂ) = If(ActionsRestart1 = "PatternBox", "UndoPattern", ActionsRestart1)
-        For m As Integer = 1 To gu - 1
+        For m As Integer = 1 To ShownTexts
             gw(m) = [me](m).Text
             [me](m).Dispose()
         Next
