@@ -52,7 +52,7 @@ Partial Public Class MDIForm1
         DatumCol = 10
         BearCol = 11
         InclCol = 12
-        DataCol = 13
+        DataCol = 7
         AxesTitle(0) = "Easting"
         AxesTitle(1) = "Northing"
         AxesTitle(2) = ""

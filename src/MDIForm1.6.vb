@@ -54,7 +54,7 @@ Partial Public Class MDIForm1
 
         SampleCol = GetSetting("LogplotMS", "Options", "SampleCol", 1)
         NameCol = GetSetting("LogplotMS", "Options", "NameCol", 2)
-        DataCol = GetSetting("LogplotMS", "Options", "DataCol", 13)
+        DataCol = GetSetting("LogplotMS", "Options", "DataCol", 7)
         SymbolCol = GetSetting("LogplotMS", "Options", "SymbolCol", 3)
         ColorCol = GetSetting("LogplotMS", "Options", "ColorCol", 4)
         SymbSize1 = GetSetting("LogplotMS", "Options", "SymbolSize", 16)

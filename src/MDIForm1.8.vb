@@ -452,7 +452,7 @@ Partial Public Class MDIForm1
         SymbSize1 = 12.0
         SymbolSolid = True
         ' Two column layouts are reset. DepthCol to TextCol use columns 1 to 4, and SampleCol to
-        ' DataCol use columns 1 to 13.
+        ' DataCol use columns 1 to 12; Data is column 7, as the drillhole headings put it.
         DepthCol = 1
         PatternCol = 2
         Color2Col = 3
@@ -471,7 +471,7 @@ Partial Public Class MDIForm1
         DatumCol = 10
         BearCol = 11 'bc
         InclCol = 12 'ic
-        DataCol = 13 'dc
+        DataCol = 7 'dc
         ' The line, fill and dash defaults are reset together with the border and symbol sizes
         ' above.
         LineWidth1 = 1.0

@@ -3,7 +3,6 @@
 Public Class AboutBox1 : Inherits Form : End Class
 Public Class Logplotopt : Inherits Form : End Class
 Public Class Webconn : Inherits Form : End Class
-Public Class XYOpt : Inherits Form : End Class
 Public Class dbases : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
@@ -11,3 +10,4 @@ End Class
 Public Class boxoptions1 : Inherits Form : End Class
 Public Class Font2 : Inherits Form : End Class
 Public Class ResizePlot1 : Inherits Form : End Class
+Public Class SetTicks1 : Inherits Form : End Class

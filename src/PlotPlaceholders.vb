@@ -3,7 +3,3 @@
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 End Class
-
-Partial Public Class XYGraph1
-    Inherits System.Windows.Forms.Form
-End Class

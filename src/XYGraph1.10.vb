@@ -47,7 +47,7 @@ Sub CheckObject1(ByVal XPix As Object, ByVal YPix As Object) 'determine if line 
         ' after this call.
         For g = 1 To s1
             SymbolG(g).Shape.Pen.Visible = True
-            SymbolG(g).Shape.Pen.Color = Color.Black
+            SymbolG(g).Shape.Pen.Color = System.Drawing.Color.Black
             SymbolG(g).Shape.Pen.Visible = False
             SymbolG(g).Shape.Transparent = True
             DeletePick2 = False
@@ -141,7 +141,7 @@ Sub CheckObject1(ByVal XPix As Object, ByVal YPix As Object) 'determine if line 
                     DeletePick2 = True
                     CheckObject = j
                     SymbolG(j).Shape.Pen.Visible = True
-                    SymbolG(j).Shape.Pen.Color = Color.Black
+                    SymbolG(j).Shape.Pen.Color = System.Drawing.Color.Black
                     SymbolG(j).Shape.Pen.Visible = True
                     SymbolG(j).Shape.Transparent = False
                     Exit Sub
@@ -197,7 +197,7 @@ Exit1:
                     Me.UndoDrawToolStripMenuItem.Enabled = False
                     ' Restores the unhighlighted look, the same as the reset loop in CheckObject1.
                     Me.SymbolG(CheckObject).Shape.Pen.Visible = True
-                    Me.SymbolG(CheckObject).Shape.Pen.Color = Color.Black
+                    Me.SymbolG(CheckObject).Shape.Pen.Color = System.Drawing.Color.Black
                     Me.SymbolG(CheckObject).Shape.Pen.Visible = False
                     Me.SymbolG(CheckObject).Shape.Transparent = True
 

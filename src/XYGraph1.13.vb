@@ -226,15 +226,10 @@ Err_Handler:
             Callout1on12m = True
         End If
     End Sub
-    Private Sub TChart1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-    End Sub
     Private Sub XYGraph1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TChart1.Paint
     End Sub
-    Private Sub XYGraph1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.Resize
-    End Sub
 
-    Private Sub XYGraph1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.SizeChanged
+    Private Sub TChart1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.SizeChanged
         'enable/disable scrollbars
 
         If TChart1.Width > Width Or TChart1.Height > ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height Then

@@ -124,7 +124,7 @@ Partial Public Class XYGraph1
             DrawLine1.Active = True
             DrawLine1.EnableSelect = False
             DrawLine1.EnableDraw = True
-            DrawLine1.Pen.Style = LineStyle1(j)
+            DrawLine1.Pen.Style = PointDash(j)
             Dim sp As Steema.TeeChart.Drawing.PointDouble
             Dim ep As Steema.TeeChart.Drawing.PointDouble
             sp.X = X1ep2(j)

@@ -322,13 +322,12 @@ err1:
         Select Case HLogScale
             Case False
 
-                ' Through HMax/HMin the XLog limits end up on the Left and Right axes, and through
-                ' VMax/VMin the YLog limits on Bottom and Top. This is the same pairing Load uses
-                ' when it reads limits back.
-                HMax = XLogMaxV
-                HMin = XLogMinV
-                VMax = YLogMaxV
-                VMin = YLogMinV
+                ' Through VMax/VMin the XLog limits go to Bottom and Top, and through HMax/HMin
+                ' the YLog limits to Left and Right, the pairing Load uses when it reads them back.
+                HMax = YLogMaxV
+                HMin = YLogMinV
+                VMax = XLogMaxV
+                VMin = XLogMinV
 
             Case Polarity
         End Select
@@ -448,7 +447,7 @@ err1:
                 Points1.Chart.Axes.Top.Increment = (Points1.Chart.Axes.Bottom.MaxXValue - Points1.Chart.Axes.Bottom.MinXValue) / 10
                 Points1.Chart.Axes.Bottom.Increment = (Points1.Chart.Axes.Bottom.MaxXValue - Points1.Chart.Axes.Bottom.MinXValue) / 10
                 Points1.Chart.Axes.Left.Increment = (Points1.Chart.Axes.Left.MaxYValue - Points1.Chart.Axes.Left.MinYValue) / 10
-                Points1.Chart.Axes.Right.Increment = (VMax - VMin) / 10
+                Points1.Chart.Axes.Right.Increment = (HMax - HMin) / 10
         End Select
         TChart1.Draw()
         Exit Sub
@@ -653,7 +652,7 @@ err1:
         FontBold = FontDialog1.Font.Bold
         FontItalic = FontDialog1.Font.Italic
         FontULine = FontDialog1.Font.Underline
-        FontColor1 = FontDialog1.Color
+        FontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
         InsertText1()
 
         Exit Sub

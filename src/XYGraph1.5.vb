@@ -75,12 +75,12 @@ L9:
 				UndoType = "UndoLine"
 				' Per-line arrays are indexed from 1, so shrinking each to the new LineNumber
 				' drops the removed line's slot and keeps earlier entries.
-				ReDim Preserve LineStyle(LineNumber)
+				ReDim Preserve lineDashStyle(LineNumber)
 				ReDim Preserve TextLine(LineNumber)
 				ReDim Preserve BrushHatch(LineNumber)
 				ReDim Preserve BrushBackColor(LineNumber)
 				ReDim Preserve BrushLineWidth(LineNumber)
-				ReDim Preserve LineStyle(LineNumber)
+				ReDim Preserve lineDashStyle(LineNumber)
 				ReDim Preserve BrushColor(LineNumber)
 				ReDim Preserve UndoObj1(LineNumber)
 				ReDim Preserve XPositionUndoLine(LineNumber)
@@ -315,7 +315,7 @@ ErrHandler:
 	Sub GetGraphCoords()
 		On Error GoTo ErrHandler
 		'add dimension for XVal array
-		ReDim Preserve XVal(GroupCount)
+		ReDim Preserve XVal(Num)
 		Dim XYCoord As Short = 0
 		Dim J As Integer
 		Dim Group As Integer = 0
@@ -359,13 +359,13 @@ ErrHandler:
 				End If
 				SortSamples(Group) = DataB(SampleCol, J)
 				'correst a problem where symbol could equal zero or -1
-				If Symbol(J) < 1 Or Symbol(J) > 14 Then
+				If Symbol(J) < 1 Or Symbol(J) > 24 Then
 					Symbol(J) = 5
 				End If
 				SortSymbols(Group) = Symbol(J)
 				SortSymbols1(Group) = Symbol(J)
 				SortNames(Group) = DataB(NameCol, J)
-				SymbolColors(Group) = ColorTranslator.FromOle(SymbolColor1(J))
+				SymbolColors(Group) = ColorTranslator.FromOle(Colors(J))
 				'used to compensate for shift to ensure labels start where ascending data starts
 				SortSymbols1(Group - 1) = SortSymbols1(Group)
 				Min1Comp1(Group - 1) = Min1Comp1(Group)
@@ -392,7 +392,7 @@ ErrHandler:
 						Min2Comp1(XYCoord) = Min2Comp1(Group)
 						SortSamples(XYCoord) = SortSamples(Group)
 						SortSymbols1(XYCoord) = SortSymbols1(Group)
-						SymbolColors(XYCoord) = ColorTranslator.FromOle(SymbolColor1(Group))
+						SymbolColors(XYCoord) = SymbolColors(Group)
 						SortNames(XYCoord) = SortNames(Group)
 						XYCoord = XYCoord + 1
 					End If
@@ -402,6 +402,10 @@ ErrHandler:
 		Next J
 		'Now that all the min arrays are populated and the symbol, color, and size arrays 
 		'are also populated, we can use min1, min2, min3 and 4 arrays for calculations and comparisons.
+		' PlotXY, AfterDraw, the point styles, marks and legend read the groups under these names.
+		NumOfSym = GroupCount : NumberOfPoints = GroupCount : TotalRowNumber = GroupCount : ReDim ArraySymb(GroupCount)
+		XArray1 = Min1Comp1 : YArray1 = Min2Comp1 : xx1 = Min1Comp1 : yy1 = Min2Comp1 : SymbolArray = SortSymbols1 : SymbolCode = ArraySymb
+		CachedColors = SymbolColors : SymbolColor = SymbolColors : CodeNumber = If(IDLabel, SortSamples, SortNames) : ShowYT = True
 		GlobNum2 = GroupCount
 		Exit Sub
 		'***************************************

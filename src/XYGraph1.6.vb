@@ -178,8 +178,6 @@ PlotError:
         Exit Sub
 PlotError:
     End Sub
-    Private Sub XYGraph1_Click(sender As Object, e As EventArgs)
-    End Sub
     Private Sub XYGraph1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
     End Sub
 
@@ -344,6 +342,7 @@ PlotError:
             ClassAnnotIndex(J) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
             ClassAnnotIndex(J).Active = False
         Next
+        RectangleTools = ClassAnnotIndex
         ArrowTextLab = False
         InitAnnotCallout()
         TChart1.Chart.Header.Text = ""
@@ -397,6 +396,9 @@ PlotError:
         MaximumX = MaxXT1
         MinimumY = MinYT1
         MaximumY = MaxYT1
+        ' Autoscale plots every sample; fixed limits set the axes and keep the samples within them.
+        HLogScale = AutoPlotScale : XLogMinV = MinXT1 : XLogMaxV = MaxXT1 : YLogMinV = MinYT1 : YLogMaxV = MaxYT1
+        PlotSample = AutoPlotScale : TypMin = MinXT1 : TypMax = MaxXT1 : SampleMin = MinYT1 : SampleMax = MaxYT1
         CustomFont = New Font("MinPlotting2", 12, FontStyle.Regular, GraphicsUnit.Pixel)
         AnnotFontSize = 2
         Dim fn As FontStyle = System.Drawing.FontStyle.Regular
@@ -477,11 +479,13 @@ PlotError:
         SelAllClass = False
         MergeInProgress = False
 
-        ' Axis titles use indexes 1 to 4, and index 0 is not used.
-        AxisTitle(1) = AxesTitle(1)
-        AxisTitle(2) = AxesTitle(2)
-        AxisTitle(3) = AxesTitle(3)
-        AxisTitle(4) = AxesTitle(4)
+        ' Axis titles use indexes 1 to 4 for AxesTitle 0 to 3 (bottom, left, ...).
+        ReDim AxisTitle(4)
+        AxisTitle(1) = AxesTitle(0)
+        AxisTitle(2) = AxesTitle(1)
+        AxisTitle(3) = AxesTitle(2)
+        AxisTitle(4) = AxesTitle(3)
+        YAxisLabels = AxisTitle : BColor = AxesFontCol : PointS16 = SymSize : Fill_Point = SolidSymbols
         Title1 = Title11
         UndoDrawToolStripMenuItem.Enabled = False
         GlobPatSize = 12

@@ -173,7 +173,7 @@ Partial Public Class XYGraph1
         ' With no data the series would be empty, so one transparent point is added; it draws
         ' nothing but can still affect automatic axis ranges.
         If NumberOfPoints = 0 Then
-            Points1.Add(33, 33, "", Color.Transparent)
+            Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
         End If
 
         PlotTitle()
@@ -201,7 +201,7 @@ Partial Public Class XYGraph1
 
         ' Only symbol codes 33 to 57 have their marker hidden; any other code keeps the series'
         ' normal pointer.
-        If SymbolSize(e.ValueIndex) < 33 Or SymbolSize(e.ValueIndex) > 57 Then Exit Sub
+        If SymbolCode(e.ValueIndex) < 33 Or SymbolCode(e.ValueIndex) > 57 Then Exit Sub
 
         ' The point stays in the series and still counts toward automatic axis ranges; only its
         ' marker is not drawn.

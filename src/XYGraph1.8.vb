@@ -146,7 +146,7 @@ Partial Public Class XYGraph1
             Points1.Pointer.Brush.Visible = True
         Else
             Points1.Pointer.Brush.Visible = False
-            Points1.Pointer.Brush.ForegroundColor = Color.Black
+            Points1.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
      
         Points1.Chart.Axes.Bottom.AxisPen.Color = BColor
@@ -174,7 +174,7 @@ Partial Public Class XYGraph1
         Points1.Chart.Axes.Top.MinorTicks.Color = BColor
 
         ' When tick marks are on, top-axis labels stay hidden even though top ticks are shown.
-        ' Minor ticks follow gridsx, which is a separate field from Gridx.
+        ' Minor ticks follow gridsx.
         Select Case TickMarksToolStripMenuItem.Checked
             Case False
                 Points1.Chart.Axes.Right.Labels.Visible = False
@@ -228,7 +228,7 @@ Partial Public Class XYGraph1
                 Points1.Chart.Axes.Top.Visible = True
         End Select
         ' Only the hidden case is handled here. Showing the grid is left entirely to ShowGrid1.
-        Select Case Gridx
+        Select Case ShowGridToolStripMenuItem.Checked
             Case False
                 Points1.Chart.Axes.Bottom.Grid.Visible = False
                 Points1.Chart.Axes.Left.Grid.Visible = False

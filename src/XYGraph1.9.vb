@@ -20,8 +20,8 @@ Partial Public Class XYGraph1
     Private LineColor() As Color
     Private ShapeFillStyle() As String
     Private FillText() As Boolean
-    Private xx1() As Double
-    Private yy1() As Double
+    Private xx1() As Single
+    Private yy1() As Single
     Private yy2() As Double
     Private TextGraph() As String
     Private TextSize() As Single
@@ -53,7 +53,7 @@ Partial Public Class XYGraph1
         Select Case LineGraphName
             Case "TAS-Le Bas, 1986"
                 With DrawLine4
-                    .Pen.Color = Color.Gray
+                    .Pen.Color = System.Drawing.Color.Gray
                     .Pen.Width = 1
                     .Active = True
                     ' With EnableSelect False and EnableDraw False, the user can neither drag
@@ -95,7 +95,7 @@ Partial Public Class XYGraph1
                 Next n
             Case "TAS-Middlemost, 1994"
                 With DrawLine4
-                    .Pen.Color = Color.Gray
+                    .Pen.Color = System.Drawing.Color.Gray
                     .Pen.Width = 1
                     .Active = True
                     .EnableSelect = False
@@ -130,7 +130,7 @@ Partial Public Class XYGraph1
                 Next n
             Case "TAS-Plutonic"
                 With DrawLine4
-                    .Pen.Color = Color.Gray
+                    .Pen.Color = System.Drawing.Color.Gray
                     .Pen.Width = 1
                     .Active = True
                     .EnableSelect = False
@@ -328,8 +328,6 @@ EndSub:
             End If
         End If
 EndSub:
-    End Sub
-    Private Sub ToolStripMenuItem10_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs)
 

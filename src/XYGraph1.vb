@@ -200,7 +200,6 @@ Partial Public Class XYGraph1
     ''' <summary>
     ''' Until it is assigned this holds 0, which is DashStyle.Solid.
     ''' </summary>
-    Private lineStyle1 As Drawing2D.DashStyle
     Private lineStyles1() As Drawing2D.DashStyle
     Private Rank() As String
     Private DoubleClickedCall As Boolean
@@ -556,7 +555,7 @@ Partial Public Class XYGraph1
     Private dataTable1(,) As Double
     Private plotValue100 As Single
     Private dataValue1 As Double
-    Private dataValue2 As Double
+    Private dataValue2() As Double
     Private plotValues68() As Single
     Private plotValues69() As Single
     Private plotValues70() As Single

@@ -1,0 +1,101 @@
+' Routines the XYGraph1 pieces call and no piece holds, written from their callers.
+Imports System.Drawing.Drawing2D
+Imports Steema.TeeChart.Drawing
+Imports Steema.TeeChart.Tools
+
+Partial Public Class XYGraph1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>Shows the map title (GraphTitle) above the chart in the title font of the options.</summary>
+    Public Sub PlotTitle()
+        With TChart1.Chart.Header
+            .Text = GraphTitle
+            If TitleFont <> "" Then .Font.Name = TitleFont
+            If TitleFontSize > 0 Then .Font.Size = TitleFontSize
+            .Font.Bold = TitleFontBold1 : .Font.Italic = TitleFontItalic1 : .Font.Color = TitleFontCol
+            .Visible = True
+        End With
+    End Sub
+
+    ''' <summary>Marks point i with a red square and, with the callout on, shows its number, ID, name
+    ''' and position in the callout, its arrow at the click (x, y).</summary>
+    Public Sub MarkSquareDataPoint(ByVal i As Integer, ByVal x As Integer, ByVal y As Integer)
+        On Error GoTo L0
+        Dim r As Rectangle = RectFormPoint1(Points1.CalcXPos(i), Points1.CalcYPos(i))
+        r.Inflate(CInt(SymSize / 2), CInt(SymSize / 2))
+        DrawLine6.Lines.Clear()
+        DrawLine6.Active = True
+        DrawLine6.Pen.Color = System.Drawing.Color.Red
+        Dim square As New DrawLineItem(DrawLine6)
+        square.Style = DrawLineStyle.Rectangle
+        square.StartPos = New PointDouble(Points1.XScreenToValue(r.Left), Points1.YScreenToValue(r.Top))
+        square.EndPos = New PointDouble(Points1.XScreenToValue(r.Right), Points1.YScreenToValue(r.Bottom))
+        If Callout1on12m Then
+            CalloutClass.Text = "Point: " & (i + 1) & vbCrLf & "ID: " & SortSamples(i) & vbCrLf & "Name: " & SortNames(i) & vbCrLf & "X: " & Points1.XValues(i) & "  Y: " & Points1.YValues(i)
+            CalloutClass.Left = x + 15
+            CalloutClass.Top = y - 15
+            CalloutClass.Callout.XPosition = x
+            CalloutClass.Callout.YPosition = y
+            CalloutClass.Callout.Visible = True
+            CalloutClass.Active = True
+        End If
+        TChart1.Refresh()
+L0:
+    End Sub
+
+    ''' <summary>A clicked pointer: marks it as MarkSquareDataPoint does.</summary>
+    Public Sub DrawSelection1(ByVal p As Integer, ByVal x As Integer, ByVal y As Integer)
+        MarkSquareDataPoint(p, x, y)
+    End Sub
+
+    ''' <summary>The point list: number, ID, name, X and Y of each point; the point of the chosen row
+    ''' turns red (FlexCell1_RowColChange).</summary>
+    Public Sub PopupPoints()
+        Dim f As New Form With {.Text = "Points - " & Me.Text, .Size = New Size(460, 320), .ShowInTaskbar = False}
+        Dim g As New FlexCell.Grid With {.Dock = DockStyle.Fill, .Rows = NumOfSym + 1, .Cols = 5}
+        g.Cell(0, 1).Text = "ID" : g.Cell(0, 2).Text = "Name" : g.Cell(0, 3).Text = "X" : g.Cell(0, 4).Text = "Y"
+        For i As Integer = 0 To NumOfSym - 1
+            g.Cell(i + 1, 1).Text = SortSamples(i) : g.Cell(i + 1, 2).Text = SortNames(i)
+            g.Cell(i + 1, 3).Text = XArray1(i) : g.Cell(i + 1, 4).Text = YArray1(i)
+        Next
+        AddHandler g.RowColChange, AddressOf FlexCell1_RowColChange
+        f.Controls.Add(g)
+        f.Show()
+    End Sub
+
+    ''' <summary>Room for the fitted segments CurveFit1 stores at 0 to Num6 - 2.</summary>
+    Sub InitCurve()
+        ReDim LinX1(Num6) : ReDim LinY1(Num6) : ReDim LinX2(Num6) : ReDim LinY2(Num6)
+    End Sub
+
+    ''' <summary>Clears the drawn lines, shapes and texts before a plan is drawn again.</summary>
+    Sub Clearplotdisplay()
+        DrawLine1.Lines.Clear() : DrawLine5.Lines.Clear() : DrawLine6.Lines.Clear()
+        For Each t As Annotation In If(ZG, New RectangleTool() {}).Concat(If(zd, New RectangleTool() {}))
+            If t IsNot Nothing Then t.Dispose()
+        Next
+        TChart1.Refresh()
+    End Sub
+
+    ''' <summary>The number of fill patterns: the hatch styles, numbered from 1.</summary>
+    Sub GetNumberPats()
+        GlobPatternNum = [Enum].GetValues(GetType(HatchStyle)).Length
+    End Sub
+
+    ''' <summary>Shows each fill pattern with its number.</summary>
+    Sub DisplayPatterns()
+        Dim f As New Form With {.Text = "Patterns", .Size = New Size(520, 440), .AutoScroll = True, .ShowInTaskbar = False}
+        For n As Integer = 1 To GlobPatternNum
+            Dim b As New Label With {.Text = n, .TextAlign = ContentAlignment.BottomCenter, .Size = New Size(56, 56),
+                                     .Location = New Point(((n - 1) Mod 8) * 62 + 4, ((n - 1) \ 8) * 62 + 4), .Tag = n - 1}
+            AddHandler b.Paint, Sub(s, e)
+                                    Using hb As New HatchBrush(CType(s.Tag, HatchStyle), System.Drawing.Color.Black, System.Drawing.Color.White)
+                                        e.Graphics.FillRectangle(hb, 4, 4, 48, 34)
+                                    End Using
+                                End Sub
+            f.Controls.Add(b)
+        Next
+        f.Show()
+    End Sub
+
+End Class

@@ -1,0 +1,164 @@
+Imports System.Reflection
+Imports FlexCell
+Imports Logplotms
+Imports Logplotms.My
+Imports Steema.TeeChart.Styles
+
+' The drill hole / sample map: Plot > Drill Hole/Sample Map on a sheet, XYOpt, and the map window
+' (XYGraph1) it opens on the main window's default instance.
+Public Class XYGraphTests
+    Implements IDisposable
+
+    Private Shared ReadOnly Samples As String()() = {
+        New String() {"ID #", "Name", "Symbol", "Color", "Easting", "Northing", "Data"},
+        New String() {"S1", "granite", "3", "2", "120.5", "340", "1"},
+        New String() {"S2", "basalt", "5", "4", "80.1", "310", "3"},
+        New String() {"S3", "andesite", "2", "1", "150", "290", "8"},
+        New String() {"S4", "granite", "4", "3", "95.4", "365", "4"}}
+
+    Private Shared ReadOnly Property Main As MDIForm1
+        Get
+            Return MyProject.Forms.MDIForm1
+        End Get
+    End Property
+
+    Private before As Form()
+    Private columns As Integer()
+
+    Public Sub New()
+        UiThread.Run(Sub()
+                         Main.Show()
+                         before = Main.MdiChildren
+                         columns = {SampleCol, NameCol, SymbolCol, ColorCol, XCol, YCol, DataCol, InclCol}
+                         SampleCol = 1 : NameCol = 2 : SymbolCol = 3 : ColorCol = 4 : XCol = 5 : YCol = 6 : DataCol = 7 : InclCol = 12
+                     End Sub)
+    End Sub
+
+    ' Maps are disposed (their close asks first), sheets closed; the column settings come back.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UiThread.Run(Sub()
+                         For Each f In Main.MdiChildren.Except(before)
+                             If TypeOf f Is XYGraph1 Then
+                                 f.Dispose()
+                             Else
+                                 FState(Val(f.Tag)).Edit1 = False
+                                 f.Close()
+                             End If
+                         Next
+                         SampleCol = columns(0) : NameCol = columns(1) : SymbolCol = columns(2) : ColorCol = columns(3)
+                         XCol = columns(4) : YCol = columns(5) : DataCol = columns(6) : InclCol = columns(7)
+                         Main.Activate()
+                     End Sub)
+    End Sub
+
+    ''' <summary>A new sheet holding the rows from grid row 1, then XYOpt from the Plot menu, set by
+    ''' setOptions and confirmed; gives back the map it opened (call on the UI thread).</summary>
+    Private Shared Function MapOf(rows As String()(), setOptions As Action(Of XYOpt)) As XYGraph1
+        Module1.GenNew()
+        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                g.Cell(r + 1, c + 1).Text = rows(r)(c)
+            Next
+        Next
+        Main.ClassificationPlotToolStripMenuItem.PerformClick()
+        Dim opt = MyProject.Forms.XYOpt
+        setOptions(opt)
+        opt.Button1.PerformClick()
+        Return XYPlot(ArrayCount3)
+    End Function
+
+    Private Shared Function Field(map As XYGraph1, name As String) As Object
+        Return GetType(XYGraph1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(map)
+    End Function
+
+    Private Shared Function MarkText(map As XYGraph1, i As Integer) As String
+        Dim e As New GetSeriesMarkEventArgs(i, "")
+        map.Points1__GetSeriesMark(map.Points1, e)
+        Return e.MarkText
+    End Function
+
+    ' The job: the map opens as a child of the main window named after the sheet, with one point
+    ' per sample at its easting/northing in its colour and symbol, labelled with its ID, under the
+    ' title and axis titles chosen in XYOpt; the read-out follows the mouse.
+    <Fact>
+    Public Sub MapShowsEachSampleAtItsEastingAndNorthing()
+        UiThread.Run(Sub()
+                         Dim map = MapOf(Samples, Sub(o)
+                                                      o.TextBox1.Text = "Samples"
+                                                      o.TextBox2.Text = "Easting" : o.TextBox3.Text = "Northing"
+                                                      o.CheckBox1.Checked = True : o.RadioButton1.Checked = True
+                                                      o.CheckBox2.Checked = True
+                                                  End Sub)
+                         Assert.Same(Main, map.MdiParent)
+                         Dim sheet = Main.MdiChildren.Except({map}).Last().Text
+                         Assert.Equal("XYPlot (" & ArrayCount3 & ")-" & sheet.Substring(sheet.IndexOf("-") + 1), map.Text)
+                         Assert.Equal(4, map.Points1.Count)
+                         Assert.Equal({120.5, 80.1, 150, 95.4}, Enumerable.Range(0, 4).Select(Function(i) Math.Round(map.Points1.XValues(i), 1)))
+                         Assert.Equal({340.0, 310, 290, 365}, Enumerable.Range(0, 4).Select(Function(i) map.Points1.YValues(i)))
+                         Assert.Equal({2, 4, 1, 3}.Select(Function(c) ColorTranslator.FromOle(ColSet1(c)).ToArgb()),
+                                      Enumerable.Range(0, 4).Select(Function(i) map.Points1(i).Color.ToArgb()))
+                         ' Symbol n is character 32 + n of the symbol font, drawn instead of the pointer.
+                         Assert.Equal({35.0F, 37, 34, 36}, DirectCast(Field(map, "SymbolCode"), Single()).Take(4))
+                         Dim style As New GetPointerStyleEventArgs(0, PointerStyles.Rectangle)
+                         map.Points1_GetPointerStyle(map.Points1, style)
+                         Assert.Equal(PointerStyles.Nothing, style.Style)
+                         Assert.True(map.Points1.Marks.Visible)
+                         Assert.Equal({"S1", "S2", "S3", "S4"}, Enumerable.Range(0, 4).Select(Function(i) MarkText(map, i)))
+                         Assert.Equal("Samples", map.TChart1.Chart.Header.Text)
+                         Assert.Equal("Easting", map.TChart1.Axes.Bottom.Title.Text)
+                         Assert.Equal("Northing", map.TChart1.Axes.Left.Title.Text)
+                         Assert.True(map.TChart1.Axes.Bottom.Minimum <= 80.1 And map.TChart1.Axes.Bottom.Maximum >= 150)
+                     End Sub)
+        Dim chart As Steema.TeeChart.TChart = Nothing
+        Dim px As Point
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         chart = XYPlot(ArrayCount3).TChart1
+                         px = New Point(XYPlot(ArrayCount3).Points1.CalcXPosValue(120.5), XYPlot(ArrayCount3).Points1.CalcYPosValue(340))
+                     End Sub)
+        UiThread.Click(chart, New Rectangle(px, New Size(1, 1)))
+        UiThread.Run(Sub()
+                         Dim map = XYPlot(ArrayCount3)
+                         Assert.InRange(CDbl(map.XToolStripTextBox1.Text), 118, 123)
+                         Assert.InRange(CDbl(map.YToolStripTextBox1.Text), 338, 342)
+                     End Sub)
+    End Sub
+
+    ' GetGraphCoords: rows of one sample ID make one point, at the first row's place; symbols
+    ' outside 1 to 24 and colours outside 1 to 14 become 5. GetGraphCoords2 takes a blank
+    ' inclination as 360.
+    <Fact>
+    Public Sub RowsOfOneSampleMakeOnePointAndCodesOutOfRangeBecomeFive()
+        UiThread.Run(Sub()
+                         Dim rows = {Samples(0).Concat({"Depth", "Length", "Datum", "Bearing", "Incl"}).ToArray(),
+                                     New String() {"H1", "granite", "3", "2", "10", "20", "1", "", "", "", "", "45"},
+                                     New String() {"H1", "granite", "3", "2", "11", "21", "1"},
+                                     New String() {"H2", "basalt", "30", "20", "30", "40", "2"}}
+                         Dim map = MapOf(rows, Sub(o) o.CheckBox2.Checked = True)
+                         Assert.Equal(2, map.Points1.Count)
+                         Assert.Equal({10.0, 30}, {map.Points1.XValues(0), map.Points1.XValues(1)})
+                         Assert.Equal({20.0, 40}, {map.Points1.YValues(0), map.Points1.YValues(1)})
+                         Assert.Equal(37.0F, DirectCast(Field(map, "SymbolCode"), Single())(1))
+                         Assert.Equal(ColorTranslator.FromOle(ColSet1(5)).ToArgb(), map.Points1(1).Color.ToArgb())
+                         Assert.Equal({45.0F, 360, 360}, GlobIncl.Skip(1).Take(3))
+                     End Sub)
+    End Sub
+
+    ' Without autoscale the axes take the limits from XYOpt and only the samples within them are
+    ' plotted.
+    <Fact>
+    Public Sub FixedLimitsSetTheAxesAndKeepTheSamplesWithin()
+        UiThread.Run(Sub()
+                         Dim map = MapOf(Samples, Sub(o)
+                                                      o.CheckBox2.Checked = False
+                                                      o.TextBox4.Text = "90" : o.TextBox5.Text = "200"
+                                                      o.TextBox6.Text = "300" : o.TextBox7.Text = "400"
+                                                  End Sub)
+                         Assert.Equal({90.0, 200, 300, 400}, {map.TChart1.Axes.Bottom.Minimum, map.TChart1.Axes.Bottom.Maximum,
+                                                            map.TChart1.Axes.Left.Minimum, map.TChart1.Axes.Left.Maximum})
+                         Assert.Equal({120.5, 95.4}, Enumerable.Range(0, map.Points1.Count).Select(Function(i) Math.Round(map.Points1.XValues(i), 1)))
+                     End Sub)
+    End Sub
+
+End Class
