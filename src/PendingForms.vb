@@ -2,8 +2,8 @@
 ' its real form is written.
 Public Class AboutBox1 : Inherits Form : End Class
 Public Class Webconn : Inherits Form : End Class
-Public Class XYOpt : Inherits Form : End Class
 Public Class dbases : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
 End Class
+Public Class SetTicks1 : Inherits Form : End Class
