@@ -204,6 +204,30 @@ Dang:
 
     End Sub
 
+    Private Sub ListToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListToolStripMenuItem.Click
+        ' Lists the open windows by title; the chosen one is activated.
+        Dim Children As Form() = Me.MdiChildren
+        Dim Dlg As New Form
+        Dim List1 As New ListBox
+        Dim OK1 As New Button
+        Dlg.Text = "Windows"
+        Dlg.ClientSize = New Size(400, 250)
+        Dlg.StartPosition = FormStartPosition.CenterParent
+        List1.Dock = DockStyle.Fill
+        List1.Items.AddRange(Children.Select(Function(f) f.Text).ToArray())
+        List1.SelectedIndex = Array.IndexOf(Children, Me.ActiveMdiChild)
+        OK1.Text = "OK"
+        OK1.Dock = DockStyle.Bottom
+        OK1.DialogResult = DialogResult.OK
+        Dlg.AcceptButton = OK1
+        AddHandler List1.DoubleClick, Sub() Dlg.DialogResult = DialogResult.OK
+        Dlg.Controls.AddRange(New Control() {List1, OK1})
+        If Dlg.ShowDialog(Me) = DialogResult.OK And List1.SelectedIndex >= 0 Then
+            Children(List1.SelectedIndex).Activate()
+        End If
+        Dlg.Dispose()
+    End Sub
+
 
     Private Sub ToolStripStatusLabel1_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel1.Click
 

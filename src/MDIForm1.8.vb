@@ -556,7 +556,7 @@ Partial Public Class MDIForm1
         ' The window is already shown when the file is read, so a missing or unreadable jpg makes
         ' the Bitmap constructor throw with the window open. GDI+ keeps the file open for as long
         ' as the Bitmap is in use.
-        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1)
+        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = tempBitmap
         ' AutoSize makes the PictureBox take the image's pixel size, so the chart is shown
         ' unscaled.
@@ -568,7 +568,7 @@ Partial Public Class MDIForm1
         GraphicsFile1 = AppPath + "\diagrams\Grainsize2.jpg"
         ' Same sequence as the igneous grain size chart. The window opens first, then the file is
         ' read, and the image keeps the file open.
-        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1)
+        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -578,7 +578,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Roundness.jpg"
         ' Same sequence as the grain size charts, with a throw if the jpg is missing.
-        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1)
+        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -588,7 +588,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Volume.jpg"
         ' Same sequence as the grain size charts, with a throw if the jpg is missing.
-        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1)
+        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -598,7 +598,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Birefringence.jpg"
         ' Same sequence as the grain size charts, with a throw if the jpg is missing.
-        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1)
+        Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub

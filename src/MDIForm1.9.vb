@@ -19,7 +19,7 @@ Partial Public Class MDIForm1
         ' Charts are loaded from the diagrams folder under AppPath. A missing file throws when the
         ' Bitmap is created.
         GraphicsFile1 = AppPath & "\diagrams\PeriodicTable.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ' AutoSize makes the picture box match the image so the whole chart can be scrolled.
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
@@ -28,7 +28,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Colorchart.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -36,7 +36,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Geoage.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -44,7 +44,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Mapsymbols1.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -52,7 +52,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Mapsymbols2.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -60,7 +60,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Paleosymbols.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -68,7 +68,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Sedsymbol.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -76,7 +76,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale1.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -84,7 +84,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale2.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -92,7 +92,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale3.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -100,7 +100,7 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale4.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -110,71 +110,96 @@ Partial Public Class MDIForm1
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Conglomerates.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub DynamometamorphicToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DynamometamorphicToolStripMenuItem1.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Dyno.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub LamprophyresToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LamprophyresToolStripMenuItem1.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Lamprophyres.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub LimestonesToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LimestonesToolStripMenuItem3.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Limestones.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub MeteoritesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MeteoritesToolStripMenuItem1.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Meteorites.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub MudstonesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MudstonesToolStripMenuItem1.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Mudstones.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub PhosphoritesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PhosphoritesToolStripMenuItem1.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Phosphorites.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub PyroclasticsToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PyroclasticsToolStripMenuItem2.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Pyro2.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub SubdivisionsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SubdivisionsToolStripMenuItem1.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Subdivisions.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub VolcaniclasticsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VolcaniclasticsToolStripMenuItem.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Volcaniclastics.jpg"
-        Dim bmp2 As New Bitmap(GraphicsFile1)
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
         ShowPicture1.PictureBox1.Image = bmp2
+    End Sub
+    Private Sub ListOfElementsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
+        ShowPicture1.Show()
+        GraphicsFile1 = AppPath & "\diagrams\Elements.jpg"
+        Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image = bmp2
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
+    Private Sub LogPatternsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem21.Click
+        ' The log plot fills an interval with the hatch style of its Pattern column: pattern n is
+        ' HatchStyle n - 1, n = 1 to 53 (Section1 GetFillPattern). The table draws each of them.
+        Dim bmp2 As New Bitmap(8 * 80, 7 * 70)
+        Dim g As Graphics = Graphics.FromImage(bmp2)
+        g.Clear(System.Drawing.Color.White)
+        For n As Integer = 1 To 53
+            Dim x As Integer = ((n - 1) Mod 8) * 80 + 10
+            Dim y As Integer = ((n - 1) \ 8) * 70 + 22
+            g.DrawString(CStr(n), Me.Font, Brushes.Black, x, y - 18)
+            g.FillRectangle(New HatchBrush(CType(n - 1, HatchStyle), System.Drawing.Color.Black, System.Drawing.Color.White), x, y, 60, 40)
+            g.DrawRectangle(Pens.Black, x, y, 60, 40)
+        Next
+        g.Dispose()
+        ShowPicture1.Show()
+        ShowPicture1.PictureBox1.Image = bmp2
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
     Private Sub ContourAreaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Logplotopt.Show()
@@ -391,8 +416,7 @@ errhand:
     End Sub
     Private Sub EconomicMinerasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EconomicMinerasToolStripMenuItem.Click
         On Error GoTo errhand
-        ' The path is upper-cased and stored back into the shared setting before it is opened.
-        dbasePathemin = UCase(dbasePathemin)
+        ' The stored path is opened through the shell.
         Dim Soffice As String
         Dim PDFfileinfo1 As ProcessStartInfo
         Dim PDFfileproc1 As Process
@@ -414,9 +438,8 @@ errhand:
     End Sub
     Private Sub GeochemicalDatabaseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeochemicalDatabaseToolStripMenuItem.Click
         On Error GoTo errhand
-        ' Same pattern as the economic minerals database: the stored path is upper-cased, then
-        ' opened through the shell.
-        dbasePathgchem = UCase(dbasePathgchem)
+        ' Same pattern as the economic minerals database: the stored path is opened through
+        ' the shell.
         Dim Soffice As String
         Dim PDFfileinfo1 As ProcessStartInfo
         Dim PDFfileproc1 As Process
@@ -435,9 +458,8 @@ errhand:
     End Sub
     Private Sub MineralsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MineralsAllToolStripMenuItem.Click
         On Error GoTo errhand
-        ' Same pattern as the other database entries: the stored path is upper-cased, then opened
-        ' through the shell.
-        dbasePathmin = UCase(dbasePathmin)
+        ' Same pattern as the other database entries: the stored path is opened through the
+        ' shell.
         Dim Soffice As String
         Dim PDFfileinfo1 As ProcessStartInfo
         Dim PDFfileproc1 As Process
@@ -455,9 +477,8 @@ errhand:
     End Sub
     Private Sub MineralsRockFormingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MineralsRockFormingToolStripMenuItem.Click
         On Error GoTo errhand
-        ' Same pattern as the other database entries: the stored path is upper-cased, then opened
-        ' through the shell.
-        dbasePathrfmin = UCase(dbasePathrfmin)
+        ' Same pattern as the other database entries: the stored path is opened through the
+        ' shell.
         Dim Soffice As String
         Dim PDFfileinfo1 As ProcessStartInfo
         Dim PDFfileproc1 As Process
@@ -476,9 +497,8 @@ errhand:
     End Sub
     Private Sub RocksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RocksToolStripMenuItem.Click
         On Error GoTo errhand
-        ' Same pattern as the other database entries: the stored path is upper-cased, then opened
-        ' through the shell.
-        dbasePathpet = UCase(dbasePathpet)
+        ' Same pattern as the other database entries: the stored path is opened through the
+        ' shell.
         Dim Soffice As String
         Dim PDFfileinfo1 As ProcessStartInfo
         Dim PDFfileproc1 As Process
@@ -496,9 +516,8 @@ errhand:
     End Sub
     Private Sub XRDMineralsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles XRDMineralsToolStripMenuItem.Click
         On Error GoTo errhand
-        ' Same pattern as the other database entries: the stored path is upper-cased, then opened
-        ' through the shell.
-        dbasePathxrd = UCase(dbasePathxrd)
+        ' Same pattern as the other database entries: the stored path is opened through the
+        ' shell.
         Dim Soffice As String
         Dim PDFfileinfo1 As ProcessStartInfo
         Dim PDFfileproc1 As Process
@@ -628,6 +647,18 @@ errhand:
     Private Sub MenuProductKeyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         GetLIcenseInfo()
     End Sub
+    Private Sub DeactivateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem19.Click
+        ' Removes the licence stored on this machine (storage mode 2, as GetLIcenseInfo keeps it),
+        ' so that its key can be registered on another machine.
+        Dim myLicense As New CryptoLicense
+        myLicense.StorageMode = CType(2, LicenseStorageMode)
+        If myLicense.Load = False Then
+            MsgBox("No licence is registered on this machine.", MsgBoxStyle.Information, "Deactivate")
+        ElseIf MsgBox("Deactivate the licence on this machine?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Deactivate") = MsgBoxResult.Yes Then
+            myLicense.Remove()
+        End If
+        myLicense.Dispose()
+    End Sub
     Private Sub GraphicsOptions1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogPlotToolStripMenuItem.Click
         Logplotopt.Show()
     End Sub
@@ -675,6 +706,25 @@ errhand:
         ' 2 selects the LogplotMS .plt format, the same index used by the Save dialogs.
         Filter1 = 2
         ' The .plt example is read as tab-delimited with no rows skipped.
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Call Open1(Filename1, Delimiter1, Skip1, Filter1)
+        Exit Sub
+errhand:
+    End Sub
+    Private Sub OpenDrillholeExample_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem13.Click
+        ' The twin of the log plot example: the drill hole columns as Insert Drillhole Headings
+        ' writes them (ID #, Name, Symbol, Color, Easting, Northing, Data).
+        On Error GoTo errhand
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XCol = 5
+        YCol = 6
+        DataCol = 7
+        Filename1 = My.Application.Info.DirectoryPath + "\data\drillhole1.plt"
+        Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
         Call Open1(Filename1, Delimiter1, Skip1, Filter1)

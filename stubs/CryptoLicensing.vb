@@ -47,6 +47,10 @@ Namespace LogicNP.CryptoLicensing
             Return False
         End Function
 
+        ' Removes the stored licence; none is ever stored.
+        Public Sub Remove()
+        End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
