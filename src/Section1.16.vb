@@ -350,14 +350,15 @@ Handler:
         If ᢋᙂ = False Then
             For m As Integer = 1 To ᡄᙂ
                 ' Inside the fixed X range 24.04 to 31.455 and within band m, ផᙂ is set and
-                ' drawing is turned off. The first matching band wins.
+                ' drawing is turned off; elsewhere an armed shape tool draws again. The first
+                ' matching band wins.
                 If e.X > Points1.CalcXPosValue(24.04) And e.X < Points1.CalcXPosValue(31.455) And (e.Y > Points1.CalcYPosValue(ᣤ(m)) And e.Y < Points1.CalcYPosValue(ᣥ(m))) Then
                     ផᙂ = True
                     DrawLine1.EnableDraw = False
                     Exit For
                 Else
                     ផᙂ = False
-
+                    DrawLine1.EnableDraw = gs Or បᙂ Or ᢨ Or jb Or នᙂ
                 End If
             Next
         End If
