@@ -15,7 +15,7 @@ Partial Public Class Section1
         ' The shape pressed down on ends here; a plain click leaves no line on DrawLine1 and its
         ' record is dropped. A pattern box ends at the release depth, or at the typed bottom.
         If (gs Or បᙂ Or ᢨ Or jb Or នᙂ) And gv > 0 And DrawLine1.Lines.Count < gv Then gv = gv - 1 : ឋᙂ = ឋᙂ - 1
-        If (gs Or បᙂ Or ᢨ Or jb Or នᙂ) And gv > 0 Then ReDim Preserve ᣖ(gv), ᣀ(gv) : ᣖ(gv) = DrawLine1.Lines(gv - 1).EndPos.X : ᣀ(gv) = DrawLine1.Lines(gv - 1).EndPos.Y
+        If (gs Or បᙂ Or ᢨ Or jb Or នᙂ) And gv > 0 Then ReDim Preserve ᣖ(gv), ᣀ(gv), ᣍ(gv), ᣏ(gv) : ᣖ(gv) = DrawLine1.Lines(gv - 1).EndPos.X : ᣀ(gv) = DrawLine1.Lines(gv - 1).EndPos.Y
         If ᢋᙂ And ᡄᙂ > 0 Then
             ReDim Preserve ᣙ(ᡄᙂ), ᣞ(ᡄᙂ), ᣣ(ᡄᙂ), ᣥ(ᡄᙂ)
             ᣙ(ᡄᙂ) = 134 : ᣣ(ᡄᙂ) = Points1.XScreenToValue(134)
@@ -656,6 +656,9 @@ bye7:
     Public Sub GetPositions()
 
         On Error GoTo L00
+        ' The texts' and lines' records take the places they were dragged to on the chart.
+        Total_T_Annotations = gu : Annotations1 = [me] : TextLeft1 = ᣑ : LineRedY = ᣒ : LineRedX1 = ឍᙂ : LineRedY1 = ណᙂ
+        LineBlue = ᣕ : LineAlpha = ᣗ : LineRed = ᣘ : LineGreen = ᣎ : DrawXStartV = ᣖ : DrawYStartV = ᣀ : DrawXStart = ᣍ : DrawYStart = ᣏ
 
         Dim j As Integer
         Dim i As Short

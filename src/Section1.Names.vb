@@ -37,11 +37,11 @@ Partial Class Section1
     Private TCol, TeeChartSCnumO, TemplateIndex1, TernaryAxesValue, TernarySideValue, TracerNo, TTitleFont6 As Single
     Private VName1, VName2, XBCol, Xpi, YBCol, Ypi, ᙗᙂ, ᣓ As Single
     Private AnnotFontSize(), AxesDash(), AxesPat(), AxesWidth() As Single
-    Private DrawXStartV(), DrawYStartV(), EvntLnMetSc(), EvntLnNumSc() As Single
+    Private EvntLnMetSc(), EvntLnNumSc() As Single
     Private EvntLnWidth(), FB(), FillColor1(), FillColor2(), FillColor3(), FillIndex1(), FillValue1() As Single
     Private FillValue3(), FillValue4(), FillValue5(), HeadSize(), HeadSize2(), HeadSymX(), HeadSymY() As Single
-    Private HSXAdd(), HSYAdd(), HTX(), HTY(), K1Arr(), K2Arr(), KArr(), LDash(), LineAlpha(), LineBlue() As Single
-    Private LineGreen(), LineNum1(), LinePenSize(), LineRed(), LineRedX1(), LineRedY(), LineRedY1(), LineStyleX() As Single
+    Private HSXAdd(), HSYAdd(), HTX(), HTY(), K1Arr(), K2Arr(), KArr(), LDash() As Single
+    Private LineNum1(), LinePenSize(), LineRedX1(), LineRedY(), LineRedY1(), LineStyleX() As Single
     Private LineWidthX(), LogBarLength(), LogBarShade(), LogBarStartx(), LogBarStartY(), LogBarWidth() As Single
     Private LSlope(), LTh(), LType(), Mnemonic(), MnemonicT(), Mnemonicx(), NewStartX(), NewStartXSc() As Single
     Private NewStartY(), NewStartYSc(), PatBot(), PatBoxHatch(), PatDBot(), PatDTop(), PatLeft(), PatLineStyle() As Single
@@ -91,8 +91,11 @@ Partial Class Section1
     Private Titel(4) As String
     ' The paper scale GetLogHeight sets after GetPapSize1 has used it.
     Private ScaleF As Single = 1
-    ' Types and sizes as the records they are handed to (Open, the sheet's boxes, EditTextBox1).
+    ' Types and sizes as the records they are handed to (Open, the sheet's boxes, EditTextBox1,
+    ' GetPositions).
     Private XOneDx(), XTwoDx(), YOneDx(), YTwoDx(), ScXleft(), ScXwidth(), ScYupper(), ScYHeight(), ValStartX(), ValEndX() As Double
+    Private LineBlue(), LineAlpha(), DrawXStartV(), DrawYStartV() As Double
+    Private LineRed(), LineGreen() As Integer
     Private sCtwoDx(), sCtwoDy(), sCtwoDLogx(), sCtwoDLogy(), ScrStartX(), ScrStartY(), ScrEndX(), ScrEndY() As Integer
     Private UnDoLineRedX(), ScEnabled(5) As Boolean
     Private SNo2() As Single

@@ -98,7 +98,7 @@ Public Class SectionToolTests
     End Sub
 
     ' A text placed with the text tool is a chart text at the clicked depth, and the saved .drl
-    ' holds it; the log opened again has the same text and line where they were.
+    ' holds it where it was dragged to; the log opened again has the same text and line there.
     <Fact>
     Public Sub DrawnTextAndLineAreSavedAndOpenAgain()
         Dim log = Path.Combine(Path.GetTempPath(), "tools-log.drl")
@@ -112,6 +112,10 @@ Public Class SectionToolTests
                          depth = plot.Points1.YScreenToValue(300)
                          Assert.Equal(depth, DirectCast(Field(plot, "ណᙂ"), Single())(2))
                          Assert.Equal(1, plot.DrawLine1.Lines.Count)
+                         ' Dragged 40 px down with no tool armed, the text is saved where it lies.
+                         plot.ToolStripButton3.PerformClick()
+                         Drag(plot, 305, 305, 305, 345)
+                         depth = plot.Points1.YScreenToValue(340)
                      End Sub)
         FileMenu(plot, plot.ToolStripMenuItem21, log)
         Dim saved = File.ReadAllLines(log).Select(Function(l) l.Trim()).ToArray()
