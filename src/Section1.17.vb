@@ -476,6 +476,8 @@ bye7:
             Annotations1(CurrentTextNum2).Text = UnDoLineText1(CurrentTextNum2)
 
         End If
+        ' The text picked for the edit is shown plain again.
+        Annotations1(CurrentTextNum2).Shape.Pen.Visible = False : Annotations1(CurrentTextNum2).Shape.Transparent = True
 
     End Sub
     Private Sub TChart1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TChart1.Paint
