@@ -123,20 +123,20 @@ Partial Class XYGraph1
         Me.AboutContourMSToolStripMenuItem = New ToolStripMenuItem("&About")
         Me.HelpToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator22, Me.RockClassificationWizardToolStripMenuItem, Me.ToolStripSeparator23, Me.AboutContourMSToolStripMenuItem})
         Me.MenuStrip1.Items.AddRange(New ToolStripItem() {Me.FileToolStripMenuItem, Me.EditToolStripMenuItem, Me.ToolStripMenuItem3, Me.OptionsToolStripMenuItem, Me.HelpToolStripMenuItem})
-        ' The tool bar: drawing tools, the point finder, the read-out and the zoom percent.
+        ' The tool bar: the read-out, the point finder, the zoom percent and the drawing tools.
         Me.ToolStripButton2 = New ToolStripButton("Undo") : Me.ToolStripSeparator1 = New ToolStripSeparator()
         Me.ToolStripButton3 = New ToolStripButton("Pen") : Me.ToolStripButton4 = New ToolStripButton("Box") : Me.ToolStripButton5 = New ToolStripButton("Line")
         Me.ToolStripButton12 = New ToolStripButton("Filled Box") : Me.ToolStripButton13 = New ToolStripButton("Filled Ellipse")
         Me.ToolStripButton7 = New ToolStripButton("Text") : Me.ToolStripButton6 = New ToolStripButton("Symbol") : Me.ToolStripButton8 = New ToolStripButton("Font")
         Me.ToolStripButton14 = New ToolStripButton("Strike") : Me.ToolStripButton9 = New ToolStripButton("Select") : Me.ToolStripSeparator2 = New ToolStripSeparator()
         Me.ToolStripButton1 = New ToolStripButton("Points") : Me.ToolStripLabel3 = New ToolStripLabel("Go to:")
-        Me.ToolStripTextBox2 = New ToolStripTextBox() With {.Width = 40}
+        Me.ToolStripTextBox2 = New ToolStripTextBox() With {.Text = "1", .Width = 40}
         Me.ToolStripLabel2 = New ToolStripLabel("Points:") : Me.PointsToolStripLabel3 = New ToolStripLabel("0") : Me.ToolStripSeparator4 = New ToolStripSeparator()
         Me.XToolStripLabel1 = New ToolStripLabel("X:") : Me.XToolStripTextBox1 = New ToolStripLabel("") : Me.YToolStripLabel1 = New ToolStripLabel("Y:")
         Me.YToolStripTextBox1 = New ToolStripLabel("") : Me.ToolStripLabel1 = New ToolStripLabel("Z:") : Me.ZToolStripTextBox1 = New ToolStripLabel("")
         Me.ToolStripSeparator5 = New ToolStripSeparator() : Me.ToolStripLabel4 = New ToolStripLabel("Zoom %:")
-        Me.ToolStripTextBox1 = New ToolStripTextBox() With {.Width = 40, .Text = "100"}
-        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton2, Me.ToolStripSeparator1, Me.ToolStripButton3, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton7, Me.ToolStripButton6, Me.ToolStripButton8, Me.ToolStripButton14, Me.ToolStripButton9, Me.ToolStripSeparator2, Me.ToolStripButton1, Me.ToolStripLabel3, Me.ToolStripTextBox2, Me.ToolStripLabel2, Me.PointsToolStripLabel3, Me.ToolStripSeparator4, Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1, Me.ToolStripLabel1, Me.ZToolStripTextBox1, Me.ToolStripSeparator5, Me.ToolStripLabel4, Me.ToolStripTextBox1})
+        Me.ToolStripTextBox1 = New ToolStripTextBox() With {.Text = "100", .Width = 40}
+        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.XToolStripLabel1, Me.XToolStripTextBox1, Me.YToolStripLabel1, Me.YToolStripTextBox1, Me.ToolStripLabel1, Me.ZToolStripTextBox1, Me.ToolStripSeparator4, Me.ToolStripLabel2, Me.PointsToolStripLabel3, Me.ToolStripButton1, Me.ToolStripLabel3, Me.ToolStripTextBox2, Me.ToolStripLabel4, Me.ToolStripTextBox1, Me.ToolStripSeparator5, Me.ToolStripButton2, Me.ToolStripSeparator1, Me.ToolStripButton3, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton12, Me.ToolStripButton13, Me.ToolStripButton7, Me.ToolStripButton6, Me.ToolStripButton8, Me.ToolStripButton14, Me.ToolStripButton9})
         Me.HScrollBar1 = New HScrollBar() With {.Visible = False} : Me.VScrollBar1 = New VScrollBar() With {.Visible = False}
         ' The chart: Points1 and the tools, in the order the code indexes them.
         Me.TChart1 = New Steema.TeeChart.TChart()
@@ -160,6 +160,9 @@ Partial Class XYGraph1
         Me.ClientSize = New Size(800, 600)
         Me.Controls.Add(Me.TChart1) : Me.Controls.Add(Me.HScrollBar1) : Me.Controls.Add(Me.VScrollBar1)
         Me.Controls.Add(Me.ToolStrip1) : Me.Controls.Add(Me.MenuStrip1)
+        ' The map keeps its own menu rather than merging it into the main window's.
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.MenuStrip1.AllowMerge = False
         Me.Text = "XYPlot"
     End Sub
 End Class

@@ -26,8 +26,8 @@ Partial Class XYOpt
         Me.Label3 = New Label() With {.Text = "Y axis title:", .Location = New Point(12, 75), .AutoSize = True}
         Me.TextBox3 = New TextBox() With {.Location = New Point(110, 72), .Width = 250}
         Me.CheckBox1 = New CheckBox() With {.Text = "Point labels:", .Location = New Point(12, 102), .AutoSize = True}
-        Me.RadioButton1 = New RadioButton() With {.Text = "ID", .Location = New Point(130, 102), .AutoSize = True}
-        Me.RadioButton2 = New RadioButton() With {.Text = "Name", .Location = New Point(200, 102), .AutoSize = True}
+        Me.RadioButton1 = New RadioButton() With {.Text = "ID", .Location = New Point(130, 100), .Size = New Size(60, 22)}
+        Me.RadioButton2 = New RadioButton() With {.Text = "Name", .Location = New Point(200, 100), .Size = New Size(80, 22)}
         Me.Label4 = New Label() With {.Text = "Symbol size:", .Location = New Point(12, 135), .AutoSize = True}
         Me.NumericUpDown1 = New NumericUpDown() With {.Location = New Point(110, 132), .Width = 60, .Minimum = 4, .Maximum = 72, .Value = 16}
         Me.CheckBox2 = New CheckBox() With {.Text = "Autoscale axes", .Location = New Point(12, 165), .AutoSize = True, .Checked = True}

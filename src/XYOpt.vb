@@ -13,12 +13,15 @@ Public Class XYOpt
         RadioButton1.Checked = IDLabel1
         RadioButton2.Checked = Not IDLabel1
         If SymbSize1 >= NumericUpDown1.Minimum And SymbSize1 <= NumericUpDown1.Maximum Then NumericUpDown1.Value = SymbSize1
-        ' The fixed limits start at the extent of the samples on the sheet.
+        ' The axis titles start as the sheet's easting and northing headings, the fixed limits at
+        ' the extent of its samples.
         ReadGrid()
         If Num > 0 Then
+            TextBox2.Text = ColTitle(XCol) : TextBox3.Text = ColTitle(YCol)
             TextBox4.Text = GlobXMin : TextBox5.Text = GlobXMax
             TextBox6.Text = GlobYMin : TextBox7.Text = GlobYMax
         End If
+        CheckBox_CheckedChanged(Nothing, Nothing)
     End Sub
 
     Private Sub CheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged, CheckBox2.CheckedChanged

@@ -261,6 +261,7 @@ Namespace Steema.TeeChart
             Graphics3D = New Graphics3D(Me)
             Mouse = New ChartMouse(Me)
             Header.Font.Size = 10
+            Legend.Owner = Me
         End Sub
 
         Default Public ReadOnly Property Item(index As Integer) As Series
@@ -583,8 +584,20 @@ Namespace Steema.TeeChart
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class ChartLegend
-        ''' <summary>Off until the program shows it (the plots switch it on from a menu).</summary>
+        Friend Owner As Chart
+        Private shown As Boolean
+
+        ''' <summary>Off until the program shows it (the plots switch it on from a menu); showing or
+        ''' hiding it repaints the chart.</summary>
         Public Property Visible As Boolean
+            Get
+                Return shown
+            End Get
+            Set(value As Boolean)
+                shown = value
+                If Owner IsNot Nothing Then Owner.Invalidate()
+            End Set
+        End Property
         Public Property Alignment As LegendAlignments = LegendAlignments.Right
         Public Property Transparent As Boolean
         Public Property Transparency As Integer
