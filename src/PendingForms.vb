@@ -10,4 +10,3 @@ End Class
 Public Class boxoptions1 : Inherits Form : End Class
 Public Class Font2 : Inherits Form : End Class
 Public Class ResizePlot1 : Inherits Form : End Class
-Public Class SetTicks1 : Inherits Form : End Class

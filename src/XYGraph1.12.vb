@@ -352,6 +352,8 @@ ErrorHandler:
         templateCount = tempcnt
         sr2.Close()
         fs2.Close()
+        ' PlotTemplate draws the segments from these.
+        tempX1 = templateValue1 : tempY1 = templateValue2 : tempX2 = templateValue3 : tempY2 = templateValue4 : TempOverCount = templateCount
         PlotTemplate()
         ' Set only after PlotTemplate returns, so a failed load does not block another try.
         templateOpened = -1

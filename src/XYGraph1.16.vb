@@ -98,4 +98,49 @@ L0:
         f.Show()
     End Sub
 
+    ''' <summary>Border sizes 2, 4 and 5, as items 5 and 7 set 1 and 3.</summary>
+    Private Sub BorderSize_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem6.Click, ToolStripMenuItem8.Click, ToolStripMenuItem9.Click
+        For Each item As ToolStripMenuItem In {ToolStripMenuItem5, ToolStripMenuItem6, ToolStripMenuItem7, ToolStripMenuItem8, ToolStripMenuItem9}
+            item.Checked = item Is sender
+        Next
+        BordSize1 = Val(CType(sender, ToolStripMenuItem).Text)
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    ''' <summary>Show Grid and Tick Marks turn their item's check over; InitXY reads the checks.</summary>
+    Private Sub GridOrTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click, TickMarksToolStripMenuItem.Click
+        CType(sender, ToolStripMenuItem).Checked = Not CType(sender, ToolStripMenuItem).Checked
+        TickMarksOn = TickMarksToolStripMenuItem.Checked
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    ''' <summary>The axis label font, as the title font item sets the title's (AxesFont* globals).</summary>
+    Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
+        FontDialog1.ShowColor = True
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        AxesFont1 = FontDialog1.Font.Name : AxesFontSize1 = FontDialog1.Font.Size
+        AxesFontBold1 = FontDialog1.Font.Bold : AxesFontItalic1 = FontDialog1.Font.Italic
+        AxesFontUnderline1 = FontDialog1.Font.Underline : AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
+        AxesFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+        BColor = FontDialog1.Color
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    ''' <summary>Point labels: the sample IDs, the rock names, or the chart's own (the Y values).</summary>
+    Private Sub PointLabels_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SampleToolStripMenuItem.Click, RocknameToolStripMenuItem.Click, StandardToolStripMenuItem.Click
+        CodeNumber = If(sender Is RocknameToolStripMenuItem, SortNames, SortSamples)
+        ShowYT = sender IsNot StandardToolStripMenuItem
+        Points1.Marks.Visible = True
+        TChart1.Refresh()
+    End Sub
+
+    ''' <summary>The draw colour: Color1 keeps it as NewColor; the drawing tools draw in these.</summary>
+    Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DrawColorToolStripMenuItem.Click
+        Color1()
+        drawcoltemp = NewColor : AxisFontColor = NewColor : vv = NewColor
+    End Sub
+
 End Class

@@ -375,6 +375,7 @@ PlotError:
         LegendAssignment = True
         OtherFontColor = System.Drawing.ColorTranslator.FromOle(FontColor1)
         ChartLineColor = System.Drawing.Color.Black
+        NewColor = ChartLineColor : drawcoltemp = NewColor : AxisFontColor = NewColor : vv = NewColor
         HatchFill = System.Drawing.Drawing2D.HatchStyle.Horizontal
         ChartLineDash = System.Drawing.Drawing2D.DashStyle.Solid
         ChartLineSize = 1

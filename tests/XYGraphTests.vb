@@ -161,4 +161,102 @@ Public Class XYGraphTests
                      End Sub)
     End Sub
 
+    ''' <summary>Closes the message boxes open now; gives back each one's "title: text".</summary>
+    Private Shared Function CloseMessageBoxes() As List(Of String)
+        Dim shown As New List(Of String)
+        UiThread.Run(Sub()
+                         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                             shown.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                             f.Close()
+                         Next
+                     End Sub)
+        Return shown
+    End Function
+
+    ' Options: border size 4, the grid, a label format and the ticks from SetTicks1 change the axes.
+    <Fact>
+    Public Sub AxesFollowBorderGridLabelFormatAndTicks()
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.ToolStripMenuItem8.PerformClick()
+                         Assert.Equal(4, map.TChart1.Axes.Bottom.AxisPen.Width)
+                         Assert.Equal({False, False, False, True, False}, {map.ToolStripMenuItem5.Checked, map.ToolStripMenuItem6.Checked, map.ToolStripMenuItem7.Checked, map.ToolStripMenuItem8.Checked, map.ToolStripMenuItem9.Checked})
+                         map.ShowGridToolStripMenuItem.PerformClick()
+                         Assert.True(map.TChart1.Axes.Left.Grid.Visible)
+                         map.ToolStripMenuItem22.PerformClick()
+                         Assert.Equal("0.0", map.TChart1.Axes.Bottom.Labels.ValueFormat)
+                         map.BeginInvoke(Sub() map.ToolStripMenuItem25.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         MyProject.Forms.SetTicks1.NumericUpDown1.Value = 5
+                         MyProject.Forms.SetTicks1.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Dim bottom = map.TChart1.Axes.Bottom
+                         Assert.Equal((bottom.Maximum - bottom.Minimum) / 5, bottom.Increment, 6)
+                     End Sub)
+    End Sub
+
+    ' A click on a point marks it with a square and, with the callout on, names it; Enter in the
+    ' go-to box turns point N red and the one chosen before back to its colour.
+    <Fact>
+    Public Sub ClickedOrChosenPointIsMarked()
+        Dim map As XYGraph1 = Nothing
+        Dim px As Point
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.WindowState = FormWindowState.Maximized
+                         map.ToolStripMenuItem13.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub() px = New Point(map.Points1.CalcXPosValue(120.5), map.Points1.CalcYPosValue(340)))
+        UiThread.Click(map.TChart1, New Rectangle(px, New Size(1, 1)))
+        UiThread.Run(Sub()
+                         Dim square = map.DrawLine6.Lines(0)
+                         Assert.True(square.StartPos.X < 120.5 And square.EndPos.X > 120.5)
+                         Assert.Contains("ID: S1", map.TChart1.Tools.OfType(Of Steema.TeeChart.Tools.Annotation).Last(Function(a) a.Active).Text)
+                         map.ToolStripTextBox2.Text = "3"
+                         map.ToolStripTextBox2.Focus()
+                     End Sub)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal(System.Drawing.Color.Red.ToArgb(), map.Points1(2).Color.ToArgb())
+                         map.ToolStripTextBox2.Text = "1"
+                     End Sub)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() Assert.Equal(ColorTranslator.FromOle(ColSet1(1)).ToArgb(), map.Points1(2).Color.ToArgb()))
+    End Sub
+
+    ' File > Open Template draws each line's segment x1,y1,x2,y2; a second template is refused,
+    ' and a line that is no segment is reported.
+    <Fact>
+    Public Sub TemplateDrawsItsSegmentsOnce()
+        Dim template = Path.Combine(Path.GetTempPath(), "map-template.dht")
+        Dim map As XYGraph1 = Nothing
+        For Each lines In {"100,300,150,350|90,280,90,360", "100,300"}
+            File.WriteAllLines(template, lines.Split("|"c))
+            UiThread.Run(Sub()
+                             map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                             map.BeginInvoke(Sub() map.OpenTemplateToolStripMenuItem.PerformClick())
+                         End Sub)
+            UiThread.Pump()
+            UiThread.Xdotool("type --delay 20 " & template)
+            UiThread.Xdotool("key Return")
+        Next
+        Assert.StartsWith("Open File Error: ", Assert.Single(CloseMessageBoxes()))
+        UiThread.Run(Sub()
+                         map = XYPlot(ArrayCount3 - 1)
+                         Assert.Equal(2, map.DrawLine5.Lines.Count)
+                         Dim s = map.DrawLine5.Lines(0)
+                         Assert.Equal({100.0, 300, 150, 350}, {s.StartPos.X, s.StartPos.Y, s.EndPos.X, s.EndPos.Y})
+                         map.BeginInvoke(Sub() map.OpenTemplateToolStripMenuItem.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        Assert.Equal({"Cannot Load Template: A template is already opened"}, CloseMessageBoxes())
+        File.Delete(template)
+    End Sub
+
 End Class
