@@ -9,4 +9,3 @@ Public Class ShowPicture1 : Inherits Form
 End Class
 Public Class boxoptions1 : Inherits Form : End Class
 Public Class Font2 : Inherits Form : End Class
-Public Class ResizePlot1 : Inherits Form : End Class

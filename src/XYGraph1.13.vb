@@ -115,6 +115,8 @@ Err_Handler:
 
         ' Any error ends the resize with no message, and PlotTitle is then skipped.
         On Error GoTo Err_Handler
+        ' The size chosen in cm, in pixels (GetPapsize5), or the whole window.
+        GetPapsize5() : winappSizexm = XL13 : winappSizeym = YL13 : WinMaxym = Autosizemap1
 
         If WindowState = FormWindowState.Normal Then
             TChart1.Dock = Windows.Forms.DockStyle.None

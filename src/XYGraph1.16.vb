@@ -137,6 +137,68 @@ L0:
         TChart1.Refresh()
     End Sub
 
+    Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
+        ToolMenuItemDeleteAll_Click()
+    End Sub
+
+    ''' <summary>Copy Diagram: the chart as a picture on the clipboard.</summary>
+    Private Sub CopyDiagramToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyDiagramToolStripMenuItem.Click
+        Using bmp As New Bitmap(TChart1.Width, TChart1.Height)
+            TChart1.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            Clipboard.SetImage(bmp)
+        End Using
+    End Sub
+
+    ''' <summary>Diagram Colour: the colour of the chart's panel.</summary>
+    Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
+        ColorDialog1.Color = TChart1.Chart.Panel.Color
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        TChart1.Chart.Panel.Color = ColorDialog1.Color
+        TChart1.Refresh()
+    End Sub
+
+    ''' <summary>Set Title: the map title (GraphTitle) PlotTitle shows; an empty answer keeps it.</summary>
+    Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetTitleToolStripMenuItem.Click
+        Dim answer As String = InputBox("Map title:", "Set Title", GraphTitle)
+        If answer = "" Then Exit Sub
+        GraphTitle = answer
+        PlotTitle()
+    End Sub
+
+    ''' <summary>Page Setup, Print Preview and Print Diagram: the chart on one page (PrintDocument1).</summary>
+    Private Sub Print_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem1.Click, ToolStripMenuItem2.Click, PrintDiagramToolStripMenuItem.Click
+        On Error GoTo L0
+        If PrintDocument1 Is Nothing Then PrintDocument1 = New Printing.PrintDocument() With {.DocumentName = Me.Text}
+        If sender Is ToolStripMenuItem1 Then
+            PageSetupDialog1 = New PageSetupDialog() With {.Document = PrintDocument1}
+            PageSetupDialog1.ShowDialog()
+        ElseIf sender Is ToolStripMenuItem2 Then
+            PrintPreviewDialog1 = New PrintPreviewDialog() With {.Document = PrintDocument1}
+            PrintPreviewDialog1.ShowDialog()
+        Else
+            PrintDialog1 = New PrintDialog() With {.Document = PrintDocument1}
+            If PrintDialog1.ShowDialog() = DialogResult.OK Then PrintDocument1.Print()
+        End If
+        Exit Sub
+L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Error")
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Using bmp As New Bitmap(TChart1.Width, TChart1.Height)
+            TChart1.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            Dim scale As Single = Math.Min(e.MarginBounds.Width / bmp.Width, e.MarginBounds.Height / bmp.Height)
+            e.Graphics.DrawImage(bmp, e.MarginBounds.X, e.MarginBounds.Y, bmp.Width * scale, bmp.Height * scale)
+        End Using
+    End Sub
+
+    ''' <summary>Symbol Descriptions: the symbol legend; Contents and About as on the main window.</summary>
+    Private Sub HelpItems_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click, ContentsToolStripMenuItem.Click, AboutContourMSToolStripMenuItem.Click
+        If sender Is SymbolDescriprtionsToolStripMenuItem Then SymbLeg1.Show()
+        If sender Is ContentsToolStripMenuItem Then MDIForm1.ContentsToolStripMenuItem.PerformClick()
+        If sender Is AboutContourMSToolStripMenuItem Then AboutBox1.ShowDialog()
+    End Sub
+
     ''' <summary>The draw colour: Color1 keeps it as NewColor; the drawing tools draw in these.</summary>
     Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DrawColorToolStripMenuItem.Click
         Color1()

@@ -608,7 +608,7 @@ err1:
         PenDraw1()
     End Sub
 
-    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+    Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click, BoxDraToolStripMenuItem.Click
         ' Seeds the dialog with the current width. A Cancel1 of -1 means the dialog was cancelled;
         ' it is reset to 0 so the next opening starts clear.
         LineWidth1 = LineWidth
@@ -623,7 +623,7 @@ err1:
         End If
     End Sub
 
-    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
+    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click, LineDrawToolStripMenuItem.Click
         LineWidth1 = LineWidth
         boxoptions1.ShowDialog()
         If Cancel1 = -1 Then
@@ -635,7 +635,7 @@ err1:
         End If
     End Sub
 
-    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, InsertTextToolStripMenuItem.Click
         On Error GoTo err1
         FontDialog1.ShowColor = True
         FontDialog1.ShowDialog()
@@ -660,11 +660,11 @@ err1:
 
     End Sub
 
-    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click, FontsToolStripMenuItem.Click
         ChangeFonts()
     End Sub
 
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click, SymbolToolStripMenuItem.Click
         SymbolText()
     End Sub
 

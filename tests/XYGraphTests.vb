@@ -173,7 +173,8 @@ Public Class XYGraphTests
         Return shown
     End Function
 
-    ' Options: border size 4, the grid, a label format and the ticks from SetTicks1 change the axes.
+    ' Options: border size 4, the grid, a label format and the ticks from SetTicks1 change the axes;
+    ' Resize Plot gives the chart the size chosen in cm.
     <Fact>
     Public Sub AxesFollowBorderGridLabelFormatAndTicks()
         Dim map As XYGraph1 = Nothing
@@ -197,6 +198,20 @@ Public Class XYGraphTests
         UiThread.Run(Sub()
                          Dim bottom = map.TChart1.Axes.Bottom
                          Assert.Equal((bottom.Maximum - bottom.Minimum) / 5, bottom.Increment, 6)
+                         map.BeginInvoke(Sub() map.ToolStripMenuItem10.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         MyProject.Forms.ResizePlot1.NumericUpDown1.Value = 10
+                         MyProject.Forms.ResizePlot1.NumericUpDown2.Value = 8
+                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
+                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Using g = map.CreateGraphics()
+                             Assert.Equal(CInt(10 / 2.54 * g.DpiX), map.TChart1.Width)
+                         End Using
                      End Sub)
     End Sub
 
