@@ -19,6 +19,10 @@ Partial Public Class XYGraph1
 
         ᣉ = e.X
         ᣊ = e.Y
+        ' The mode, pen and font the drawing tools chose; a text mode serves one click.
+        ul = UnDoDrawLine : uk = BoxDraw : ចᙂ = BoxHoldFilled : ᝈᙂ = EllipseDraw : ងᙂ = FilledEllipse : ᙋᙂ = SymbolHold : ᣟ = RectSelect
+        um = TextAnno : TextAnno = False : vv = drawcoltemp : ᣔ = LineWidth : ᣙ = LineStyle : uw = FillPattern : ᙇᙂ = SelSymbol1 : ᤙ = GlobStrike1
+        ᤗ = FontName1 : ᤀ = FontSize1 : us = FontBold : ᤚ = FontItalic : ᤛ = FontULine : vi = ColorTranslator.FromOle(FontColor1)
 
         If ᣟ Then
             CheckObject1(e.X, e.Y)
@@ -348,6 +352,9 @@ Partial Public Class XYGraph1
             ᣤ(ᢰ) = True
         End If
 
+        ' Undo, CompactObjects and AfterDraw's fills read the log and the shapes under these names.
+        Undo = ᝮᙂ : UndoObjType = wy : LineNumber = ᢰ : LineActive = ᣤ : TextNumber = uo : TextCollection = zd : UndoTextActive = ᣥ
+        lineCount = ᢰ : SymbolNum = ᙊᙂ : SymbolActive = ᣣ : NumberAnnoLines = ᢰ : ShapeFillStyle = ᣞ : HatchStyle1 = ᣚ : LineColor = ᣛ
         ' This keeps the normal path from running into the error label.
         Exit Sub
 

@@ -30,7 +30,7 @@ Partial Public Class XYGraph1
 L10: 
 			' Steps back past text entries whose annotation is no longer active, so a single undo
 			' always removes something still visible.
-			If UndoObjType(Undo) = "UndoText" And Not CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Tool).Active Then
+			If UndoObjType(Undo) = "UndoText" AndAlso Not CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Tool).Active Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L7: 
@@ -40,7 +40,7 @@ L7:
 				GoTo L10
 			End If
 L12: 
-			If UndoObjType(Undo) = "UndoLine" And Not LineActive(LineNumber) Then
+			If UndoObjType(Undo) = "UndoLine" AndAlso Not LineActive(LineNumber) Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L8: 
@@ -50,7 +50,7 @@ L8:
 				GoTo L12
 			End If
 L14: 
-			If UndoObjType(Undo) = "UndoSymbol" And Not SymbolActive(SymbolNum) Then
+			If UndoObjType(Undo) = "UndoSymbol" AndAlso Not SymbolActive(SymbolNum) Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L9: 

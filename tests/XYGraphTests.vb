@@ -274,4 +274,32 @@ Public Class XYGraphTests
         File.Delete(template)
     End Sub
 
+    ' The line tool draws a line on the chart by a drag, and Undo takes it away again.
+    <Fact>
+    Public Sub DrawnLineIsUndone()
+        Dim map As XYGraph1 = Nothing
+        Dim a, b As Point
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.WindowState = FormWindowState.Maximized
+                         map.BeginInvoke(Sub() map.ToolStripButton5.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub() MyProject.Forms.boxoptions1.Close())
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(90), map.Points1.CalcYPosValue(300)))
+                         b = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(140), map.Points1.CalcYPosValue(350)))
+                     End Sub)
+        UiThread.Xdotool("mousemove --sync " & a.X & " " & a.Y & " mousedown 1 mousemove --sync " & (a.X + b.X) \ 2 & " " & (a.Y + b.Y) \ 2 & " mousemove --sync " & b.X & " " & b.Y & " mouseup 1")
+        UiThread.Run(Sub()
+                         Assert.Equal(1, map.DrawLine1.Lines.Count)
+                         Assert.InRange(map.DrawLine1.Lines(0).StartPos.X, 88, 92)
+                         Assert.InRange(map.DrawLine1.Lines(0).EndPos.Y, 348, 352)
+                         Assert.True(map.UndoDrawToolStripMenuItem.Enabled)
+                         map.UndoDrawToolStripMenuItem.PerformClick()
+                         Assert.Equal(0, map.DrawLine1.Lines.Count)
+                     End Sub)
+    End Sub
+
 End Class
