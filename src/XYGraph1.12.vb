@@ -195,6 +195,8 @@ ErrorHandler:
         ' The line count is reset from the drawing tool, so lines drawn or removed on the chart
         ' are picked up here.
         lineCount = DrawLine1.Lines.Count
+        ReDim Preserve lineStartX(lineCount) : ReDim Preserve lineStartY(lineCount) : ReDim Preserve lineEndX(lineCount) : ReDim Preserve lineEndY(lineCount)
+        ReDim Preserve lineStartScreenX(lineCount) : ReDim Preserve lineStartScreenY(lineCount) : ReDim Preserve lineEndScreenX(lineCount) : ReDim Preserve lineEndScreenY(lineCount)
         For i = 1 To lineCount
             ' The tool's Lines collection starts at 0 and the arrays start at 1, hence i - 1.
             lineStartX(i) = DrawLine1.Lines.Item(i - 1).StartPos.X

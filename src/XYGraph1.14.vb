@@ -109,6 +109,16 @@ Partial Public Class XYGraph1
 
         CompactObjects()
 
+        ' The plan's lines are the shapes drawn: their ends (GetPositions; X, Y start, Z, T end)
+        ' with the kind and pen the chart's MouseDown logged for them.
+        PointNumber = lineCount
+        ReDim PointPosT(PointNumber) : ReDim PointPosX(PointNumber) : ReDim PointPosY(PointNumber) : ReDim PointPosZ(PointNumber) : ReDim PointSize(PointNumber)
+        ReDim PointColor(PointNumber) : ReDim PointDash(PointNumber) : ReDim PointWindowStyle(PointNumber) : ReDim PointFillStyle(PointNumber)
+        For i As Integer = 1 To PointNumber
+            PointPosX(i) = lineStartX(i) : PointPosY(i) = lineStartY(i) : PointPosZ(i) = lineEndX(i) : PointPosT(i) = lineEndY(i)
+            PointSize(i) = ᣕ(i) : PointColor(i) = ᣛ(i) : PointDash(i) = ᣝ(i) : PointWindowStyle(i) = ᣞ(i) : PointFillStyle(i) = ᣚ(i)
+        Next
+
         FileOpen(1, t_sFileName, OpenMode.Output)
 
         Cursor.Current = Cursors.WaitCursor
@@ -411,6 +421,12 @@ File_CantSave:
 
         FileClose(1)
         Cursor.Current = Cursors.Default
+
+        ' RedrawPlan2 draws the lines read, and MouseDown's log takes them as drawn shapes.
+        nlines = PointNumber : X1ep2 = PointPosX : Y1ep2 = PointPosY : X1ep3 = PointPosZ : Y1ep3 = PointPosT
+        LineColor1 = PointColor : LineThickness1 = PointSize : LineType1 = PointWindowStyle
+        ᢰ = PointNumber : ᣞ = PointWindowStyle : ᣛ = PointColor : ᣕ = PointSize : ᣝ = PointDash : ᣚ = PointFillStyle
+        ᣤ = Enumerable.Repeat(True, PointNumber + 1).ToArray() : LineActive = ᣤ : lineCount = PointNumber
 
         Call RedrawPlan()
         Exit Sub

@@ -332,6 +332,7 @@ PlotError:
         ClassAnnot(0) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
         ClassAnnot(0).Active = False
         Annotation1.Active = False
+        ReDim NWIAnnotation(0)
         ReDim ClassAnnotSaved(1)
         ClassAnnotSaved(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
         ClassAnnotSaved(1).Active = False

@@ -16,16 +16,15 @@ Namespace Steema.TeeChart.Drawing
         Stretch = 1
     End Enum
 
-    ''' <summary>A point in axis values (DrawLine items keep their ends this way).</summary>
-    Public Class PointDouble
+    ''' <summary>A point in axis values (DrawLine items keep their ends this way); a value, as the
+    ''' code declares it without New and sets its X and Y.</summary>
+    Public Structure PointDouble
         Public Property X As Double
         Public Property Y As Double
-        Public Sub New()
-        End Sub
         Public Sub New(x As Double, y As Double)
             Me.X = x : Me.Y = y
         End Sub
-    End Class
+    End Structure
 
     ''' <summary>Base of the chart parts that are components (the tools).</summary>
     Public Class TeeBase

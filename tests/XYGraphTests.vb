@@ -274,13 +274,11 @@ Public Class XYGraphTests
         File.Delete(template)
     End Sub
 
-    ' The line tool draws a line on the chart by a drag, and Undo takes it away again.
-    <Fact>
-    Public Sub DrawnLineIsUndone()
-        Dim map As XYGraph1 = Nothing
+    ''' <summary>Arms the line tool (its options dialog closed as it opens) and drags a line from
+    ''' (x1, y1) to (x2, y2) in axis values on the maximized map.</summary>
+    Private Shared Sub DragLine(map As XYGraph1, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
         Dim a, b As Point
         UiThread.Run(Sub()
-                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
                          map.WindowState = FormWindowState.Maximized
                          map.BeginInvoke(Sub() map.ToolStripButton5.PerformClick())
                      End Sub)
@@ -288,10 +286,18 @@ Public Class XYGraphTests
         UiThread.Run(Sub() MyProject.Forms.boxoptions1.Close())
         UiThread.Pump()
         UiThread.Run(Sub()
-                         a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(90), map.Points1.CalcYPosValue(300)))
-                         b = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(140), map.Points1.CalcYPosValue(350)))
+                         a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x1), map.Points1.CalcYPosValue(y1)))
+                         b = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x2), map.Points1.CalcYPosValue(y2)))
                      End Sub)
         UiThread.Xdotool("mousemove --sync " & a.X & " " & a.Y & " mousedown 1 mousemove --sync " & (a.X + b.X) \ 2 & " " & (a.Y + b.Y) \ 2 & " mousemove --sync " & b.X & " " & b.Y & " mouseup 1")
+    End Sub
+
+    ' The line tool draws a line on the chart by a drag, and Undo takes it away again.
+    <Fact>
+    Public Sub DrawnLineIsUndone()
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
+        DragLine(map, 90, 300, 140, 350)
         UiThread.Run(Sub()
                          Assert.Equal(1, map.DrawLine1.Lines.Count)
                          Assert.InRange(map.DrawLine1.Lines(0).StartPos.X, 88, 92)
@@ -300,6 +306,37 @@ Public Class XYGraphTests
                          map.UndoDrawToolStripMenuItem.PerformClick()
                          Assert.Equal(0, map.DrawLine1.Lines.Count)
                      End Sub)
+    End Sub
+
+    ' Save Plan writes the drawn line to the .pln file, and Open Plan on another map draws it again.
+    <Fact>
+    Public Sub DrawnLineIsSavedInThePlanAndOpensAgain()
+        Dim plan = Path.Combine(Path.GetTempPath(), "map-plan.pln")
+        File.Delete(plan)
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
+        DragLine(map, 90, 300, 140, 350)
+        For Each item In {"save", "open"}
+            UiThread.Run(Sub()
+                             If item = "open" Then map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                             Dim menu = If(item = "save", map.ToolStripMenuItem12, map.ToolStripMenuItem14)
+                             map.BeginInvoke(Sub() menu.PerformClick())
+                         End Sub)
+            UiThread.Pump()
+            UiThread.Xdotool("type --delay 20 " & plan)
+            UiThread.Xdotool("key Return")
+        Next
+        Dim lines = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
+        Dim at = Array.IndexOf(lines, "[Lines]")
+        Assert.Equal("1", lines(at + 1))
+        Assert.Equal({"Black", "0", "Line"}, lines.Skip(at + 7).Take(3))
+        UiThread.Run(Sub()
+                         Assert.Equal(1, map.DrawLine1.Lines.Count)
+                         Dim s = map.DrawLine1.Lines(0)
+                         Assert.Equal({CDbl(lines(at + 3)), CDbl(lines(at + 4)), CDbl(lines(at + 5)), CDbl(lines(at + 2))}, {s.StartPos.X, s.StartPos.Y, s.EndPos.X, s.EndPos.Y})
+                         Assert.InRange(s.StartPos.X, 88, 92)
+                     End Sub)
+        File.Delete(plan)
     End Sub
 
 End Class
