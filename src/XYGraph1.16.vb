@@ -52,7 +52,7 @@ L0:
     ''' turns red (FlexCell1_RowColChange).</summary>
     Public Sub PopupPoints()
         Dim f As New Form With {.Text = "Points - " & Me.Text, .Size = New Size(460, 320), .ShowInTaskbar = False}
-        Dim g As New FlexCell.Grid With {.Dock = DockStyle.Fill, .Rows = NumOfSym + 1, .Cols = 5}
+        Dim g As New FlexCell.Grid With {.Dock = DockStyle.Fill, .Cols = 5, .Rows = NumOfSym + 1}
         g.Cell(0, 1).Text = "ID" : g.Cell(0, 2).Text = "Name" : g.Cell(0, 3).Text = "X" : g.Cell(0, 4).Text = "Y"
         For i As Integer = 0 To NumOfSym - 1
             g.Cell(i + 1, 1).Text = SortSamples(i) : g.Cell(i + 1, 2).Text = SortNames(i)

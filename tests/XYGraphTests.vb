@@ -216,7 +216,8 @@ Public Class XYGraphTests
     End Sub
 
     ' A click on a point marks it with a square and, with the callout on, names it; Enter in the
-    ' go-to box turns point N red and the one chosen before back to its colour.
+    ' go-to box turns point N red and the one chosen before back to its colour, as does a row
+    ' chosen in the point list.
     <Fact>
     Public Sub ClickedOrChosenPointIsMarked()
         Dim map As XYGraph1 = Nothing
@@ -242,7 +243,16 @@ Public Class XYGraphTests
                          map.ToolStripTextBox2.Text = "1"
                      End Sub)
         UiThread.Xdotool("key Return")
-        UiThread.Run(Sub() Assert.Equal(ColorTranslator.FromOle(ColSet1(1)).ToArgb(), map.Points1(2).Color.ToArgb()))
+        UiThread.Run(Sub()
+                         Assert.Equal(ColorTranslator.FromOle(ColSet1(1)).ToArgb(), map.Points1(2).Color.ToArgb())
+                         map.ToolStripButton1.PerformClick()
+                         Dim list = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text.StartsWith("Points - "))
+                         Dim g = DirectCast(list.Controls(0), Grid)
+                         Assert.Equal({"S4", "granite", "95.4", "365"}, Enumerable.Range(1, 4).Select(Function(c) g.Cell(4, c).Text))
+                         g.Cell(4, 1).SetFocus()
+                         Assert.Equal(System.Drawing.Color.Red.ToArgb(), map.Points1(3).Color.ToArgb())
+                         list.Close()
+                     End Sub)
     End Sub
 
     ' File > Open Template draws each line's segment x1,y1,x2,y2; a second template is refused,
