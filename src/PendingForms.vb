@@ -7,5 +7,4 @@ Public Class dbases : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
 End Class
-Public Class boxoptions1 : Inherits Form : End Class
 Public Class Font2 : Inherits Form : End Class

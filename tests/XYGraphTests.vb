@@ -284,7 +284,7 @@ Public Class XYGraphTests
         File.Delete(template)
     End Sub
 
-    ''' <summary>Arms the line tool (its options dialog closed as it opens) and drags a line from
+    ''' <summary>Arms the line tool (its options taken as they are) and drags a line from
     ''' (x1, y1) to (x2, y2) in axis values on the maximized map.</summary>
     Private Shared Sub DragLine(map As XYGraph1, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
         Dim a, b As Point
@@ -293,7 +293,7 @@ Public Class XYGraphTests
                          map.BeginInvoke(Sub() map.ToolStripButton5.PerformClick())
                      End Sub)
         UiThread.Pump()
-        UiThread.Run(Sub() MyProject.Forms.boxoptions1.Close())
+        UiThread.Run(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
         UiThread.Pump()
         UiThread.Run(Sub()
                          a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x1), map.Points1.CalcYPosValue(y1)))
