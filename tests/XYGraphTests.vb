@@ -259,9 +259,9 @@ Public Class XYGraphTests
     ' and a line that is no segment is reported.
     <Fact>
     Public Sub TemplateDrawsItsSegmentsOnce()
-        Dim template = Path.Combine(Path.GetTempPath(), "map-template.dht")
         Dim map As XYGraph1 = Nothing
         For Each lines In {"100,300,150,350|90,280,90,360", "100,300"}
+            Dim template = Path.Combine(Path.GetTempPath(), "map-template" & lines.Length & ".dht")
             File.WriteAllLines(template, lines.Split("|"c))
             UiThread.Run(Sub()
                              map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
@@ -281,7 +281,7 @@ Public Class XYGraphTests
                      End Sub)
         UiThread.Pump()
         Assert.Equal({"Cannot Load Template: A template is already opened"}, CloseMessageBoxes())
-        File.Delete(template)
+        Array.ForEach(Directory.GetFiles(Path.GetTempPath(), "map-template*.dht"), AddressOf File.Delete)
     End Sub
 
     ''' <summary>Arms the line tool (its options taken as they are) and drags a line from
@@ -347,6 +347,35 @@ Public Class XYGraphTests
                          Assert.InRange(s.StartPos.X, 88, 92)
                      End Sub)
         File.Delete(plan)
+    End Sub
+
+    ' The text tool puts an editable "Enter Text" box in the chosen font where the chart is
+    ' clicked, and Undo takes it away again; the zoom box zooms the axes about their middle.
+    <Fact>
+    Public Sub TextIsPlacedAndUndoneAndTheZoomBoxZooms()
+        Dim map As XYGraph1 = Nothing
+        Dim p As Point
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.WindowState = FormWindowState.Maximized
+                         map.BeginInvoke(Sub() map.ToolStripButton7.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() p = New Point(map.Points1.CalcXPosValue(100), map.Points1.CalcYPosValue(320)))
+        UiThread.Click(map.TChart1, New Rectangle(p, New Size(1, 1)))
+        UiThread.Run(Sub()
+                         Dim text = map.TChart1.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool).Last()
+                         Assert.Equal("Enter Text", text.Text)
+                         Assert.True(text.Active)
+                         Assert.Equal(p.X, text.Left)
+                         map.UndoDrawToolStripMenuItem.PerformClick()
+                         Assert.DoesNotContain(text, map.TChart1.Tools)
+                         map.ToolStripTextBox1.Text = "200"
+                         map.ToolStripTextBox1.Focus()
+                     End Sub)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() Assert.Equal((150 - 80.1) / 2, map.TChart1.Axes.Bottom.Maximum - map.TChart1.Axes.Bottom.Minimum, 3))
     End Sub
 
 End Class
