@@ -1,3 +1,2 @@
 ' Placeholders for dialogs whose issues have not brought them in yet; each is deleted here when
 ' its real form is written.
-Public Class SetTicks1 : Inherits Form : End Class

@@ -195,6 +195,8 @@ ErrorHandler:
         ' The line count is reset from the drawing tool, so lines drawn or removed on the chart
         ' are picked up here.
         lineCount = DrawLine1.Lines.Count
+        ReDim Preserve lineStartX(lineCount) : ReDim Preserve lineStartY(lineCount) : ReDim Preserve lineEndX(lineCount) : ReDim Preserve lineEndY(lineCount)
+        ReDim Preserve lineStartScreenX(lineCount) : ReDim Preserve lineStartScreenY(lineCount) : ReDim Preserve lineEndScreenX(lineCount) : ReDim Preserve lineEndScreenY(lineCount)
         For i = 1 To lineCount
             ' The tool's Lines collection starts at 0 and the arrays start at 1, hence i - 1.
             lineStartX(i) = DrawLine1.Lines.Item(i - 1).StartPos.X
@@ -352,6 +354,8 @@ ErrorHandler:
         templateCount = tempcnt
         sr2.Close()
         fs2.Close()
+        ' PlotTemplate draws the segments from these.
+        tempX1 = templateValue1 : tempY1 = templateValue2 : tempX2 = templateValue3 : tempY2 = templateValue4 : TempOverCount = templateCount
         PlotTemplate()
         ' Set only after PlotTemplate returns, so a failed load does not block another try.
         templateOpened = -1

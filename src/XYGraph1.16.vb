@@ -52,7 +52,7 @@ L0:
     ''' turns red (FlexCell1_RowColChange).</summary>
     Public Sub PopupPoints()
         Dim f As New Form With {.Text = "Points - " & Me.Text, .Size = New Size(460, 320), .ShowInTaskbar = False}
-        Dim g As New FlexCell.Grid With {.Dock = DockStyle.Fill, .Rows = NumOfSym + 1, .Cols = 5}
+        Dim g As New FlexCell.Grid With {.Dock = DockStyle.Fill, .Cols = 5, .Rows = NumOfSym + 1}
         g.Cell(0, 1).Text = "ID" : g.Cell(0, 2).Text = "Name" : g.Cell(0, 3).Text = "X" : g.Cell(0, 4).Text = "Y"
         For i As Integer = 0 To NumOfSym - 1
             g.Cell(i + 1, 1).Text = SortSamples(i) : g.Cell(i + 1, 2).Text = SortNames(i)
@@ -96,6 +96,113 @@ L0:
             f.Controls.Add(b)
         Next
         f.Show()
+    End Sub
+
+    ''' <summary>Border sizes 2, 4 and 5, as items 5 and 7 set 1 and 3.</summary>
+    Private Sub BorderSize_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem6.Click, ToolStripMenuItem8.Click, ToolStripMenuItem9.Click
+        For Each item As ToolStripMenuItem In {ToolStripMenuItem5, ToolStripMenuItem6, ToolStripMenuItem7, ToolStripMenuItem8, ToolStripMenuItem9}
+            item.Checked = item Is sender
+        Next
+        BordSize1 = Val(CType(sender, ToolStripMenuItem).Text)
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    ''' <summary>Show Grid and Tick Marks turn their item's check over; InitXY reads the checks.</summary>
+    Private Sub GridOrTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click, TickMarksToolStripMenuItem.Click
+        CType(sender, ToolStripMenuItem).Checked = Not CType(sender, ToolStripMenuItem).Checked
+        TickMarksOn = TickMarksToolStripMenuItem.Checked
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    ''' <summary>The axis label font, as the title font item sets the title's (AxesFont* globals).</summary>
+    Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
+        FontDialog1.ShowColor = True
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        AxesFont1 = FontDialog1.Font.Name : AxesFontSize1 = FontDialog1.Font.Size
+        AxesFontBold1 = FontDialog1.Font.Bold : AxesFontItalic1 = FontDialog1.Font.Italic
+        AxesFontUnderline1 = FontDialog1.Font.Underline : AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
+        AxesFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+        BColor = FontDialog1.Color
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    ''' <summary>Point labels: the sample IDs, the rock names, or the chart's own (the Y values).</summary>
+    Private Sub PointLabels_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SampleToolStripMenuItem.Click, RocknameToolStripMenuItem.Click, StandardToolStripMenuItem.Click
+        CodeNumber = If(sender Is RocknameToolStripMenuItem, SortNames, SortSamples)
+        ShowYT = sender IsNot StandardToolStripMenuItem
+        Points1.Marks.Visible = True
+        TChart1.Refresh()
+    End Sub
+
+    Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
+        ToolMenuItemDeleteAll_Click()
+    End Sub
+
+    ''' <summary>Copy Diagram: the chart as a picture on the clipboard.</summary>
+    Private Sub CopyDiagramToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyDiagramToolStripMenuItem.Click
+        Using bmp As New Bitmap(TChart1.Width, TChart1.Height)
+            TChart1.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            Clipboard.SetImage(bmp)
+        End Using
+    End Sub
+
+    ''' <summary>Diagram Colour: the colour of the chart's panel.</summary>
+    Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
+        ColorDialog1.Color = TChart1.Chart.Panel.Color
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        TChart1.Chart.Panel.Color = ColorDialog1.Color
+        TChart1.Refresh()
+    End Sub
+
+    ''' <summary>Set Title: the map title (GraphTitle) PlotTitle shows; an empty answer keeps it.</summary>
+    Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetTitleToolStripMenuItem.Click
+        Dim answer As String = InputBox("Map title:", "Set Title", GraphTitle)
+        If answer = "" Then Exit Sub
+        GraphTitle = answer
+        PlotTitle()
+    End Sub
+
+    ''' <summary>Page Setup, Print Preview and Print Diagram: the chart on one page (PrintDocument1).</summary>
+    Private Sub Print_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem1.Click, ToolStripMenuItem2.Click, PrintDiagramToolStripMenuItem.Click
+        On Error GoTo L0
+        If PrintDocument1 Is Nothing Then PrintDocument1 = New Printing.PrintDocument() With {.DocumentName = Me.Text}
+        If sender Is ToolStripMenuItem1 Then
+            PageSetupDialog1 = New PageSetupDialog() With {.Document = PrintDocument1}
+            PageSetupDialog1.ShowDialog()
+        ElseIf sender Is ToolStripMenuItem2 Then
+            PrintPreviewDialog1 = New PrintPreviewDialog() With {.Document = PrintDocument1}
+            PrintPreviewDialog1.ShowDialog()
+        Else
+            PrintDialog1 = New PrintDialog() With {.Document = PrintDocument1}
+            If PrintDialog1.ShowDialog() = DialogResult.OK Then PrintDocument1.Print()
+        End If
+        Exit Sub
+L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Error")
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Using bmp As New Bitmap(TChart1.Width, TChart1.Height)
+            TChart1.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            Dim scale As Single = Math.Min(e.MarginBounds.Width / bmp.Width, e.MarginBounds.Height / bmp.Height)
+            e.Graphics.DrawImage(bmp, e.MarginBounds.X, e.MarginBounds.Y, bmp.Width * scale, bmp.Height * scale)
+        End Using
+    End Sub
+
+    ''' <summary>Symbol Descriptions: the symbol legend; Contents and About as on the main window.</summary>
+    Private Sub HelpItems_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click, ContentsToolStripMenuItem.Click, AboutContourMSToolStripMenuItem.Click
+        If sender Is SymbolDescriprtionsToolStripMenuItem Then SymbLeg1.Show()
+        If sender Is ContentsToolStripMenuItem Then MDIForm1.ContentsToolStripMenuItem.PerformClick()
+        If sender Is AboutContourMSToolStripMenuItem Then AboutBox1.ShowDialog()
+    End Sub
+
+    ''' <summary>The draw colour: Color1 keeps it as NewColor; the drawing tools draw in these.</summary>
+    Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DrawColorToolStripMenuItem.Click
+        Color1()
+        drawcoltemp = NewColor : AxisFontColor = NewColor : vv = NewColor
     End Sub
 
 End Class

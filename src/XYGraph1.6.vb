@@ -332,6 +332,7 @@ PlotError:
         ClassAnnot(0) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
         ClassAnnot(0).Active = False
         Annotation1.Active = False
+        ReDim NWIAnnotation(0)
         ReDim ClassAnnotSaved(1)
         ClassAnnotSaved(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
         ClassAnnotSaved(1).Active = False
@@ -375,6 +376,7 @@ PlotError:
         LegendAssignment = True
         OtherFontColor = System.Drawing.ColorTranslator.FromOle(FontColor1)
         ChartLineColor = System.Drawing.Color.Black
+        NewColor = ChartLineColor : drawcoltemp = NewColor : AxisFontColor = NewColor : vv = NewColor
         HatchFill = System.Drawing.Drawing2D.HatchStyle.Horizontal
         ChartLineDash = System.Drawing.Drawing2D.DashStyle.Solid
         ChartLineSize = 1

@@ -161,4 +161,221 @@ Public Class XYGraphTests
                      End Sub)
     End Sub
 
+    ''' <summary>Closes the message boxes open now; gives back each one's "title: text".</summary>
+    Private Shared Function CloseMessageBoxes() As List(Of String)
+        Dim shown As New List(Of String)
+        UiThread.Run(Sub()
+                         For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                             shown.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                             f.Close()
+                         Next
+                     End Sub)
+        Return shown
+    End Function
+
+    ' Options: border size 4, the grid, a label format and the ticks from SetTicks1 change the axes;
+    ' Resize Plot gives the chart the size chosen in cm.
+    <Fact>
+    Public Sub AxesFollowBorderGridLabelFormatAndTicks()
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.ToolStripMenuItem8.PerformClick()
+                         Assert.Equal(4, map.TChart1.Axes.Bottom.AxisPen.Width)
+                         Assert.Equal({False, False, False, True, False}, {map.ToolStripMenuItem5.Checked, map.ToolStripMenuItem6.Checked, map.ToolStripMenuItem7.Checked, map.ToolStripMenuItem8.Checked, map.ToolStripMenuItem9.Checked})
+                         map.ShowGridToolStripMenuItem.PerformClick()
+                         Assert.True(map.TChart1.Axes.Left.Grid.Visible)
+                         map.ToolStripMenuItem22.PerformClick()
+                         Assert.Equal("0.0", map.TChart1.Axes.Bottom.Labels.ValueFormat)
+                         map.BeginInvoke(Sub() map.ToolStripMenuItem25.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         MyProject.Forms.SetTicks1.NumericUpDown1.Value = 5
+                         MyProject.Forms.SetTicks1.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Dim bottom = map.TChart1.Axes.Bottom
+                         Assert.Equal((bottom.Maximum - bottom.Minimum) / 5, bottom.Increment, 6)
+                         map.BeginInvoke(Sub() map.ToolStripMenuItem10.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         MyProject.Forms.ResizePlot1.TextBox1.Text = "10"
+                         MyProject.Forms.ResizePlot1.TextBox2.Text = "8"
+                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
+                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Using g = map.CreateGraphics()
+                             Assert.Equal(CInt(10 / 2.54 * g.DpiX), map.TChart1.Width)
+                         End Using
+                     End Sub)
+    End Sub
+
+    ' A click on a point marks it with a square and, with the callout on, names it; Enter in the
+    ' go-to box turns point N red and the one chosen before back to its colour, as does a row
+    ' chosen in the point list.
+    <Fact>
+    Public Sub ClickedOrChosenPointIsMarked()
+        Dim map As XYGraph1 = Nothing
+        Dim px As Point
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.WindowState = FormWindowState.Maximized
+                         map.ToolStripMenuItem13.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub() px = New Point(map.Points1.CalcXPosValue(120.5), map.Points1.CalcYPosValue(340)))
+        UiThread.Click(map.TChart1, New Rectangle(px, New Size(1, 1)))
+        UiThread.Run(Sub()
+                         Dim square = map.DrawLine6.Lines(0)
+                         Assert.True(square.StartPos.X < 120.5 And square.EndPos.X > 120.5)
+                         Assert.Contains("ID: S1", map.TChart1.Tools.OfType(Of Steema.TeeChart.Tools.Annotation).Last(Function(a) a.Active).Text)
+                         map.ToolStripTextBox2.Text = "3"
+                         map.ToolStripTextBox2.Focus()
+                     End Sub)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal(System.Drawing.Color.Red.ToArgb(), map.Points1(2).Color.ToArgb())
+                         map.ToolStripTextBox2.Text = "1"
+                     End Sub)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal(ColorTranslator.FromOle(ColSet1(1)).ToArgb(), map.Points1(2).Color.ToArgb())
+                         map.ToolStripButton1.PerformClick()
+                         Dim list = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text.StartsWith("Points - "))
+                         Dim g = DirectCast(list.Controls(0), Grid)
+                         Assert.Equal({"S4", "granite", "95.4", "365"}, Enumerable.Range(1, 4).Select(Function(c) g.Cell(4, c).Text))
+                         g.Cell(4, 1).SetFocus()
+                         Assert.Equal(System.Drawing.Color.Red.ToArgb(), map.Points1(3).Color.ToArgb())
+                         list.Close()
+                     End Sub)
+    End Sub
+
+    ' File > Open Template draws each line's segment x1,y1,x2,y2; a second template is refused,
+    ' and a line that is no segment is reported.
+    <Fact>
+    Public Sub TemplateDrawsItsSegmentsOnce()
+        Dim map As XYGraph1 = Nothing
+        For Each lines In {"100,300,150,350|90,280,90,360", "100,300"}
+            Dim template = Path.Combine(Path.GetTempPath(), "map-template" & lines.Length & ".dht")
+            File.WriteAllLines(template, lines.Split("|"c))
+            UiThread.Run(Sub()
+                             map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                             map.BeginInvoke(Sub() map.OpenTemplateToolStripMenuItem.PerformClick())
+                         End Sub)
+            UiThread.Pump()
+            UiThread.Xdotool("type --delay 20 " & template)
+            UiThread.Xdotool("key Return")
+        Next
+        Assert.StartsWith("Open File Error: ", Assert.Single(CloseMessageBoxes()))
+        UiThread.Run(Sub()
+                         map = XYPlot(ArrayCount3 - 1)
+                         Assert.Equal(2, map.DrawLine5.Lines.Count)
+                         Dim s = map.DrawLine5.Lines(0)
+                         Assert.Equal({100.0, 300, 150, 350}, {s.StartPos.X, s.StartPos.Y, s.EndPos.X, s.EndPos.Y})
+                         map.BeginInvoke(Sub() map.OpenTemplateToolStripMenuItem.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        Assert.Equal({"Cannot Load Template: A template is already opened"}, CloseMessageBoxes())
+        Array.ForEach(Directory.GetFiles(Path.GetTempPath(), "map-template*.dht"), AddressOf File.Delete)
+    End Sub
+
+    ''' <summary>Arms the line tool (its options taken as they are) and drags a line from
+    ''' (x1, y1) to (x2, y2) in axis values on the maximized map.</summary>
+    Private Shared Sub DragLine(map As XYGraph1, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
+        Dim a, b As Point
+        UiThread.Run(Sub()
+                         map.WindowState = FormWindowState.Maximized
+                         map.BeginInvoke(Sub() map.ToolStripButton5.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x1), map.Points1.CalcYPosValue(y1)))
+                         b = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x2), map.Points1.CalcYPosValue(y2)))
+                     End Sub)
+        UiThread.Xdotool("mousemove --sync " & a.X & " " & a.Y & " mousedown 1 mousemove --sync " & (a.X + b.X) \ 2 & " " & (a.Y + b.Y) \ 2 & " mousemove --sync " & b.X & " " & b.Y & " mouseup 1")
+    End Sub
+
+    ' The line tool draws a line on the chart by a drag, and Undo takes it away again.
+    <Fact>
+    Public Sub DrawnLineIsUndone()
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
+        DragLine(map, 90, 300, 140, 350)
+        UiThread.Run(Sub()
+                         Assert.Equal(1, map.DrawLine1.Lines.Count)
+                         Assert.InRange(map.DrawLine1.Lines(0).StartPos.X, 88, 92)
+                         Assert.InRange(map.DrawLine1.Lines(0).EndPos.Y, 348, 352)
+                         Assert.True(map.UndoDrawToolStripMenuItem.Enabled)
+                         map.UndoDrawToolStripMenuItem.PerformClick()
+                         Assert.Equal(0, map.DrawLine1.Lines.Count)
+                     End Sub)
+    End Sub
+
+    ' Save Plan writes the drawn line to the .pln file, and Open Plan on another map draws it again.
+    <Fact>
+    Public Sub DrawnLineIsSavedInThePlanAndOpensAgain()
+        Dim plan = Path.Combine(Path.GetTempPath(), "map-plan.pln")
+        File.Delete(plan)
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
+        DragLine(map, 90, 300, 140, 350)
+        For Each item In {"save", "open"}
+            UiThread.Run(Sub()
+                             If item = "open" Then map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                             Dim menu = If(item = "save", map.ToolStripMenuItem12, map.ToolStripMenuItem14)
+                             map.BeginInvoke(Sub() menu.PerformClick())
+                         End Sub)
+            UiThread.Pump()
+            UiThread.Xdotool("type --delay 20 " & plan)
+            UiThread.Xdotool("key Return")
+        Next
+        Dim lines = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
+        Dim at = Array.IndexOf(lines, "[Lines]")
+        Assert.Equal("1", lines(at + 1))
+        Assert.Equal({"Black", "0", "Line"}, lines.Skip(at + 7).Take(3))
+        UiThread.Run(Sub()
+                         Assert.Equal(1, map.DrawLine1.Lines.Count)
+                         Dim s = map.DrawLine1.Lines(0)
+                         Assert.Equal({CDbl(lines(at + 3)), CDbl(lines(at + 4)), CDbl(lines(at + 5)), CDbl(lines(at + 2))}, {s.StartPos.X, s.StartPos.Y, s.EndPos.X, s.EndPos.Y})
+                         Assert.InRange(s.StartPos.X, 88, 92)
+                     End Sub)
+        File.Delete(plan)
+    End Sub
+
+    ' The text tool puts an editable "Enter Text" box in the chosen font where the chart is
+    ' clicked, and Undo takes it away again; the zoom box zooms the axes about their middle.
+    <Fact>
+    Public Sub TextIsPlacedAndUndoneAndTheZoomBoxZooms()
+        Dim map As XYGraph1 = Nothing
+        Dim p As Point
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.WindowState = FormWindowState.Maximized
+                         map.BeginInvoke(Sub() map.ToolStripButton7.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() p = New Point(map.Points1.CalcXPosValue(100), map.Points1.CalcYPosValue(320)))
+        UiThread.Click(map.TChart1, New Rectangle(p, New Size(1, 1)))
+        UiThread.Run(Sub()
+                         Dim text = map.TChart1.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool).Last()
+                         Assert.Equal("Enter Text", text.Text)
+                         Assert.True(text.Active)
+                         Assert.Equal(p.X, text.Left)
+                         map.UndoDrawToolStripMenuItem.PerformClick()
+                         Assert.DoesNotContain(text, map.TChart1.Tools)
+                         map.ToolStripTextBox1.Text = "200"
+                         map.ToolStripTextBox1.Focus()
+                     End Sub)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() Assert.Equal((150 - 80.1) / 2, map.TChart1.Axes.Bottom.Maximum - map.TChart1.Axes.Bottom.Minimum, 3))
+    End Sub
+
 End Class
