@@ -253,6 +253,7 @@ Dang:
         SaveSetting("LogplotMS", "Paths", "Petrographic", dbasePathpet)
         SaveSetting("LogplotMS", "Paths", "Geochemical", dbasePathgchem)
         SaveSetting("LogplotMS", "Paths", "RFMinerals", dbasePathrfmin)
+        SaveSetting("LogplotMS", "Paths", "XRD", dbasePathxrd)
         SaveSetting("LogplotMS", "Options", "Symbol Solid", SymbolSolid)
         SaveSetting("LogplotMS", "Options", "Tickmarks", Tickmarks1)
         SaveSetting("LogplotMS", "Options", "FieldLines", Fieldlines1)

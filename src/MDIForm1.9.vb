@@ -373,6 +373,16 @@ errhand:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default       'Normal Cursor
     End Sub
     Private Sub LettersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LettersToolStripMenuItem.Click
+        ColHead1 = "Letters"
+        LettersToolStripMenuItem.Checked = True
+        NumbersToolStripMenuItem.Checked = False
+        If TypeOf ActiveMdiChild Is Main1 Then CType(ActiveMdiChild, Main1).SetColHeads(True)
+    End Sub
+    Private Sub NumbersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumbersToolStripMenuItem.Click
+        ColHead1 = "Numbers"
+        LettersToolStripMenuItem.Checked = False
+        NumbersToolStripMenuItem.Checked = True
+        If TypeOf ActiveMdiChild Is Main1 Then CType(ActiveMdiChild, Main1).SetColHeads(False)
     End Sub
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         AboutBox1.Show()

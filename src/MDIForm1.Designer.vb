@@ -250,7 +250,6 @@ Partial Class MDIForm1
         Me.mnuSave.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.S), System.Windows.Forms.Keys)
         Me.mnuSave.Size = New System.Drawing.Size(165, 22)
         Me.mnuSave.Text = "&Save"
-        Me.mnuSave.Visible = False
         '
         'mnuSaveAs
         '
@@ -343,13 +342,11 @@ Partial Class MDIForm1
         Me.UndoToolStripMenuItem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Z), System.Windows.Forms.Keys)
         Me.UndoToolStripMenuItem.Size = New System.Drawing.Size(191, 22)
         Me.UndoToolStripMenuItem.Text = "&Undo"
-        Me.UndoToolStripMenuItem.Visible = False
         '
         'ToolStripSeparator6
         '
         Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
         Me.ToolStripSeparator6.Size = New System.Drawing.Size(188, 6)
-        Me.ToolStripSeparator6.Visible = False
         '
         'CutToolStripMenuItem
         '
@@ -607,11 +604,9 @@ Partial Class MDIForm1
         'ColumnHeadersToolStripMenuItem
         '
         Me.ColumnHeadersToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LettersToolStripMenuItem, Me.NumbersToolStripMenuItem})
-        Me.ColumnHeadersToolStripMenuItem.Enabled = False
         Me.ColumnHeadersToolStripMenuItem.Name = "ColumnHeadersToolStripMenuItem"
         Me.ColumnHeadersToolStripMenuItem.Size = New System.Drawing.Size(163, 22)
         Me.ColumnHeadersToolStripMenuItem.Text = "Column Headers"
-        Me.ColumnHeadersToolStripMenuItem.Visible = False
         '
         'LettersToolStripMenuItem
         '
@@ -713,7 +708,6 @@ Partial Class MDIForm1
         Me.AutoColorsToolStripMenuItem.Name = "AutoColorsToolStripMenuItem"
         Me.AutoColorsToolStripMenuItem.Size = New System.Drawing.Size(146, 22)
         Me.AutoColorsToolStripMenuItem.Text = "Auto Colors"
-        Me.AutoColorsToolStripMenuItem.Visible = False
         '
         'ToolStripMenuItem6
         '

@@ -7,7 +7,9 @@ Partial Public Class Main1
         On Error GoTo MainError1
         Select Case ColHead1
             Case "Numbers"
+                SetColHeads(False)
             Case "Letters"
+                SetColHeads(True)
         End Select
 
         ' The active child's Tag holds its FState index. Any error here, such as no active child,
@@ -16,6 +18,13 @@ Partial Public Class Main1
 
         Exit Sub
 MainError1:
+    End Sub
+
+    ''' <summary>Heads columns 1 to 100 with letters (A to CV) or with numbers.</summary>
+    Friend Sub SetColHeads(ByVal letters As Boolean)
+        For i = 1 To 100
+            Grid1.Cell(0, i).Text = If(letters, If(i > 26, Chr(64 + (i - 1) \ 26), "") & Chr(65 + (i - 1) Mod 26), CStr(i))
+        Next
     End Sub
 
     Private Sub Main1_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -53,12 +62,12 @@ MainError1:
 
             If Answer = DialogResult.Yes Then
                 Dim SaveFileDialog As New SaveFileDialog()
-                SaveFileDialog.Filter = "LogplotMS File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
+                SaveFileDialog.Filter = "Flexcell Files (*.flx)|*.flx|LogplotMS File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
 
                 If SaveFileDialog.ShowDialog(Me) = DialogResult.OK Then
                     Filename1 = SaveFileDialog.FileName
-                    ' FilterIndex is 1-based and follows the order of the Filter list: 1 is .plt,
-                    ' 4 is .xls and 8 is All Files.
+                    ' FilterIndex is 1-based and follows the order of the Filter list: 1 is .flx,
+                    ' 2 is .plt, 5 is .xls and 9 is All Files, as SaveAs1 maps them.
                     Filter1 = SaveFileDialog.FilterIndex
                     Call SaveAs1(Filename1, Filter1)
                     eventArgs.Cancel = False

@@ -117,7 +117,7 @@ Namespace FlexCell
             view.AllowUserToDeleteRows = False
             view.AllowUserToResizeRows = False
             view.RowHeadersWidth = 60
-            view.SelectionMode = DataGridViewSelectionMode.CellSelect
+            view.SelectionMode = DataGridViewSelectionMode.RowHeaderSelect
             view.ClipboardCopyMode = DataGridViewClipboardCopyMode.Disable
             view.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
             Controls.Add(view)
@@ -290,48 +290,264 @@ Namespace FlexCell
 
         Public ReadOnly Property PageSetup As New PageSetup
 
+        ' Files. The grid's own file (.flx) and its XML are one layout, read back by OpenFile and
+        ' LoadFromXML: the row and column counts, then each cell with text or bold type.
         Public Sub SaveFile(path As String)
-            Throw New NotImplementedException()
+            ExportToXML(path)
         End Sub
 
         Public Sub OpenFile(path As String)
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub ExportToCSV(path As String, withFixedRow As Boolean, withFixedCol As Boolean)
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub ExportToExcel(path As String, withFixedRow As Boolean, withFixedCol As Boolean)
-            Throw New NotImplementedException()
+            LoadFromXML(path)
         End Sub
 
         Public Sub ExportToXML(path As String)
-            Throw New NotImplementedException()
+            Using w = Xml.XmlWriter.Create(path, New Xml.XmlWriterSettings With {.Indent = True})
+                w.WriteStartElement("Grid")
+                w.WriteAttributeString("Rows", CStr(nRows))
+                w.WriteAttributeString("Cols", CStr(nCols))
+                For Each k In store.Keys.Union(bold).OrderBy(Function(x) x)
+                    w.WriteStartElement("Cell")
+                    w.WriteAttributeString("Row", CStr(k \ 1048576L))
+                    w.WriteAttributeString("Col", CStr(k Mod 1048576L))
+                    If bold.Contains(k) Then w.WriteAttributeString("Bold", "1")
+                    w.WriteString(GetText(CInt(k \ 1048576L), CInt(k Mod 1048576L)))
+                    w.WriteEndElement()
+                Next
+                w.WriteEndElement()
+            End Using
         End Sub
 
         Public Sub LoadFromXML(path As String)
-            Throw New NotImplementedException()
+            Dim doc As New Xml.XmlDocument With {.PreserveWhitespace = True}
+            doc.Load(path)
+            Dim root = doc.DocumentElement
+            store.Clear()
+            bold.Clear()
+            Cols = CInt(root.GetAttribute("Cols"))
+            Rows = CInt(root.GetAttribute("Rows"))
+            For Each e As Xml.XmlElement In root.SelectNodes("Cell")
+                Dim r = CInt(e.GetAttribute("Row")), c = CInt(e.GetAttribute("Col"))
+                store(Key(r, c)) = e.InnerText
+                If e.GetAttribute("Bold") = "1" Then bold.Add(Key(r, c))
+            Next
+            For Each col As DataGridViewColumn In view.Columns
+                col.HeaderText = GetText(0, col.Index + 1)
+            Next
+            view.Invalidate()
         End Sub
 
-        Public Sub ExportToPDF(path As String)
-            Throw New NotImplementedException()
+        ''' <summary>The texts of rows 1 (0 with the fixed row) to the last row with text, and of
+        ''' columns 1 (0 with the fixed column) to the last column with text.</summary>
+        Private Function TextRows(withFixedRow As Boolean, withFixedCol As Boolean) As List(Of String())
+            Dim lastRow = 0, lastCol = 0
+            For Each k In store.Keys
+                If k \ 1048576L < nRows AndAlso k Mod 1048576L < nCols AndAlso k \ 1048576L > 0 Then
+                    lastRow = Math.Max(lastRow, CInt(k \ 1048576L))
+                    lastCol = Math.Max(lastCol, CInt(k Mod 1048576L))
+                End If
+            Next
+            Dim c0 = If(withFixedCol, 0, 1)
+            Return Enumerable.Range(If(withFixedRow, 0, 1), lastRow + If(withFixedRow, 1, 0)).Select(
+                Function(r) Enumerable.Range(c0, lastCol + 1 - c0).Select(Function(c) GetText(r, c)).ToArray()).ToList()
+        End Function
+
+        Public Sub ExportToCSV(path As String, withFixedRow As Boolean, withFixedCol As Boolean)
+            File.WriteAllLines(path, TextRows(withFixedRow, withFixedCol).Select(Function(r) String.Join(",", r.Select(
+                Function(t) If(t.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0, t, """" & t.Replace("""", """""") & """")))))
+        End Sub
+
+        ' A real .xls workbook (BIFF8, through NPOI): sheet row 1 holds grid row 1.
+        Public Sub ExportToExcel(path As String, withFixedRow As Boolean, withFixedCol As Boolean)
+            Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook
+            Dim sheet = book.CreateSheet("Sheet1")
+            Dim rows = TextRows(withFixedRow, withFixedCol)
+            For r = 0 To rows.Count - 1
+                Dim row = sheet.CreateRow(r)
+                For c = 0 To rows(r).Length - 1
+                    If rows(r)(c) <> "" Then row.CreateCell(c).SetCellValue(rows(r)(c))
+                Next
+            Next
+            Using f = File.Create(path)
+                book.Write(f)
+            End Using
         End Sub
 
         Public Sub ExportToHTML(path As String)
-            Throw New NotImplementedException()
+            Dim html As New System.Text.StringBuilder("<html><head><meta charset=""utf-8""></head><body><table border=""1"" cellspacing=""0"">" & vbLf)
+            For Each r In TextRows(False, False)
+                html.Append("<tr>").Append(String.Concat(r.Select(Function(t) "<td>" & Net.WebUtility.HtmlEncode(t) & "</td>"))).Append("</tr>" & vbLf)
+            Next
+            File.WriteAllText(path, html.Append("</table></body></html>" & vbLf).ToString())
         End Sub
 
+        ' A plain PDF: Letter pages of ruled cells in Helvetica 9 pt, 50 rows and 7 columns a page.
+        Public Sub ExportToPDF(path As String)
+            Dim rows = TextRows(False, False)
+            Dim enc = System.Text.Encoding.GetEncoding(28591)
+            Dim pages As New List(Of String)
+            For c0 = 0 To Math.Max(0, rows.Select(Function(r) r.Length).DefaultIfEmpty(0).Max() - 1) Step 7
+                For r0 = 0 To Math.Max(0, rows.Count - 1) Step 50
+                    Dim page As New System.Text.StringBuilder("0.5 w /F1 9 Tf" & vbLf)
+                    For r = r0 To Math.Min(rows.Count, r0 + 50) - 1
+                        For c = c0 To Math.Min(rows(r).Length, c0 + 7) - 1
+                            Dim x = 36 + (c - c0) * 77, y = 744 - (r - r0) * 14
+                            Dim t = Strings.Left(rows(r)(c), 15).Replace("\", "\\").Replace("(", "\(").Replace(")", "\)")
+                            page.AppendFormat("{0} {1} 77 14 re S BT {2} {3} Td ({4}) Tj ET" & vbLf, x, y, x + 2, y + 4, t)
+                        Next
+                    Next
+                    pages.Add(page.ToString())
+                Next
+            Next
+            Dim objs As New List(Of String) From {"<< /Type /Catalog /Pages 2 0 R >>",
+                "<< /Type /Pages /Count " & pages.Count & " /Kids [" & String.Join(" ", pages.Select(Function(p, i) (4 + 2 * i) & " 0 R")) & "] >>",
+                "<< /Type /Font /Subtype /Type1 /BaseFont /Helvetica /Encoding /WinAnsiEncoding >>"}
+            For i = 0 To pages.Count - 1
+                objs.Add("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 612 792] /Resources << /Font << /F1 3 0 R >> >> /Contents " & (5 + 2 * i) & " 0 R >>")
+                objs.Add("<< /Length " & enc.GetByteCount(pages(i)) & " >>" & vbLf & "stream" & vbLf & pages(i) & "endstream")
+            Next
+            Dim pdf As New System.Text.StringBuilder("%PDF-1.4" & vbLf)
+            Dim offsets As New List(Of Integer)
+            For i = 0 To objs.Count - 1
+                offsets.Add(enc.GetByteCount(pdf.ToString()))
+                pdf.Append(i + 1).Append(" 0 obj" & vbLf).Append(objs(i)).Append(vbLf & "endobj" & vbLf)
+            Next
+            Dim xref = enc.GetByteCount(pdf.ToString())
+            pdf.Append("xref" & vbLf & "0 " & objs.Count + 1 & vbLf & "0000000000 65535 f " & vbLf)
+            For Each o In offsets
+                pdf.Append(o.ToString("0000000000") & " 00000 n " & vbLf)
+            Next
+            pdf.Append("trailer << /Size " & objs.Count + 1 & " /Root 1 0 R >>" & vbLf & "startxref" & vbLf & xref & vbLf & "%%EOF" & vbLf)
+            File.WriteAllBytes(path, enc.GetBytes(pdf.ToString()))
+        End Sub
+
+        ' Printing: the page setup's margins (inches), orientation, zoom, centring and grid lines
+        ' lay the used cells out on pages, down and then across, with the fixed row and column.
+        ' The page setup is a small dialog of its own: Mono's asks for an installed printer first.
         Public Function ShowPageSetupDialog() As DialogResult
-            Throw New NotImplementedException()
+            Using dlg As New Form With {.Text = "Page Setup", .FormBorderStyle = FormBorderStyle.FixedDialog, .ClientSize = New Size(270, 220),
+                                        .StartPosition = FormStartPosition.CenterParent, .MinimizeBox = False, .MaximizeBox = False}
+                Dim names = {"Left margin (in)", "Right margin (in)", "Top margin (in)", "Bottom margin (in)", "Zoom (%)"}
+                Dim values = {PageSetup.LeftMargin, PageSetup.RightMargin, PageSetup.TopMargin, PageSetup.BottomMargin, PageSetup.Zoom}
+                Dim boxes = names.Select(Function(n, i) New NumericUpDown With {.DecimalPlaces = If(i < 4, 2, 0), .Increment = If(i < 4, 0.1D, 5D),
+                    .Minimum = If(i < 4, 0, 10), .Maximum = If(i < 4, 5, 400), .Value = CDec(values(i)), .Location = New Point(150, 8 + 28 * i), .Width = 100}).ToArray()
+                For i = 0 To names.Length - 1
+                    dlg.Controls.Add(New Label With {.Text = names(i), .Location = New Point(10, 10 + 28 * i), .AutoSize = True})
+                    dlg.Controls.Add(boxes(i))
+                Next
+                Dim landscape As New CheckBox With {.Text = "Landscape", .Checked = PageSetup.Landscape, .Location = New Point(10, 148), .AutoSize = True}
+                Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(100, 185)}
+                Dim cancel As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel, .Location = New Point(185, 185)}
+                dlg.Controls.AddRange({landscape, ok, cancel})
+                dlg.AcceptButton = ok
+                dlg.CancelButton = cancel
+                Dim result = dlg.ShowDialog()
+                If result = DialogResult.OK Then
+                    PageSetup.LeftMargin = boxes(0).Value
+                    PageSetup.RightMargin = boxes(1).Value
+                    PageSetup.TopMargin = boxes(2).Value
+                    PageSetup.BottomMargin = boxes(3).Value
+                    PageSetup.Zoom = CInt(boxes(4).Value)
+                    PageSetup.Landscape = landscape.Checked
+                End If
+                Return result
+            End Using
         End Function
 
+        Private Function PageSettings() As Printing.PageSettings
+            Return New Printing.PageSettings With {.Landscape = PageSetup.Landscape, .Margins = New Printing.Margins(
+                CInt(PageSetup.LeftMargin * 100), CInt(PageSetup.RightMargin * 100), CInt(PageSetup.TopMargin * 100), CInt(PageSetup.BottomMargin * 100))}
+        End Function
+
+        ''' <summary>Draws the next page in the margins (hundredths of an inch); True while more
+        ''' pages follow.</summary>
+        Private Function Pager() As Func(Of Graphics, Rectangle, Boolean)
+            Dim rows = TextRows(True, True)
+            Dim pageRow = 1, pageCol = 1
+            Return Function(g, area)
+                       Dim zoom = PageSetup.Zoom / 100.0F
+                       Dim h = view.RowTemplate.Height * zoom
+                       Dim w = Function(c As Integer) If(c = 0, view.RowHeadersWidth, view.Columns(c - 1).Width) * zoom
+                       Dim lastRow = pageRow, lastCol = pageCol, width = w(0), height = h
+                       While lastCol < rows(0).Length AndAlso (lastCol = pageCol OrElse width + w(lastCol) <= area.Width)
+                           width += w(lastCol) : lastCol += 1
+                       End While
+                       While lastRow < rows.Count AndAlso (lastRow = pageRow OrElse height + h <= area.Height)
+                           height += h : lastRow += 1
+                       End While
+                       Dim x0 = area.Left + If(PageSetup.CenterHorizontally, (area.Width - width) / 2, 0)
+                       Dim y = area.Top + If(PageSetup.CenterVertically, (area.Height - height) / 2, 0)
+                       Dim font = If(view.DefaultCellStyle.Font, Me.Font)
+                       Using small As New Font(font.FontFamily, font.SizeInPoints * zoom, font.Style), heavy As New Font(small, FontStyle.Bold)
+                           For Each r In {0}.Concat(Enumerable.Range(pageRow, lastRow - pageRow))
+                               Dim x = x0
+                               For Each c In {0}.Concat(Enumerable.Range(pageCol, lastCol - pageCol))
+                                   Dim cell As New RectangleF(CSng(x), CSng(y), w(c), h)
+                                   If PageSetup.PrintGridLines OrElse r = 0 OrElse c = 0 Then g.DrawRectangle(Pens.Gray, cell.X, cell.Y, cell.Width, cell.Height)
+                                   Dim t = rows(r)(c)
+                                   If t = "" AndAlso r = 0 AndAlso c > 0 Then t = CStr(c)
+                                   If t = "" AndAlso c = 0 AndAlso r > 0 AndAlso DisplayRowNumber Then t = CStr(r)
+                                   g.DrawString(t, If(GetBold(r, c), heavy, small), Brushes.Black, cell, New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center})
+                                   x += w(c)
+                               Next
+                               y += h
+                           Next
+                       End Using
+                       If lastRow < rows.Count Then
+                           pageRow = lastRow
+                       Else
+                           pageRow = 1 : pageCol = lastCol
+                       End If
+                       If pageCol < rows(0).Length Then Return True
+                       pageCol = 1
+                       Return False
+                   End Function
+        End Function
+
+        ''' <summary>Prints on the machine's default printer.</summary>
         Public Sub Print()
-            Throw New NotImplementedException()
+            Dim doc As New Printing.PrintDocument With {.DefaultPageSettings = PageSettings(), .DocumentName = If(Parent Is Nothing, Name, Parent.Text)}
+            Dim draw = Pager()
+            AddHandler doc.PrintPage, Sub(sender, e) e.HasMorePages = draw(e.Graphics, e.MarginBounds)
+            doc.Print()
         End Sub
 
+        ' The preview draws the pages on images of Letter size at 100 dpi itself: Mono's own preview
+        ' asks for an installed printer first.
         Public Sub PrintPreview()
-            Throw New NotImplementedException()
+            Dim draw = Pager(), more = True
+            Dim page = If(PageSetup.Landscape, New Size(1100, 850), New Size(850, 1100))
+            Using dlg As New Form With {.Text = "Print Preview", .Width = 900, .Height = 700, .StartPosition = FormStartPosition.CenterParent}
+                Dim pages As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.Gray}
+                While more AndAlso pages.Controls.Count < 100
+                    Dim image As New Bitmap(page.Width, page.Height)
+                    image.SetResolution(100, 100)
+                    Using g = Graphics.FromImage(image)
+                        g.Clear(Color.White)
+                        more = draw(g, Rectangle.FromLTRB(CInt(PageSetup.LeftMargin * 100), CInt(PageSetup.TopMargin * 100),
+                                                          page.Width - CInt(PageSetup.RightMargin * 100), page.Height - CInt(PageSetup.BottomMargin * 100)))
+                    End Using
+                    pages.Controls.Add(New PictureBox With {.Image = image, .SizeMode = PictureBoxSizeMode.Zoom, .Size = New Size(page.Width * 3 \ 5, page.Height * 3 \ 5)})
+                End While
+                dlg.Controls.Add(pages)
+                dlg.ShowDialog()
+            End Using
+        End Sub
+
+        ''' <summary>Moves the rows from fromRow on by count rows, down for an insert or up over the
+        ''' rows above for a delete (those are dropped), and changes Rows by count.</summary>
+        Friend Sub MoveRows(fromRow As Integer, count As Integer)
+            Dim keep = Function(k As Long) k \ 1048576L < fromRow + Math.Min(count, 0) OrElse k \ 1048576L >= fromRow
+            Dim map = Function(k As Long) If(k \ 1048576L >= fromRow, k + count * 1048576L, k)
+            Dim texts = store.Where(Function(p) keep(p.Key)).ToList()
+            Dim heavy = bold.Where(keep).Select(map).ToList()
+            store.Clear()
+            bold.Clear()
+            For Each p In texts
+                store(map(p.Key)) = p.Value
+            Next
+            bold.UnionWith(heavy)
+            Rows = nRows + count
+            view.Invalidate()
         End Sub
 
         Friend Sub SelectCell(row As Integer, col As Integer)
@@ -495,31 +711,52 @@ Namespace FlexCell
         End Property
     End Class
 
+    ''' <summary>The selected block of cells (the active cell when nothing else is selected).</summary>
     Public Class Selection
         Private ReadOnly owner As Grid
+        Private ReadOnly first, last As Point
 
         Friend Sub New(grid As Grid)
             owner = grid
+            Dim cells = grid.InnerView.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(c) New Point(c.ColumnIndex + 1, c.RowIndex + 1)).ToList()
+            If cells.Count = 0 Then cells.Add(New Point(grid.ActiveCell.Col, grid.ActiveCell.Row))
+            first = New Point(cells.Min(Function(p) p.X), cells.Min(Function(p) p.Y))
+            last = New Point(cells.Max(Function(p) p.X), cells.Max(Function(p) p.Y))
+        End Sub
+
+        ' The clipboard holds the block as tab-separated lines.
+        Public Sub CopyData()
+            Clipboard.SetText(String.Join(vbCrLf, Enumerable.Range(first.Y, last.Y - first.Y + 1).Select(
+                Function(r) String.Join(vbTab, Enumerable.Range(first.X, last.X - first.X + 1).Select(Function(c) owner.GetText(r, c))))))
         End Sub
 
         Public Sub CutData()
-            Throw New NotImplementedException()
+            CopyData()
+            For r = first.Y To last.Y
+                For c = first.X To last.X
+                    owner.SetText(r, c, "")
+                Next
+            Next
         End Sub
 
-        Public Sub CopyData()
-            Throw New NotImplementedException()
-        End Sub
-
+        ' Pastes from the block's first cell; what falls outside the grid is left out.
         Public Sub PasteData()
-            Throw New NotImplementedException()
+            Dim lines = Clipboard.GetText().Replace(vbCrLf, vbLf).TrimEnd(ControlChars.Lf).Split(ControlChars.Lf)
+            For i = 0 To lines.Length - 1
+                Dim fields = lines(i).Split(ControlChars.Tab)
+                For j = 0 To fields.Length - 1
+                    If first.Y + i < owner.Rows AndAlso first.X + j < owner.Cols Then owner.SetText(first.Y + i, first.X + j, fields(j))
+                Next
+            Next
         End Sub
 
         Public Sub DeleteByRow()
-            Throw New NotImplementedException()
+            owner.MoveRows(last.Y + 1, first.Y - last.Y - 1)
         End Sub
 
+        ''' <summary>Inserts as many blank rows as the block has, above it.</summary>
         Public Sub InsertRows()
-            Throw New NotImplementedException()
+            owner.MoveRows(first.Y, last.Y - first.Y + 1)
         End Sub
     End Class
 
