@@ -97,7 +97,7 @@ Namespace FlexCell
 
         Private ReadOnly store As New Dictionary(Of Long, String)
         Private ReadOnly bold As New HashSet(Of Long)
-        Private ReadOnly view As New DataGridView
+        Private ReadOnly view As New GridView With {.Owner = Me}
         Private nRows As Integer = 1
         Private nCols As Integer = 1
         Private redraw As Boolean = True
@@ -631,22 +631,35 @@ Namespace FlexCell
             OnKeyPress(e)
         End Sub
 
-        ' Enter commits and moves to the next row or column, as EnterKeyMoveTo says.
-        Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
-            If keyData = Keys.Enter Then
-                Dim c = view.CurrentCellAddress
-                If view.IsCurrentCellInEditMode Then view.EndEdit()
-                If c.X >= 0 AndAlso c.Y >= 0 Then
-                    If EnterKeyMoveTo = MoveToEnum.NextCol Then
-                        If c.X + 1 < view.ColumnCount Then view.CurrentCell = view(c.X + 1, c.Y)
-                    ElseIf c.Y + 1 < view.RowCount Then
-                        view.CurrentCell = view(c.X, c.Y + 1)
-                    End If
+        ' Enter commits and moves to the next row or column, as EnterKeyMoveTo says; the inner view
+        ' hands Enter here, from the cell editor too.
+        Private Function MoveOnEnter() As Boolean
+            Dim c = view.CurrentCellAddress
+            If view.IsCurrentCellInEditMode Then view.EndEdit()
+            If c.X >= 0 AndAlso c.Y >= 0 Then
+                If EnterKeyMoveTo = MoveToEnum.NextCol Then
+                    If c.X + 1 < view.ColumnCount Then view.CurrentCell = view(c.X + 1, c.Y)
+                ElseIf c.Y + 1 < view.RowCount Then
+                    view.CurrentCell = view(c.X, c.Y + 1)
                 End If
-                Return True
             End If
-            Return MyBase.ProcessDialogKey(keyData)
+            Return True
         End Function
+
+        Private Class GridView
+            Inherits DataGridView
+            Friend Owner As Grid
+
+            Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+                If keyData = Keys.Enter Then Return Owner.MoveOnEnter()
+                Return MyBase.ProcessDialogKey(keyData)
+            End Function
+
+            Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+                If e.KeyData = Keys.Enter Then Return Owner.MoveOnEnter()
+                Return MyBase.ProcessDataGridViewKey(e)
+            End Function
+        End Class
     End Class
 
     Public Class Cell

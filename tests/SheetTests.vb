@@ -248,11 +248,15 @@ Public Class SheetTests
                              Dim call1 = Sub(name As String, e As EventArgs) GetType(MDIForm1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main, e})
                              call1("MDIForm1_Closing", New FormClosingEventArgs(CloseReason.UserClosing, False))
                              BearCol = 0 : InclCol = 0 : SymbolSolid = True : dbasePathxrd = "" : Filen(1) = ""
+                             ' The start numbers the sheets anew and opens one: the open sheets keep theirs.
+                             Dim states = DirectCast(FState.Clone(), FormState()), counts = {ArrayCount, NewFile}
                              call1("MDIForm1_Load", EventArgs.Empty)
                              Assert.Equal({21, 22}, {BearCol, InclCol})
                              Assert.False(SymbolSolid)
                              Assert.Equal("/opt/xrd", dbasePathxrd)
                              Assert.Equal("/data/a.plt", Main.ToolStripMenuItem7.Text)
+                             Main.ActiveMdiChild.Close()
+                             FState = states : ArrayCount = counts(0) : NewFile = counts(1)
                          End Sub)
         Finally
             BearCol = kept(0) : InclCol = kept(1) : SymbolSolid = keptSolid : dbasePathxrd = keptXrd : Filen(1) = keptFile
@@ -320,6 +324,221 @@ Public Class SheetTests
                          Assert.Equal({"Depth", "Pattern", "Color", "Text"}, Cells(g, 1, 4)(0))
                          Assert.Equal("Topsoil", g.Cell(2, 4).Text)
                          Assert.EndsWith("logplot1.plt", Main.ActiveMdiChild.Text)
+                     End Sub)
+    End Sub
+
+    Private Shared Function View(g As Grid) As DataGridView
+        Return DirectCast(g.Controls(0), DataGridView)
+    End Function
+
+    ''' <summary>Selects the block of grid cells from (r1, c1) to (r2, c2).</summary>
+    Private Shared Sub SelectBlock(g As Grid, r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
+        g.Cell(r1, c1).SetFocus()
+        For r = r1 To r2
+            For c = c1 To c2
+                View(g)(c - 1, r - 1).Selected = True
+            Next
+        Next
+    End Sub
+
+    ' A cell typed over comes back with Undo, which Main1 makes reachable on the first key.
+    <Fact>
+    Public Sub UndoBringsBackTheCellTypedOver()
+        Dim g As Grid = Nothing
+        UiThread.Run(Sub() g = NewSheet())
+        UiThread.Pump()
+        UiThread.Click(View(g), View(g).GetCellDisplayRectangle(1, 1, False))
+        UiThread.Xdotool("type xyz")
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal("xyz", g.Cell(2, 2).Text)
+                         Assert.True(Main.UndoToolStripMenuItem.Available AndAlso Main.UndoToolStripMenuItem.Enabled)
+                         Main.UndoToolStripMenuItem.PerformClick()
+                         Assert.Equal("granite", g.Cell(2, 2).Text)
+                         Assert.False(Main.UndoToolStripMenuItem.Enabled)
+                     End Sub)
+    End Sub
+
+    ' Copy puts the selected block on the clipboard as tab-separated lines, Paste writes it from
+    ' the active cell, and Cut empties the block.
+    <Fact>
+    Public Sub CutCopyAndPasteGoThroughTheClipboard()
+        UiThread.Run(Sub()
+                         Dim g = NewSheet()
+                         SelectBlock(g, 2, 1, 3, 2)
+                         Main.CopyToolStripMenuItem.PerformClick()
+                         Assert.Equal("S1" & vbTab & "granite" & vbCrLf & "S2" & vbTab & "basalt", Clipboard.GetText())
+                         g.Cell(6, 3).SetFocus()
+                         Main.PasteToolStripMenuItem.PerformClick()
+                         Assert.Equal({New String() {"S1", "granite"}, New String() {"S2", "basalt"}}, {New String() {g.Cell(6, 3).Text, g.Cell(6, 4).Text}, New String() {g.Cell(7, 3).Text, g.Cell(7, 4).Text}})
+                         SelectBlock(g, 3, 5, 4, 6)
+                         Main.CutToolStripMenuItem.PerformClick()
+                         Assert.Equal("80.1" & vbTab & "310" & vbCrLf & "150" & vbTab & "290", Clipboard.GetText())
+                         Assert.Equal({"", "", "", ""}, {g.Cell(3, 5).Text, g.Cell(3, 6).Text, g.Cell(4, 5).Text, g.Cell(4, 6).Text})
+                         Assert.Equal("120.5", g.Cell(2, 5).Text)
+                     End Sub)
+    End Sub
+
+    ' Delete Row(s) drops the selected rows and moves the rest up; Insert Row(s) puts as many
+    ' blank rows above the selection.
+    <Fact>
+    Public Sub DeleteAndInsertRowsMoveTheRowsBelow()
+        UiThread.Run(Sub()
+                         Dim g = NewSheet()
+                         SelectBlock(g, 2, 1, 3, 1)
+                         Main.DeleteRowToolStripMenuItem.PerformClick()
+                         Assert.Equal({"ID #", "S3", ""}, {g.Cell(1, 1).Text, g.Cell(2, 1).Text, g.Cell(3, 1).Text})
+                         Assert.Equal(99, g.Rows)
+                         SelectBlock(g, 2, 2, 2, 3)
+                         Main.InsertRowToolStripMenuItem.PerformClick()
+                         Assert.Equal({"ID #", "", "S3"}, {g.Cell(1, 1).Text, g.Cell(2, 1).Text, g.Cell(3, 1).Text})
+                         Assert.Equal("andesite", g.Cell(3, 2).Text)
+                         Assert.Equal(100, g.Rows)
+                     End Sub)
+    End Sub
+
+    ' Set Number of Rows takes the number typed (one more row for the fixed row); a text that
+    ' is no number and a cancel leave the sheet as it was.
+    <Fact>
+    Public Sub SetNumberOfRowsTakesANumberOnly()
+        Dim g As Grid = Nothing
+        For Each answer In {"50", "abc", ""}
+            UiThread.Run(Sub()
+                             If g Is Nothing Then g = NewSheet()
+                             Main.BeginInvoke(Sub() Main.SetNumberOfRowsToolStripMenuItem.PerformClick())
+                         End Sub)
+            UiThread.Pump()
+            UiThread.Xdotool("key ctrl+a BackSpace")
+            If answer = "" Then
+                UiThread.Run(Sub() Application.OpenForms.Cast(Of Form)().Last().Controls.OfType(Of Button)().Single(Function(b) b.Text.Contains("Cancel")).PerformClick())
+            Else
+                UiThread.Xdotool("type " & answer)
+                UiThread.Xdotool("key Return")
+            End If
+            UiThread.Run(Sub() Assert.Equal(51, g.Rows))
+        Next
+        UiThread.Run(Sub() Assert.Empty(Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal)))
+        UiThread.Run(Sub() Assert.Equal("andesite", g.Cell(4, 2).Text))
+    End Sub
+
+    ' Move Right and Move Down set where Enter goes after an edit.
+    <Fact>
+    Public Sub EnterMovesRightOrDownAsChosen()
+        Dim g As Grid = Nothing
+        UiThread.Run(Sub()
+                         g = NewSheet()
+                         Main.MoveRightToolStripMenuItem.PerformClick()
+                         Assert.Equal(MoveToEnum.NextCol, g.EnterKeyMoveTo)
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Click(View(g), View(g).GetCellDisplayRectangle(0, 5, False))
+        UiThread.Xdotool("type a")
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal({6, 2}, {g.ActiveCell.Row, g.ActiveCell.Col})
+                         Main.MoveDownToolStripMenuItem.PerformClick()
+                         Assert.Equal(MoveToEnum.NextRow, g.EnterKeyMoveTo)
+                         Assert.True(Main.MoveDownToolStripMenuItem.Checked And Not Main.MoveRightToolStripMenuItem.Checked)
+                     End Sub)
+        UiThread.Xdotool("type b")
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub() Assert.Equal({"a", "b", 7, 2}, {g.Cell(6, 1).Text, g.Cell(6, 2).Text, g.ActiveCell.Row, g.ActiveCell.Col}))
+    End Sub
+
+    ' Column Headers > Letters heads the columns A, B, ... and Numbers 1, 2, ...
+    <Fact>
+    Public Sub ColumnHeadersTakeLettersOrNumbers()
+        Dim kept = ColHead1
+        Try
+            UiThread.Run(Sub()
+                             Dim g = NewSheet()
+                             Main.LettersToolStripMenuItem.PerformClick()
+                             Assert.Equal({"A", "Z", "AB", "CV"}, {g.Cell(0, 1).Text, g.Cell(0, 26).Text, g.Cell(0, 28).Text, g.Cell(0, 100).Text})
+                             Assert.Equal("AB", View(g).Columns(27).HeaderText)
+                             Main.NumbersToolStripMenuItem.PerformClick()
+                             Assert.Equal({"1", "28"}, {g.Cell(0, 1).Text, g.Cell(0, 28).Text})
+                             Assert.True(Main.NumbersToolStripMenuItem.Checked And Not Main.LettersToolStripMenuItem.Checked)
+                         End Sub)
+        Finally
+            ColHead1 = kept
+            UiThread.Run(Sub()
+                             Main.LettersToolStripMenuItem.Checked = True
+                             Main.NumbersToolStripMenuItem.Checked = False
+                         End Sub)
+        End Try
+    End Sub
+
+    ' The heading commands write row 1 and set the sheet's graph type, shown in the status bar.
+    <Fact>
+    Public Sub HeadingsFillRowOneAndSetTheGraphType()
+        UiThread.Run(Sub()
+                         Dim g = NewSheet()
+                         Main.ToolStripMenuItem4.PerformClick()
+                         Assert.Equal({"Depth", "Pattern", "Color", "Text", ""}, Cells(g, 1, 5)(0))
+                         Assert.Equal({"Log Plot", "Log Plot"}, {Main.ToolStripStatusLabel1.Text, FState(Val(Main.ActiveMdiChild.Tag)).GraphType})
+                         Main.InsertDiamindHeadingsToolStripMenuItem.PerformClick()
+                         Assert.Equal({"ID #", "Name", "Symbol", "Color", "Easting", "Northing", "Data"}, Cells(g, 1, 7)(0))
+                         Assert.Equal("XY Plot", Main.ToolStripStatusLabel1.Text)
+                         Main.InsertXYHeadingsToolStripMenuItem.PerformClick()
+                         Assert.Equal({"X", "Y", "Z"}, {g.Cell(1, 5).Text, g.Cell(1, 6).Text, g.Cell(1, 7).Text})
+                         Assert.Equal("XY Plot", FState(Val(Main.ActiveMdiChild.Tag)).GraphType)
+                     End Sub)
+    End Sub
+
+    ' Assign Colors numbers the rows' colours 1, 2, 3 ... and Assign Symbols their symbols, each
+    ' for one pass; Auto Colors and Auto Symbols switch the flags with their check marks.
+    <Fact>
+    Public Sub AssignColorsAndSymbolsNumberTheRows()
+        UiThread.Run(Sub()
+                         Dim g = NewSheet()
+                         Main.AssignColorsToolStripMenuItem.PerformClick()
+                         Assert.Equal({"1", "1", "1"}, {g.Cell(2, 3).Text, g.Cell(3, 3).Text, g.Cell(4, 3).Text})
+                         Assert.Equal({"1", "2", "3"}, {g.Cell(2, 4).Text, g.Cell(3, 4).Text, g.Cell(4, 4).Text})
+                         Assert.Equal({"basalt", "5"}, {g.Cell(3, 2).Text, CStr(g.Rows)})
+                         Main.AssignSymbolsToolStripMenuItem.PerformClick()
+                         Assert.Equal({"1", "2", "3"}, {g.Cell(2, 3).Text, g.Cell(3, 3).Text, g.Cell(4, 3).Text})
+                         Assert.Equal({"1", "1", "1"}, {g.Cell(2, 4).Text, g.Cell(3, 4).Text, g.Cell(4, 4).Text})
+                         Assert.False(AutoColor Or AutoSymbol)
+                         Main.AutoColorsToolStripMenuItem.PerformClick()
+                         Assert.True(AutoColor And Main.AutoColorsToolStripMenuItem.Checked)
+                         Main.AutoColorsToolStripMenuItem.PerformClick()
+                         Main.AutoSymbolsToolStripMenuItem.PerformClick()
+                         Assert.True(AutoSymbol And Main.AutoSymbolsToolStripMenuItem.Checked)
+                         Main.AutoSymbolsToolStripMenuItem.PerformClick()
+                         Assert.False(AutoSymbol Or Main.AutoColorsToolStripMenuItem.Checked)
+                         AutoColor = False
+                     End Sub)
+    End Sub
+
+    ' Restore All Settings resets the settings after OK only.
+    <Fact>
+    Public Sub RestoreAllSettingsResetsAfterOkOnly()
+        Dim kept = Filen(1)
+        UiThread.Run(Sub() BearCol = 30)
+        Assert.Single(Answering(Sub() Main.RestoreAllSettingsToolStripMenuItem.PerformClick(), DialogResult.Cancel))
+        UiThread.Run(Sub() Assert.Equal(30, BearCol))
+        Assert.Equal({"Restore Settings?: Restore Settings"}, Answering(Sub() Main.RestoreAllSettingsToolStripMenuItem.PerformClick(), DialogResult.OK))
+        UiThread.Run(Sub()
+                         Assert.Equal({11, 12, 3}, {BearCol, InclCol, Prec1})
+                         Assert.Equal("", Main.ToolStripMenuItem7.Text)
+                         Filen(1) = kept
+                         Main.ToolStripMenuItem7.Text = kept
+                     End Sub)
+    End Sub
+
+    ' The status bar shows the active cell's row and column, and the active sheet's graph type.
+    <Fact>
+    Public Sub StatusBarFollowsTheActiveCellAndSheet()
+        UiThread.Run(Sub()
+                         NewSheet()
+                         Dim first = Main.ActiveMdiChild
+                         Main.ToolStripMenuItem4.PerformClick()
+                         ActiveGrid().Cell(4, 3).SetFocus()
+                         Assert.Equal({"4", "3"}, {Main.ToolStripStatusLabel3.Text, Main.ToolStripStatusLabel5.Text})
+                         NewSheet()
+                         Assert.Equal("Not Defined", Main.ToolStripStatusLabel1.Text)
+                         first.Activate()
+                         Assert.Equal("Log Plot", Main.ToolStripStatusLabel1.Text)
                      End Sub)
     End Sub
 
