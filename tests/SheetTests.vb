@@ -90,10 +90,20 @@ Public Class SheetTests
         Return shown
     End Function
 
+    ''' <summary>Waits (up to 10 s) until a modal dialog is open, for the keys that answer it.</summary>
+    Private Shared Sub WaitForDialog()
+        For i = 1 To 50
+            Dim open = False
+            UiThread.Run(Sub() open = Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal AndAlso f.Visible AndAlso f.GetType().Name <> "MessageBoxForm"))
+            UiThread.Pump()
+            If open Then Exit For
+        Next
+    End Sub
+
     ''' <summary>In the file dialog that is open, chooses file type n (from 1), types the path and
     ''' presses Return, as a user does.</summary>
     Private Shared Sub AnswerFileDialog(file As String, Optional n As Integer = 0)
-        UiThread.Pump()
+        WaitForDialog()
         If n > 0 Then
             UiThread.Run(Sub()
                              Dim all As New List(Of Control)(Application.OpenForms.Cast(Of Form)())
@@ -284,7 +294,7 @@ Public Class SheetTests
                          FState(Val(Main.ActiveMdiChild.Tag)).GraphType = "Report-Igneous"
                          Main.BeginInvoke(Sub() Main.mnuPrintPreview.PerformClick())
                      End Sub)
-        UiThread.Pump()
+        WaitForDialog()
         UiThread.Run(Sub()
                          preview = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Text = "Print Preview")
                          Dim pages = preview.Controls(0).Controls.OfType(Of PictureBox)().ToList()
@@ -294,7 +304,7 @@ Public Class SheetTests
                          preview.Close()
                          Main.BeginInvoke(Sub() Main.PrintSetupToolStripMenuItem.PerformClick())
                      End Sub)
-        UiThread.Pump()
+        WaitForDialog()
         UiThread.Run(Sub()
                          Dim setup = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Text = "Page Setup")
                          setup.Controls.OfType(Of CheckBox)().Single().Checked = False
@@ -309,6 +319,7 @@ Public Class SheetTests
                          timer = AnswerBoxes(shown)
                          Main.BeginInvoke(Sub() Main.butPrint.PerformClick())
                      End Sub)
+        WaitForDialog()
         UiThread.Xdotool("key Return")
         UiThread.Pump()
         UiThread.Run(Sub() timer.Dispose())
@@ -407,7 +418,7 @@ Public Class SheetTests
                              If g Is Nothing Then g = NewSheet()
                              Main.BeginInvoke(Sub() Main.SetNumberOfRowsToolStripMenuItem.PerformClick())
                          End Sub)
-            UiThread.Pump()
+            WaitForDialog()
             UiThread.Xdotool("key ctrl+a BackSpace")
             If answer = "" Then
                 UiThread.Run(Sub() Application.OpenForms.Cast(Of Form)().Last().Controls.OfType(Of Button)().Single(Function(b) b.Text.Contains("Cancel")).PerformClick())
