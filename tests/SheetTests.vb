@@ -90,6 +90,12 @@ Public Class SheetTests
         Return shown
     End Function
 
+    ''' <summary>Runs a step that is to show no message box: one shown fails the test (it is closed,
+    ''' so the step does not wait for an answer).</summary>
+    Private Shared Sub Quietly(stepToRun As Action)
+        Assert.Empty(Answering(stepToRun))
+    End Sub
+
     ''' <summary>Waits (up to 10 s) until a modal dialog is open, for the keys that answer it.</summary>
     Private Shared Sub WaitForDialog()
         For i = 1 To 50
@@ -125,7 +131,7 @@ Public Class SheetTests
     <Fact>
     Public Sub PltSavedAndOpenedKeepsTheCellsAndHeadsTheRecentFiles()
         Dim file = Path.Combine(dir, "holes.plt")
-        UiThread.Run(Sub()
+        Quietly(Sub()
                          NewSheet()
                          FState(Val(Main.ActiveMdiChild.Tag)).Edit1 = True
                          Module1.SaveAs1(file, 2)
@@ -145,7 +151,7 @@ Public Class SheetTests
     ' again with the same cells.
     <Fact>
     Public Sub FlxCsvXlsAndXmlOpenAgainWithTheSameCells()
-        UiThread.Run(Sub()
+        Quietly(Sub()
                          For Each kind In {New With {.Filter = 1, .Ext = "flx"}, New With {.Filter = 4, .Ext = "csv"},
                                              New With {.Filter = 5, .Ext = "xls"}, New With {.Filter = 6, .Ext = "xml"}}
                              Dim file = Path.Combine(dir, "holes." & kind.Ext)
@@ -164,7 +170,7 @@ Public Class SheetTests
     <Fact>
     Public Sub PdfAndHtmlHoldTheCells()
         Dim pdf = Path.Combine(dir, "holes.pdf"), html = Path.Combine(dir, "holes.html")
-        UiThread.Run(Sub()
+        Quietly(Sub()
                          NewSheet()
                          Module1.SaveAs1(pdf, 7)
                          Module1.SaveAs1(html, 8)
@@ -202,7 +208,7 @@ Public Class SheetTests
     Public Sub SaveRewritesThePltAndSaveAsAsks()
         Dim file = Path.Combine(dir, "saved.plt"), flx = Path.Combine(dir, "saved.flx")
         IO.File.Delete(flx)
-        UiThread.Run(Sub()
+        Quietly(Sub()
                          NewSheet()
                          Module1.SaveAs1(file, 2)
                          Module1.Open1(file, vbTab, 0, 2)
@@ -329,7 +335,7 @@ Public Class SheetTests
     ' Help > Demo Data (Log Plot) opens the example log shipped beside the program.
     <Fact>
     Public Sub DemoDataOpensTheExampleLog()
-        UiThread.Run(Sub()
+        Quietly(Sub()
                          Main.ToolStripMenuItem11.PerformClick()
                          Dim g = ActiveGrid()
                          Assert.Equal({"Depth", "Pattern", "Color", "Text"}, Cells(g, 1, 4)(0))
@@ -500,7 +506,7 @@ Public Class SheetTests
     ' for one pass; Auto Colors and Auto Symbols switch the flags with their check marks.
     <Fact>
     Public Sub AssignColorsAndSymbolsNumberTheRows()
-        UiThread.Run(Sub()
+        Quietly(Sub()
                          Dim g = NewSheet()
                          Main.AssignColorsToolStripMenuItem.PerformClick()
                          Assert.Equal({"1", "1", "1"}, {g.Cell(2, 3).Text, g.Cell(3, 3).Text, g.Cell(4, 3).Text})
