@@ -41,6 +41,7 @@ Public Class StartTests
                          MyProject.Forms.MDIForm1.Show()
                          If MyProject.Forms.MDIForm1.MdiChildren.Length > 1 Then Module1.GenNew()
                          sheet = DirectCast(MyProject.Forms.MDIForm1.ActiveMdiChild, Main1)
+                         MyProject.Forms.MDIForm1.Activate()
                          Assert.Same(sheet.Grid1, sheet.ActiveControl)
                          view = DirectCast(sheet.Grid1.Controls(0), DataGridView)
                      End Sub)
