@@ -14,9 +14,13 @@ Public Module UiThread
             If invoker Is Nothing Then
                 Dim ready As New ManualResetEventSlim
                 Dim worker As New Thread(Sub()
-                                             invoker = New Control
-                                             invoker.CreateControl()
-                                             ready.Set()
+                                             ' A display that cannot open ends the run here instead of leaving it waiting.
+                                             Try
+                                                 invoker = New Control
+                                                 invoker.CreateControl()
+                                             Finally
+                                                 ready.Set()
+                                             End Try
                                              Application.Run()
                                          End Sub)
                 worker.IsBackground = True
