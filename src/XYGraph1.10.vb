@@ -34,6 +34,7 @@ Partial Public Class XYGraph1
 ''' </summary>
 Sub CheckObject1(ByVal XPix As Object, ByVal YPix As Object) 'determine if line is picked
         On Error GoTo looexit
+        ToPickNames()
         SetVisible1()
         Dim i As Single
         Dim o As Single
@@ -179,6 +180,7 @@ Exit1:
     ''' </summary>
     Private Sub XYGraph1_KeyDown(sender As Object, e As KeyEventArgs) Handles TChart1.KeyDown
         On Error GoTo looexit
+        If DeletePick1 And e.KeyCode = Keys.Delete Then DrawLine1.Selected = DrawLine1.Lines(CheckObject - 1)
         Select Case e.KeyCode
 
             Case Keys.Delete 'case of  delete key

@@ -16,6 +16,12 @@ Partial Public Class XYGraph1
         ' Any runtime error jumps to endofthis and ends the handler with no message. Counters and
         ' arrays already updated for this click stay as they are.
         On Error GoTo endofthis
+        ' The tools' settings under the names the records below are made from: the pen the tool
+        ' set on DrawLine1, the text font, the symbol (or strike symbol) and its font.
+        vv = DrawLine1.Pen.Color : ᣔ = LineWidth : ᣙ = LineStyle : uw = FillPattern
+        If um Then ᤗ = FontName1 : ᤀ = FontSize1 : us = FontBold : ᤚ = FontItalic : ᤛ = FontULine : vi = ColorTranslator.FromOle(FontColor1)
+        If ᙋᙂ Then ᤗ = NewSymbolFontName : ᤀ = NewSymbolFontSize : us = NewSymbolFontBold : ᤚ = NewSymbolFontItalic : ᤛ = NewSymbolFontUnderline : vi = SelectedColor : ᙇᙂ = SelSymbol1 : ᤙ = GlobStrike1
+        If ᙋᙂ And symbolv Then ᤗ = ChangeStrikeTool : ᤀ = ChangeSymbSize5 : ᙇᙂ = CreatedSym5 : ᤙ = SymbValue5 : vi = drawcoltemp
 
         ᣉ = e.X
         ᣊ = e.Y

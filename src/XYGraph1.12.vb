@@ -21,6 +21,7 @@ Partial Public Class XYGraph1
     ''' </summary>
     Sub CompactObjects()
         On Error GoTo ErrorHandler
+        ToCompactNames()
         Dim i, j As Integer, I1 As Integer, p As Integer
         p = annotationCount
         I1 = 0
@@ -173,9 +174,11 @@ Partial Public Class XYGraph1
         ReDim Preserve labelBold(labelCount)
         ReDim Preserve labelActive(labelCount)
         ReDim Preserve labelHeight(labelCount)
+        FromCompactNames()
         TChart1.Refresh()
         Exit Sub
 ErrorHandler:
+        FromCompactNames()
     End Sub
 
     ''' <summary>
@@ -184,6 +187,7 @@ ErrorHandler:
     ''' </summary>
     Sub GetPositions()
         On Error GoTo ErrorHandler
+        ToCompactNames()
         Dim i As Integer
         For i = 1 To annotationCount
             annotationScreenX(i) = CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Left
@@ -229,6 +233,11 @@ ErrorHandler:
 
     Private Sub TChart1_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.MouseUp
         On Error GoTo ErrorHandler
+        ' The press and the shape modes as the mouse-down handler kept them; a shape that left no
+        ' item on DrawLine1 (a plain click) has its record and undo tag dropped.
+        mouseDownX = ᣉ : mouseDownY = ᣊ : drawMode1 = ul : drawMode2 = uk : drawMode3 = ចᙂ : drawMode4 = ᝈᙂ : drawMode5 = ងᙂ
+        If (ul Or uk Or ចᙂ Or ᝈᙂ Or ងᙂ) And ᢰ > DrawLine1.Lines.Count Then ᢰ = ᢰ - 1 : ᝮᙂ = ᝮᙂ - 1 : TChart1.Draw() : Exit Sub
+        lineCount = ᢰ
         ' A release on the same pixel as the press draws no line. In a draw mode the slot made for
         ' it at mouse-down is dropped and the arrays are trimmed back.
         If mouseDownX = e.X And mouseDownY = e.Y Then
@@ -352,6 +361,7 @@ ErrorHandler:
         templateCount = tempcnt
         sr2.Close()
         fs2.Close()
+        tempX1 = templateValue1 : tempY1 = templateValue2 : tempX2 = templateValue3 : tempY2 = templateValue4 : TempOverCount = templateCount
         PlotTemplate()
         ' Set only after PlotTemplate returns, so a failed load does not block another try.
         templateOpened = -1

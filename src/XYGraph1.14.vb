@@ -108,6 +108,7 @@ Partial Public Class XYGraph1
         GetPositions()
 
         CompactObjects()
+        ToPlanNames()
 
         FileOpen(1, t_sFileName, OpenMode.Output)
 
@@ -412,7 +413,9 @@ File_CantSave:
         FileClose(1)
         Cursor.Current = Cursors.Default
 
+        ToRedrawNames()
         Call RedrawPlan()
+        FromRedrawNames()
         Exit Sub
 
 ' Any read or conversion failure lands here with no message. Arrays filled before the failure keep

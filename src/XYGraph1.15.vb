@@ -210,6 +210,7 @@ L4:
         UnDoStatus()
         symbolv = True
         thesymb = True
+        ᙋᙂ = True
         ' Takes the value, pattern and size picked in the dialog; clicks made after this place
         ' that symbol.
         SymbValue5 = GlobStrikeVal

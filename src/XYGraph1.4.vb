@@ -184,6 +184,7 @@ err1:
         UnDoAddPoly = False
         DrawLine1.EnableDraw = False
         DrawLine8.Active = False
+        ᣟ = False : um = False : ᙋᙂ = False : ul = False : ចᙂ = False : uk = False : ᝈᙂ = False : ងᙂ = False : symbolv = False
 
     End Sub
 
@@ -602,6 +603,7 @@ err1:
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
         Undo1()
+        FromUndoNames()
     End Sub
 
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
@@ -676,6 +678,7 @@ err1:
         UnDoStatus()
         UnDoDrawLine = True
         FinishDrawLine = True
+        ul = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = drawcoltemp
         DrawLine1.Style = DrawLineStyle.Line

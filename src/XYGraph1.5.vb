@@ -23,6 +23,7 @@ Partial Public Class XYGraph1
 		
 		
 		Call CompactObjects()
+		ToUndoNames()
 		
 		' Undo counts steps still available; at zero the menu item is disabled and the counter
 		' held at 0.
@@ -30,7 +31,7 @@ Partial Public Class XYGraph1
 L10: 
 			' Steps back past text entries whose annotation is no longer active, so a single undo
 			' always removes something still visible.
-			If UndoObjType(Undo) = "UndoText" And Not CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Tool).Active Then
+			If UndoObjType(Undo) = "UndoText" AndAlso Not CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Tool).Active Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L7: 
@@ -40,7 +41,7 @@ L7:
 				GoTo L10
 			End If
 L12: 
-			If UndoObjType(Undo) = "UndoLine" And Not LineActive(LineNumber) Then
+			If UndoObjType(Undo) = "UndoLine" AndAlso Not LineActive(LineNumber) Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L8: 
@@ -50,7 +51,7 @@ L8:
 				GoTo L12
 			End If
 L14: 
-			If UndoObjType(Undo) = "UndoSymbol" And Not SymbolActive(SymbolNum) Then
+			If UndoObjType(Undo) = "UndoSymbol" AndAlso Not SymbolActive(SymbolNum) Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L9: 
@@ -252,6 +253,7 @@ ErrHandler:
 		UnDoStatus()
 		EllipseDraw = True
 		HoldFilledEllipse = True
+		ᝈᙂ = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -290,6 +292,7 @@ ErrHandler:
 		UnDoStatus()
 		SymbolActive1 = True
 		SymbolHold = True
+		ᙋᙂ = True
 		NewSymbolFontName = NewSymbolFont.Name
 		NewSymbolFontSize = NewSymbolFont.Size
 		NewSymbolFontBold = NewSymbolFont.Bold
@@ -426,6 +429,7 @@ ErrHandler:
 		End If
 		NewColor = ColorDialog1.Color
 		SelectedColor = NewColor
+		drawcoltemp = NewColor : AxisFontColor = NewColor
 		Exit Sub
 		
 ErrHandler: 
@@ -435,6 +439,7 @@ ErrHandler:
 		UnDoStatus()
 		BoxDraw = True
 		BoxHold = True
+		uk = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -447,6 +452,7 @@ ErrHandler:
 		UnDoStatus()
 		BoxHoldFilled = True
 		BoxHold = True
+		ចᙂ = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -459,6 +465,7 @@ ErrHandler:
 		UnDoStatus()
 		FilledEllipse = True
 		HoldFilledEllipse = True
+		ងᙂ = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -473,6 +480,7 @@ ErrHandler:
 		UnDoStatus()
 		TextHold = True
 		TextAnno = True
+		um = True
 	End Sub
 	
 	Private Sub AnnotatePointsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -496,6 +504,7 @@ ErrHandler:
 	
 	Private Sub UndoDrawToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UndoDrawToolStripMenuItem.Click
 		Call Undo1()
+		FromUndoNames()
 	End Sub
 	
 	Private Sub ToolMenuItemUndo_Click()

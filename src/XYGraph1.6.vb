@@ -166,6 +166,7 @@ PlotError:
         UnDoStatus()
         Me.DrawLine1.EnableSelect = True
         RectSelect = True
+        ᣟ = True
     End Sub
     Private Sub SaveDiagramAsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         Dim export As New ExportEditor(TChart1.Chart)

@@ -238,6 +238,7 @@ EndSub:
         YCoord1 = CInt(DestHeigth)
     End Sub
     Private Sub Redo1(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
+        RedoLast1()
         Redo1()
     End Sub
     Public Sub Redo1()
@@ -368,6 +369,7 @@ EndSub:
         ' Any runtime error jumps to EndSub and ends this handler for the current paint, so one
         ' bad label font or a missing array entry also skips every later label and hatched shape.
         On Error GoTo EndSub
+        ToDrawNames()
         ' With a Pixel unit, the font sizes below are in pixels rather than points.
         E.Font.Unit = System.Drawing.GraphicsUnit.Pixel
         Dim SourceY1 As Single

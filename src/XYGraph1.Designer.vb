@@ -157,6 +157,12 @@ Partial Class XYGraph1
         Me.TChart1.Location = New Point(0, 49) : Me.TChart1.Size = New Size(780, 500)
         Me.FontDialog1 = New FontDialog() : Me.ColorDialog1 = New ColorDialog()
         Me.OpenFileDialog1 = New OpenFileDialog() : Me.SaveFileDialog1 = New SaveFileDialog()
+        ' Printing, and the tool bar's Colour and Delete All in its overflow.
+        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument() : Me.PrintDocument2 = New System.Drawing.Printing.PrintDocument()
+        Me.PrintDialog1 = New PrintDialog() With {.Document = Me.PrintDocument1} : Me.PageSetupDialog1 = New PageSetupDialog() With {.Document = Me.PrintDocument1}
+        Me.PrintPreviewDialog1 = New PrintPreviewDialog() With {.Document = Me.PrintDocument1}
+        Me.ToolStripButton10 = New ToolStripButton("Colour") With {.Overflow = ToolStripItemOverflow.Always} : Me.ToolStripButton11 = New ToolStripButton("Delete All") With {.Overflow = ToolStripItemOverflow.Always}
+        Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton10, Me.ToolStripButton11})
         Me.ClientSize = New Size(800, 600)
         Me.Controls.Add(Me.TChart1) : Me.Controls.Add(Me.HScrollBar1) : Me.Controls.Add(Me.VScrollBar1)
         Me.Controls.Add(Me.ToolStrip1) : Me.Controls.Add(Me.MenuStrip1)

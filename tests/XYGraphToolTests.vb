@@ -1,0 +1,340 @@
+Imports System.Reflection
+Imports FlexCell
+Imports Logplotms
+Imports Logplotms.My
+
+' The map window's drawing tools, undo and redo, Delete, Delete All, templates, plan files, the
+' background image, patterns and the print page.
+Public Class XYGraphToolTests
+
+    Private Shared ReadOnly Property Main As MDIForm1
+        Get
+            Return MyProject.Forms.MDIForm1
+        End Get
+    End Property
+
+    Private Shared Function Field(map As XYGraph1, name As String) As Object
+        Return GetType(XYGraph1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(map)
+    End Function
+
+    ''' <summary>A map of three samples from a new sheet, through XYOpt with autoscale (UI thread);
+    ''' the sheet is closed after.</summary>
+    Private Shared Function Map() As XYGraph1
+        Main.Show()
+        Module1.GenNew()
+        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
+        Dim rows = {"ID #,Name,Symbol,Color,Easting,Northing", "S1,granite,3,2,100,300", "S2,basalt,5,4,200,400", "S3,andesite,2,1,150,350"}
+        For r = 0 To rows.Length - 1
+            Dim cells = rows(r).Split(","c)
+            For c = 0 To cells.Length - 1
+                g.Cell(r + 1, c + 1).Text = cells(c)
+            Next
+        Next
+        Dim sheet = Main.ActiveMdiChild
+        Dim columns = {SampleCol, NameCol, SymbolCol, ColorCol, XCol, YCol}
+        SampleCol = 1 : NameCol = 2 : SymbolCol = 3 : ColorCol = 4 : XCol = 5 : YCol = 6
+        Main.ClassificationPlotToolStripMenuItem.PerformClick()
+        MyProject.Forms.XYOpt.CheckBox2.Checked = True
+        MyProject.Forms.XYOpt.Button1.PerformClick()
+        SampleCol = columns(0) : NameCol = columns(1) : SymbolCol = columns(2) : ColorCol = columns(3) : XCol = columns(4) : YCol = columns(5)
+        FState(Val(sheet.Tag)).Edit1 = False
+        sheet.Close()
+        Return XYPlot(ArrayCount3)
+    End Function
+
+    Private Shared Sub Mouse(map As XYGraph1, what As String, x As Integer, y As Integer)
+        GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    Private Shared Sub Drag(map As XYGraph1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+        Mouse(map, "OnMouseDown", x1, y1)
+        Mouse(map, "OnMouseMove", x2, y2)
+        Mouse(map, "OnMouseUp", x2, y2)
+    End Sub
+
+    ''' <summary>A line (its options answered OK) dragged from (200, 150) to (400, 300), then a
+    ''' symbol (character 40, turned 30 degrees) placed at (300, 200).</summary>
+    Private Shared Sub DrawLineAndSymbol(map As XYGraph1)
+        map.BeginInvoke(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
+        map.ToolStripButton5.PerformClick()
+        Drag(map, 200, 150, 400, 300)
+        map.BeginInvoke(Sub()
+                            MyProject.Forms.Font2.NumericUpDown1.Value = 40 : MyProject.Forms.Font2.NumericUpDown2.Value = 30
+                            MyProject.Forms.Font2.Button1.PerformClick()
+                        End Sub)
+        map.ToolStripButton6.PerformClick()
+        Mouse(map, "OnMouseDown", 300, 200)
+        Mouse(map, "OnMouseUp", 300, 200)
+    End Sub
+
+    ''' <summary>Runs a menu item whose file dialog is answered with the path (and Return after).</summary>
+    Private Shared Sub FileMenu(map As XYGraph1, item As ToolStripItem, file As String, Optional ok As Boolean = False)
+        UiThread.Run(Sub() map.BeginInvoke(Sub() item.PerformClick()))
+        Dim fileDialog = WaitForDialog(Nothing)
+        UiThread.Xdotool("type --delay 20 " & file)
+        UiThread.Xdotool("key Return")
+        If ok Then WaitForDialog(fileDialog) : UiThread.Xdotool("key Return")
+        WaitGone()
+    End Sub
+
+    Private Shared Function WaitForDialog(other As Form) As Form
+        Dim shown As Form = Nothing
+        For i = 1 To 50
+            UiThread.Run(Sub() shown = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot other))
+            If shown IsNot Nothing Then Return shown
+            Threading.Thread.Sleep(200)
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Sub WaitGone()
+        For i = 1 To 50
+            Dim up As Boolean
+            UiThread.Run(Sub() up = Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible))
+            If Not up Then Exit Sub
+            Threading.Thread.Sleep(200)
+        Next
+    End Sub
+
+    Private Shared Function Texts(map As XYGraph1) As String()
+        Return map.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active And t.Text <> "").Select(Function(t) t.Text).ToArray()
+    End Function
+
+    ' The line tool leaves a line on the chart recorded at its two ends; the symbol tool records
+    ' the chosen character and turn at the click, and the chart draws it; a filled box is
+    ' recorded with the fill pattern of its options.
+    <Fact>
+    Public Sub ToolsRecordAndDrawWhatIsDrawn()
+        UiThread.Run(Sub()
+                         Dim m = Map()
+                         Try
+                             DrawLineAndSymbol(m)
+                             Assert.Equal(1, m.DrawLine1.Lines.Count)
+                             Assert.Equal(1, CInt(Field(m, "ᢰ")))
+                             Assert.Equal(m.Points1.XScreenToValue(200), DirectCast(Field(m, "ᣖ"), Double())(1), 6)
+                             Assert.Equal(m.Points1.YScreenToValue(300), DirectCast(Field(m, "lineEndY"), Double())(1), 6)
+                             Assert.Equal(1, CInt(Field(m, "ᙊᙂ")))
+                             Assert.Equal({40.0F, 30.0F}, {DirectCast(Field(m, "ᙆᙂ"), Single())(1), DirectCast(Field(m, "ᤖ"), Single())(1)})
+                             m.TChart1.Draw()
+                             Assert.Equal(1, CInt(Field(m, "NTE")))
+                             m.BeginInvoke(Sub()
+                                               MyProject.Forms.boxoptions1.ComboBox2.SelectedItem = "Cross"
+                                               MyProject.Forms.boxoptions1.Button1.PerformClick()
+                                           End Sub)
+                             m.ToolStripButton12.PerformClick()
+                             Drag(m, 150, 100, 250, 180)
+                             Assert.Equal(2, m.DrawLine1.Lines.Count)
+                             Assert.Equal("FilledBox", DirectCast(Field(m, "ᣞ"), String())(2))
+                             Assert.Equal(Drawing2D.HatchStyle.Cross, DirectCast(Field(m, "ᣚ"), Drawing2D.HatchStyle())(2))
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Undo takes the newest object off (the symbol, then the line), Redo puts the last one back.
+    <Fact>
+    Public Sub UndoRemovesTheLastObjectAndRedoRestoresIt()
+        UiThread.Run(Sub()
+                         Dim m = Map()
+                         Try
+                             DrawLineAndSymbol(m)
+                             m.ToolStripButton2.PerformClick()
+                             Assert.Equal(0, CInt(Field(m, "ᙊᙂ")))
+                             Assert.Equal(1, m.DrawLine1.Lines.Count)
+                             m.UndoDrawToolStripMenuItem.PerformClick()
+                             Assert.Equal(0, m.DrawLine1.Lines.Count)
+                             Assert.True(m.ToolStripMenuItem11.Enabled)
+                             m.ToolStripMenuItem11.PerformClick()
+                             Assert.Equal(1, m.DrawLine1.Lines.Count)
+                             Assert.Equal(1, CInt(Field(m, "ᢰ")))
+                             Assert.False(m.ToolStripMenuItem11.Enabled)
+                             Assert.Equal(3, m.Points1.Count)
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' With the select tool a click on a line picks it, and the Delete key takes it off.
+    <Fact>
+    Public Sub DeleteKeyRemovesThePickedLine()
+        UiThread.Run(Sub()
+                         Dim m = Map()
+                         Try
+                             DrawLineAndSymbol(m)
+                             m.ToolStripButton9.PerformClick()
+                             Mouse(m, "OnMouseDown", 300, 225)
+                             Mouse(m, "OnMouseUp", 300, 225)
+                             GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TChart1, {New KeyEventArgs(Keys.Delete)})
+                             Assert.Equal(0, m.DrawLine1.Lines.Count)
+                             Assert.Equal(0, CInt(Field(m, "ᢰ")))
+                             Assert.Equal(1, CInt(Field(m, "ᙊᙂ")))
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Delete All, once confirmed, clears the drawn lines and symbols.
+    <Fact>
+    Public Sub DeleteAllClearsTheDrawings()
+        Dim m As XYGraph1 = Nothing
+        UiThread.Run(Sub()
+                         m = Map()
+                         DrawLineAndSymbol(m)
+                         m.BeginInvoke(Sub() m.DeleteAllToolStripMenuItem.PerformClick())
+                     End Sub)
+        WaitForDialog(Nothing)
+        UiThread.Xdotool("key Return")
+        WaitGone()
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(0, m.DrawLine1.Lines.Count)
+                             Assert.Equal({0, 0}, {CInt(Field(m, "ᢰ")), CInt(Field(m, "ᙊᙂ"))})
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A saved plan holds the drawn line, text and symbol; opened again it gives the same objects.
+    <Fact>
+    Public Sub PlanSavedAndOpenedGivesTheSameObjects()
+        Dim plan = Path.Combine(Path.GetTempPath(), "tools-map.pln")
+        File.Delete(plan)
+        Dim m As XYGraph1 = Nothing
+        Dim x1 As Double
+        UiThread.Run(Sub()
+                         m = Map()
+                         DrawLineAndSymbol(m)
+                         x1 = DirectCast(Field(m, "ᣖ"), Double())(1)
+                     End Sub)
+        UiThread.Run(Sub() m.BeginInvoke(Sub() m.ToolStripButton7.PerformClick()))
+        WaitForDialog(Nothing)
+        UiThread.Xdotool("key Return")
+        WaitGone()
+        UiThread.Run(Sub()
+                         Mouse(m, "OnMouseDown", 250, 120)
+                         Mouse(m, "OnMouseUp", 250, 120)
+                         Assert.Contains("Enter Text", Texts(m))
+                     End Sub)
+        FileMenu(m, m.ToolStripMenuItem12, plan)
+        Dim saved = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
+        Dim at = Array.IndexOf(saved, "[Lines]")
+        Assert.Equal("1", saved(at + 1))
+        Assert.Equal(x1, Val(saved(at + 3)), 3)
+        Assert.Equal("Line", saved(at + 9))
+        Assert.Equal({"1", "Enter Text"}, {saved(Array.IndexOf(saved, "[Text]") + 1), saved(Array.IndexOf(saved, "[Text]") + 4)})
+        Assert.Equal({"1", "40"}, {saved(Array.IndexOf(saved, "[Symbols]") + 1), saved(Array.IndexOf(saved, "[Symbols]") + 4)})
+        UiThread.Run(Sub() m.UndoDrawToolStripMenuItem.PerformClick())
+        FileMenu(m, m.ToolStripMenuItem14, plan)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(1, m.DrawLine1.Lines.Count)
+                             Assert.Equal(x1, m.DrawLine1.Lines(0).StartPos.X, 3)
+                             Assert.Equal({"Enter Text"}, Texts(m))
+                             Assert.Equal({1, 1, 1}, {CInt(Field(m, "ᢰ")), CInt(Field(m, "uo")), CInt(Field(m, "ᙊᙂ"))})
+                             Assert.Equal(3, m.Points1.Count)
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A plan file that does not read through ends the Open quietly and frees file number 1; the
+    ' All Files filter is refused with a message.
+    <Fact>
+    Public Sub OpenOfABadPlanClosesIt()
+        Dim bad = Path.Combine(Path.GetTempPath(), "tools-bad.pln")
+        File.WriteAllLines(bad, {"Logplotms MS Plan File", "now", "[Lines]", "1", "1", "2", "3", "4", "1", "NoSuchColour"})
+        Dim m As XYGraph1 = Nothing
+        UiThread.Run(Sub() m = Map())
+        FileMenu(m, m.ToolStripMenuItem14, bad)
+        UiThread.Run(Sub()
+                         Assert.Equal(1, FreeFile())
+                         m.OpenFileDialog1.FilterIndex = 2
+                     End Sub)
+        FileMenu(m, m.ToolStripMenuItem14, bad, ok:=True)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(0, m.DrawLine1.Lines.Count)
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A template's segments are drawn on the map in data units.
+    <Fact>
+    Public Sub TemplateAddsItsSegments()
+        Dim dht = Path.Combine(Path.GetTempPath(), "tools-map.dht")
+        File.WriteAllLines(dht, {"100,300,200,400", "120,320,180,380"})
+        Dim m As XYGraph1 = Nothing
+        UiThread.Run(Sub() m = Map())
+        FileMenu(m, m.OpenTemplateToolStripMenuItem, dht)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(2, m.DrawLine5.Lines.Count)
+                             Assert.Equal({120.0, 320, 180, 380}, {m.DrawLine5.Lines(1).StartPos.X, m.DrawLine5.Lines(1).StartPos.Y, m.DrawLine5.Lines(1).EndPos.X, m.DrawLine5.Lines(1).EndPos.Y})
+                             Assert.NotEqual(0, m.DrawLine5.Pen.Color.A)
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A picture opened as background fills the chart; Remove takes it away.
+    <Fact>
+    Public Sub BackgroundImageOpensAndIsRemoved()
+        Dim png = Path.Combine(Path.GetTempPath(), "tools-map.png")
+        Using b As New Bitmap(20, 10)
+            b.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Dim m As XYGraph1 = Nothing
+        UiThread.Run(Sub()
+                         m = Map()
+                         m.OpenFileDialog1.FilterIndex = 8
+                     End Sub)
+        FileMenu(m, m.ChangeToolStripMenuItem, png)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.True(m.ChartImage1.Active)
+                             Assert.Equal(20, m.ChartImage1.Image.Width)
+                             m.RemoveToolStripMenuItem.PerformClick()
+                             Assert.False(m.ChartImage1.Active)
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Patterns shows each fill pattern numbered; Symbol Descriptions lists each rock's symbol; the
+    ' print page draws the chart inside the margins.
+    <Fact>
+    Public Sub PatternsLegendAndPrintPage()
+        UiThread.Run(Sub()
+                         Dim m = Map()
+                         Try
+                             m.PatternsSymbolsToolStripMenuItem.PerformClick()
+                             Dim pats = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Patterns")
+                             Assert.Equal(GlobPatternNum, pats.Controls.Count)
+                             pats.Close()
+                             m.SymbolDescriprtionsToolStripMenuItem.PerformClick()
+                             Assert.Contains("andesite", MyProject.Forms.SymbLeg1.RichTextBoxPrintCtrl1.Text)
+                             MyProject.Forms.SymbLeg1.Close()
+                             Dim page As New Bitmap(850, 1100)
+                             Using g = Graphics.FromImage(page)
+                                 g.Clear(System.Drawing.Color.White)
+                                 Dim args As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                                 GetType(Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.PrintDocument1, {args})
+                             End Using
+                             Assert.True(Enumerable.Range(0, 80).Any(Function(i) page.GetPixel(100 + i * 8, 300).ToArgb() <> System.Drawing.Color.White.ToArgb()))
+                             Assert.Equal(System.Drawing.Color.White.ToArgb(), page.GetPixel(20, 20).ToArgb())
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+End Class
