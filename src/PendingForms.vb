@@ -6,4 +6,3 @@ Public Class dbases : Inherits Form : End Class
 Public Class ShowPicture1 : Inherits Form
     Friend PictureBox1 As New PictureBox
 End Class
-Public Class SetTicks1 : Inherits Form : End Class

@@ -16,11 +16,6 @@ Partial Public Class XYGraph1
         Return Array.ConvertAll(If(a, New Single() {}), Function(v) CDbl(v))
     End Function
 
-    ' The pen, template and strike colour start black.
-    Private Sub DrawColours_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        drawcoltemp = System.Drawing.Color.Black : AxisFontColor = System.Drawing.Color.Black
-    End Sub
-
     ''' <summary>Texts are the notes, symbols the labels (their character and rotation ride in the
     ''' width and height slots), lines and shapes the lines.</summary>
     Private Sub ToCompactNames()
@@ -125,96 +120,22 @@ Partial Public Class XYGraph1
         ᝮᙂ = 0
     End Sub
 
-    Private Sub DeleteAllToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteAllToolStripMenuItem.Click, ToolStripButton11.Click
-        CompactObjects()
-        ToUndoNames()
-        ToolMenuItemDeleteAll_Click()
-        FromUndoNames()
-        TChart1.Refresh()
-    End Sub
-
-    ' The Draw and Options menus' items are the tool bar's tools.
-    Private Sub LineDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LineDrawToolStripMenuItem.Click
-        ToolStripButton5.PerformClick()
-    End Sub
-
-    Private Sub BoxDraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BoxDraToolStripMenuItem.Click
-        ToolStripButton4.PerformClick()
-    End Sub
-
-    Private Sub InsertTextToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InsertTextToolStripMenuItem.Click
-        ToolStripButton7.PerformClick()
-    End Sub
-
-    Private Sub SymbolToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SymbolToolStripMenuItem.Click
-        SymbolText()
-    End Sub
-
+    ' Symbol Pen on the Draw menu; the tool bar's Colour and Delete All are the menus' items; the
+    ' second print document prints the same page.
     Private Sub SymbolPenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SymbolPenToolStripMenuItem.Click
         PenDraw1()
     End Sub
 
-    Private Sub FontsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FontsToolStripMenuItem.Click
-        ChangeFonts()
+    Private Sub ToolStripButton10_Click(sender As Object, e As EventArgs) Handles ToolStripButton10.Click
+        DrawColorToolStripMenuItem.PerformClick()
     End Sub
 
-    Private Sub DrawColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DrawColorToolStripMenuItem.Click, ToolStripButton10.Click
-        Color1()
+    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
+        DeleteAllToolStripMenuItem.PerformClick()
     End Sub
 
-    ''' <summary>The chart as a picture, as it shows on the screen.</summary>
-    Private Function DiagramImage() As Bitmap
-        DiagramImage = New Bitmap(TChart1.Width, TChart1.Height)
-        TChart1.DrawToBitmap(DiagramImage, New System.Drawing.Rectangle(0, 0, TChart1.Width, TChart1.Height))
-    End Function
-
-    Private Sub CopyDiagramToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyDiagramToolStripMenuItem.Click
-        Clipboard.SetImage(DiagramImage())
-    End Sub
-
-    Private Sub PrintDiagramToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintDiagramToolStripMenuItem.Click
-        On Error GoTo PrintError
-        If PrintDialog1.ShowDialog(Me) = DialogResult.OK Then PrintDocument1.Print()
-        Exit Sub
-PrintError:
-        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Diagram")
-    End Sub
-
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
-        On Error GoTo PrintError
-        PageSetupDialog1.ShowDialog(Me)
-        Exit Sub
-PrintError:
-        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Page Setup")
-    End Sub
-
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
-        On Error GoTo PrintError
-        PrintPreviewDialog1.ShowDialog(Me)
-        Exit Sub
-PrintError:
-        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Preview")
-    End Sub
-
-    ''' <summary>One page: the chart scaled to fit the margins, keeping its shape.</summary>
-    Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage, PrintDocument2.PrintPage
-        Dim image As Bitmap = DiagramImage()
-        Dim scale As Single = Math.Min(e.MarginBounds.Width / image.Width, e.MarginBounds.Height / image.Height)
-        e.Graphics.DrawImage(image, e.MarginBounds.Left, e.MarginBounds.Top, image.Width * scale, image.Height * scale)
-    End Sub
-
-    Private Sub SetTitleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetTitleToolStripMenuItem.Click
-        Dim NewTitle As String = InputBox("Title of the map:", "Set Title", GraphTitle)
-        If NewTitle = "" Then Exit Sub
-        GraphTitle = NewTitle
-        PlotTitle()
-    End Sub
-
-    Private Sub DiagramColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
-        ColorDialog1.Color = TChart1.Chart.Panel.Color
-        If ColorDialog1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-        TChart1.Chart.Panel.Color = ColorDialog1.Color
-        TChart1.Refresh()
+    Private Sub PrintDocument2_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
+        PrintDocument1_PrintPage(sender, e)
     End Sub
 
     ''' <summary>The legend window: each symbol of the map with its colour and rock name.</summary>
@@ -228,15 +149,6 @@ PrintError:
                 .SelectionFont = New Font("Arial", 10) : .SelectionColor = System.Drawing.Color.Black : .SelectedText = "   " & SortNames(i) & vbCrLf
             Next
         End With
-    End Sub
-
-    ' Help items: the main window's twins.
-    Private Sub AboutContourMSToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutContourMSToolStripMenuItem.Click
-        AboutBox1.Show()
-    End Sub
-
-    Private Sub ContentsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ContentsToolStripMenuItem.Click
-        Logplotms.MDIForm1.ContentsToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub RockClassificationWizardToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click

@@ -429,7 +429,6 @@ ErrHandler:
 		End If
 		NewColor = ColorDialog1.Color
 		SelectedColor = NewColor
-		drawcoltemp = NewColor : AxisFontColor = NewColor
 		Exit Sub
 		
 ErrHandler: 
