@@ -140,7 +140,7 @@ L0:
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
         CompactObjects() : ToUndoNames()
         ToolMenuItemDeleteAll_Click()
-        FromUndoNames() : TChart1.Refresh()
+        FromUndoNames()
     End Sub
 
     ''' <summary>Copy Diagram: the chart as a picture on the clipboard.</summary>

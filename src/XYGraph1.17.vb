@@ -37,11 +37,13 @@ Partial Public Class XYGraph1
     End Sub
 
     ''' <summary>Takes back the counts Undo1 or Delete All lowered; what Undo1 took off (a text
-    ''' with the text it had) can be redone once. The points keep their colours.</summary>
+    ''' with the text it had) can be redone once. The points keep their colours, and are drawn
+    ''' again with them.</summary>
     Private Sub FromUndoNames()
         ᝮᙂ = Undo : uo = TextNumber : ᢰ = LineNumber : ᙊᙂ = SymbolNum : SymbolColor = SymbolColors
         If UndoType = "UndoText" Then ᢱ(uo + 1) = zd(uo + 1).Text
         Remember = UndoType : ToolStripMenuItem11.Enabled = UndoType <> ""
+        TChart1.Refresh()
     End Sub
 
     ''' <summary>Counts the object Undo1 took off back in (its record is still in place), draws it
@@ -109,7 +111,8 @@ Partial Public Class XYGraph1
         GraphTitle = PTitle
     End Sub
 
-    ''' <summary>The opened plan's objects become the map's drawn objects.</summary>
+    ''' <summary>The opened plan's objects become the map's drawn objects, drawn with the points
+    ''' (whose count the tool bar shows again).</summary>
     Private Sub FromRedrawNames()
         uo = LastAnnot : zd = ZG : ᢱ = Comment5 : ᤅ = TextFont5 : ᤆ = TextFontSize5 : ᤇ = TextFontBold5 : ᤈ = TextFontItalic5 : ᤊ = TextFontColor5
         ᣒ = XPoint5 : ᣓ = YPoint5 : ᝰᙂ = Dbl(XLength5) : wz = Dbl(YLength5) : ReDim ᤉ(uo) : ᣥ = Enumerable.Repeat(True, uo + 1).ToArray()
@@ -117,7 +120,8 @@ Partial Public Class XYGraph1
         ᤏ = NoteWindowBorder : ᤖ = NoteWindowBorderSize : ur = NoteWindowBackColor : ᤎ = NoteWindowSize : ReDim ᤑ(ᙊᙂ) : ᣣ = Enumerable.Repeat(True, ᙊᙂ + 1).ToArray()
         ᢰ = nlines : ᣖ = X1ep2 : ᣀ = Y1ep2 : lineEndX = X1ep3 : lineEndY = Y1ep3 : ᣛ = LineColor1 : ᣕ = LineThickness1 : ᣝ = PointDash : ᣞ = LineType1 : ᣚ = PointFillStyle
         ᣍ = Sng(xet) : ᣏ = Sng(yet) : lineEndScreenX = Sng(xdi) : lineEndScreenY = Sng(ydi) : ᣤ = Enumerable.Repeat(True, ᢰ + 1).ToArray()
-        ᝮᙂ = 0
+        ᝮᙂ = 0 : PointsToolStripLabel3.Text = NumOfSym
+        TChart1.Refresh()
     End Sub
 
     ' Symbol Pen on the Draw menu; the tool bar's Colour and Delete All are the menus' items; the

@@ -140,7 +140,8 @@ Public Class XYGraphToolTests
                          Try
                              DrawLineAndSymbol(m)
                              m.ToolStripButton2.PerformClick()
-                             Assert.Equal(0, CInt(Field(m, "ᙊᙂ")))
+                             Assert.Equal(0, CInt(Field(m, "NTE")))
+                             Assert.Equal(4, DirectCast(Field(m, "SymbolColor"), Color()).Length)
                              Assert.Equal(1, m.DrawLine1.Lines.Count)
                              m.UndoDrawToolStripMenuItem.PerformClick()
                              Assert.Equal(0, m.DrawLine1.Lines.Count)
@@ -234,7 +235,7 @@ Public Class XYGraphToolTests
                              Assert.Equal(1, m.DrawLine1.Lines.Count)
                              Assert.Equal(x1, m.DrawLine1.Lines(0).StartPos.X, 3)
                              Assert.Equal({"Enter Text"}, Texts(m))
-                             Assert.Equal({1, 1, 1}, {CInt(Field(m, "ᢰ")), CInt(Field(m, "uo")), CInt(Field(m, "ᙊᙂ"))})
+                             Assert.Equal({1, 1, 1, 1}, {CInt(Field(m, "ᢰ")), CInt(Field(m, "uo")), CInt(Field(m, "ᙊᙂ")), CInt(Field(m, "NTE"))})
                              Assert.Equal(3, m.Points1.Count)
                          Finally
                              m.Dispose()
