@@ -77,9 +77,9 @@ L0:
         TChart1.Refresh()
     End Sub
 
-    ''' <summary>The number of fill patterns: the hatch styles, numbered from 1.</summary>
+    ''' <summary>The number of fill patterns: the hatch styles (each value once), numbered from 1.</summary>
     Sub GetNumberPats()
-        GlobPatternNum = [Enum].GetValues(GetType(HatchStyle)).Length
+        GlobPatternNum = [Enum].GetValues(GetType(HatchStyle)).Cast(Of Integer).Distinct().Count()
     End Sub
 
     ''' <summary>Shows each fill pattern with its number.</summary>

@@ -319,7 +319,8 @@ Public Class XYGraphToolTests
                          Try
                              m.PatternsSymbolsToolStripMenuItem.PerformClick()
                              Dim pats = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Patterns")
-                             Assert.Equal(GlobPatternNum, pats.Controls.Count)
+                             Assert.Equal(53, pats.Controls.Count)
+                             Assert.True([Enum].IsDefined(GetType(Drawing2D.HatchStyle), pats.Controls(52).Tag))
                              pats.Close()
                              m.SymbolDescriprtionsToolStripMenuItem.PerformClick()
                              Assert.Contains("andesite", MyProject.Forms.SymbLeg1.RichTextBoxPrintCtrl1.Text)
