@@ -107,7 +107,6 @@ Partial Public Class XYGraph1
         nlines = PointNumber : X1ep2 = PointPosX : Y1ep2 = PointPosY : X1ep3 = PointPosZ : Y1ep3 = PointPosT : LineColor1 = PointColor : LineThickness1 = PointSize : LineType1 = PointWindowStyle
         LastAnnot = UsedPoints : Comment5 = PointNames : TextFont5 = WindowName : TextFontSize5 = WindowSize : TextFontBold5 = WindowOutline : TextFontItalic5 = WindowFillSolid : TextFontColor5 = WindowColor : XLength5 = WindowPosX : YLength5 = WindowPosY
         LastSym = NumRobberGrah : SymbXLength = NoteWindowPosX : SymbYLength = NoteWindowPosY
-        If NWIAnnotation Is Nothing Then ReDim NWIAnnotation(0)
         GraphTitle = PTitle
     End Sub
 

@@ -216,7 +216,8 @@ Public Class XYGraphTests
     End Sub
 
     ' A click on a point marks it with a square and, with the callout on, names it; Enter in the
-    ' go-to box turns point N red and the one chosen before back to its colour.
+    ' go-to box turns point N red and the one chosen before back to its colour, as does a row
+    ' chosen in the point list.
     <Fact>
     Public Sub ClickedOrChosenPointIsMarked()
         Dim map As XYGraph1 = Nothing
@@ -242,7 +243,16 @@ Public Class XYGraphTests
                          map.ToolStripTextBox2.Text = "1"
                      End Sub)
         UiThread.Xdotool("key Return")
-        UiThread.Run(Sub() Assert.Equal(ColorTranslator.FromOle(ColSet1(1)).ToArgb(), map.Points1(2).Color.ToArgb()))
+        UiThread.Run(Sub()
+                         Assert.Equal(ColorTranslator.FromOle(ColSet1(1)).ToArgb(), map.Points1(2).Color.ToArgb())
+                         map.ToolStripButton1.PerformClick()
+                         Dim list = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text.StartsWith("Points - "))
+                         Dim g = DirectCast(list.Controls(0), Grid)
+                         Assert.Equal({"S4", "granite", "95.4", "365"}, Enumerable.Range(1, 4).Select(Function(c) g.Cell(4, c).Text))
+                         g.Cell(4, 1).SetFocus()
+                         Assert.Equal(System.Drawing.Color.Red.ToArgb(), map.Points1(3).Color.ToArgb())
+                         list.Close()
+                     End Sub)
     End Sub
 
     ' File > Open Template draws each line's segment x1,y1,x2,y2; a second template is refused,
@@ -272,6 +282,71 @@ Public Class XYGraphTests
         UiThread.Pump()
         Assert.Equal({"Cannot Load Template: A template is already opened"}, CloseMessageBoxes())
         File.Delete(template)
+    End Sub
+
+    ''' <summary>Arms the line tool (its options dialog answered OK) and drags a line from
+    ''' (x1, y1) to (x2, y2) in axis values on the maximized map.</summary>
+    Private Shared Sub DragLine(map As XYGraph1, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
+        Dim a, b As Point
+        UiThread.Run(Sub()
+                         map.WindowState = FormWindowState.Maximized
+                         map.BeginInvoke(Sub() map.ToolStripButton5.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x1), map.Points1.CalcYPosValue(y1)))
+                         b = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x2), map.Points1.CalcYPosValue(y2)))
+                     End Sub)
+        UiThread.Xdotool("mousemove --sync " & a.X & " " & a.Y & " mousedown 1 mousemove --sync " & (a.X + b.X) \ 2 & " " & (a.Y + b.Y) \ 2 & " mousemove --sync " & b.X & " " & b.Y & " mouseup 1")
+    End Sub
+
+    ' The line tool draws a line on the chart by a drag, and Undo takes it away again.
+    <Fact>
+    Public Sub DrawnLineIsUndone()
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
+        DragLine(map, 90, 300, 140, 350)
+        UiThread.Run(Sub()
+                         Assert.Equal(1, map.DrawLine1.Lines.Count)
+                         Assert.InRange(map.DrawLine1.Lines(0).StartPos.X, 88, 92)
+                         Assert.InRange(map.DrawLine1.Lines(0).EndPos.Y, 348, 352)
+                         Assert.True(map.UndoDrawToolStripMenuItem.Enabled)
+                         map.UndoDrawToolStripMenuItem.PerformClick()
+                         Assert.Equal(0, map.DrawLine1.Lines.Count)
+                     End Sub)
+    End Sub
+
+    ' Save Plan writes the drawn line to the .pln file, and Open Plan on another map draws it again.
+    <Fact>
+    Public Sub DrawnLineIsSavedInThePlanAndOpensAgain()
+        Dim plan = Path.Combine(Path.GetTempPath(), "map-plan.pln")
+        File.Delete(plan)
+        Dim map As XYGraph1 = Nothing
+        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
+        DragLine(map, 90, 300, 140, 350)
+        For Each item In {"save", "open"}
+            UiThread.Run(Sub()
+                             If item = "open" Then map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                             Dim menu = If(item = "save", map.ToolStripMenuItem12, map.ToolStripMenuItem14)
+                             map.BeginInvoke(Sub() menu.PerformClick())
+                         End Sub)
+            UiThread.Pump()
+            UiThread.Xdotool("type --delay 20 " & plan)
+            UiThread.Xdotool("key Return")
+        Next
+        Dim lines = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
+        Dim at = Array.IndexOf(lines, "[Lines]")
+        Assert.Equal("1", lines(at + 1))
+        Assert.Equal({"Black", "0", "Line"}, lines.Skip(at + 7).Take(3))
+        UiThread.Run(Sub()
+                         Assert.Equal(1, map.DrawLine1.Lines.Count)
+                         Dim s = map.DrawLine1.Lines(0)
+                         Assert.Equal({CDbl(lines(at + 3)), CDbl(lines(at + 4)), CDbl(lines(at + 5)), CDbl(lines(at + 2))}, {s.StartPos.X, s.StartPos.Y, s.EndPos.X, s.EndPos.Y})
+                         Assert.InRange(s.StartPos.X, 88, 92)
+                     End Sub)
+        File.Delete(plan)
     End Sub
 
 End Class
