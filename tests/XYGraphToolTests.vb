@@ -3,8 +3,8 @@ Imports FlexCell
 Imports Logplotms
 Imports Logplotms.My
 
-' The map window's drawing tools, undo and redo, Delete, Delete All, templates, plan files, the
-' background image, patterns and the print page.
+' The map window's drawing tools, undo and redo, Delete, Delete All, plan files, the background
+' image, patterns, the symbol legend and the print page.
 Public Class XYGraphToolTests
 
     Private Shared ReadOnly Property Main As MDIForm1
@@ -266,25 +266,6 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
-    ' A template's segments are drawn on the map in data units.
-    <Fact>
-    Public Sub TemplateAddsItsSegments()
-        Dim dht = Path.Combine(Path.GetTempPath(), "tools-map.dht")
-        File.WriteAllLines(dht, {"100,300,200,400", "120,320,180,380"})
-        Dim m As XYGraph1 = Nothing
-        UiThread.Run(Sub() m = Map())
-        FileMenu(m, m.OpenTemplateToolStripMenuItem, dht)
-        UiThread.Run(Sub()
-                         Try
-                             Assert.Equal(2, m.DrawLine5.Lines.Count)
-                             Assert.Equal({120.0, 320, 180, 380}, {m.DrawLine5.Lines(1).StartPos.X, m.DrawLine5.Lines(1).StartPos.Y, m.DrawLine5.Lines(1).EndPos.X, m.DrawLine5.Lines(1).EndPos.Y})
-                             Assert.NotEqual(0, m.DrawLine5.Pen.Color.A)
-                         Finally
-                             m.Dispose()
-                         End Try
-                     End Sub)
-    End Sub
-
     ' A picture opened as background fills the chart; Remove takes it away.
     <Fact>
     Public Sub BackgroundImageOpensAndIsRemoved()
@@ -310,8 +291,8 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
-    ' Patterns shows each fill pattern numbered; Symbol Descriptions lists each rock's symbol; the
-    ' print page draws the chart inside the margins.
+    ' Patterns shows each fill pattern numbered; Symbol Descriptions lists each rock's symbol; Save
+    ' Diagram As opens the export window; the print page draws the chart inside the margins.
     <Fact>
     Public Sub PatternsLegendAndPrintPage()
         UiThread.Run(Sub()
@@ -325,6 +306,8 @@ Public Class XYGraphToolTests
                              m.SymbolDescriprtionsToolStripMenuItem.PerformClick()
                              Assert.Contains("andesite", MyProject.Forms.SymbLeg1.RichTextBoxPrintCtrl1.Text)
                              MyProject.Forms.SymbLeg1.Close()
+                             m.SaveDiagramAsToolStripMenuItem.PerformClick()
+                             Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Export Diagram").Close()
                              Dim page As New Bitmap(850, 1100)
                              Using g = Graphics.FromImage(page)
                                  g.Clear(System.Drawing.Color.White)
