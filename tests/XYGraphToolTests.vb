@@ -199,7 +199,8 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
-    ' A saved plan holds the drawn line, text and symbol; opened again it gives the same objects.
+    ' A saved plan holds the drawn line, text and symbol; an undone text is redone; the plan opened
+    ' again gives the same objects.
     <Fact>
     Public Sub PlanSavedAndOpenedGivesTheSameObjects()
         Dim plan = Path.Combine(Path.GetTempPath(), "tools-map.pln")
@@ -228,7 +229,13 @@ Public Class XYGraphToolTests
         Assert.Equal("Line", saved(at + 9))
         Assert.Equal({"1", "Enter Text"}, {saved(Array.IndexOf(saved, "[Text]") + 1), saved(Array.IndexOf(saved, "[Text]") + 4)})
         Assert.Equal({"1", "40"}, {saved(Array.IndexOf(saved, "[Symbols]") + 1), saved(Array.IndexOf(saved, "[Symbols]") + 4)})
-        UiThread.Run(Sub() m.UndoDrawToolStripMenuItem.PerformClick())
+        UiThread.Run(Sub()
+                         m.UndoDrawToolStripMenuItem.PerformClick()
+                         Assert.Empty(Texts(m))
+                         m.ToolStripMenuItem11.PerformClick()
+                         Assert.Equal({"Enter Text"}, Texts(m))
+                         m.UndoDrawToolStripMenuItem.PerformClick()
+                     End Sub)
         FileMenu(m, m.ToolStripMenuItem14, plan)
         UiThread.Run(Sub()
                          Try
