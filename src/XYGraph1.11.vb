@@ -16,13 +16,15 @@ Partial Public Class XYGraph1
         ' Any runtime error jumps to endofthis and ends the handler with no message. Counters and
         ' arrays already updated for this click stay as they are.
         On Error GoTo endofthis
+        ' The tools' settings under the names the records below are made from: the pen the tool
+        ' set on DrawLine1, the text font, the symbol (or strike symbol) and its font.
+        vv = DrawLine1.Pen.Color : ᣔ = LineWidth : ᣙ = LineStyle : uw = FillPattern
+        If um Then ᤗ = FontName1 : ᤀ = FontSize1 : us = FontBold : ᤚ = FontItalic : ᤛ = FontULine : vi = ColorTranslator.FromOle(FontColor1)
+        If ᙋᙂ Then ᤗ = NewSymbolFontName : ᤀ = NewSymbolFontSize : us = NewSymbolFontBold : ᤚ = NewSymbolFontItalic : ᤛ = NewSymbolFontUnderline : vi = SelectedColor : ᙇᙂ = SelSymbol1 : ᤙ = GlobStrike1
+        If ᙋᙂ And symbolv Then ᤗ = ChangeStrikeTool : ᤀ = ChangeSymbSize5 : ᙇᙂ = CreatedSym5 : ᤙ = SymbValue5 : vi = drawcoltemp
 
         ᣉ = e.X
         ᣊ = e.Y
-        ' The mode, pen and font the drawing tools chose; a text mode serves one click.
-        ul = UnDoDrawLine : uk = BoxDraw : ចᙂ = BoxHoldFilled : ᝈᙂ = EllipseDraw : ងᙂ = FilledEllipse : ᙋᙂ = SymbolHold : ᣟ = RectSelect
-        um = TextAnno : TextAnno = False : vv = drawcoltemp : ᣔ = LineWidth : ᣙ = LineStyle : uw = FillPattern : ᙇᙂ = SelSymbol1 : ᤙ = GlobStrike1
-        ᤗ = FontName1 : ᤀ = FontSize1 : us = FontBold : ᤚ = FontItalic : ᤛ = FontULine : vi = ColorTranslator.FromOle(FontColor1)
 
         If ᣟ Then
             CheckObject1(e.X, e.Y)
@@ -352,9 +354,6 @@ Partial Public Class XYGraph1
             ᣤ(ᢰ) = True
         End If
 
-        ' Undo, CompactObjects and AfterDraw's fills read the log and the shapes under these names.
-        Undo = ᝮᙂ : UndoObjType = wy : LineNumber = ᢰ : LineActive = ᣤ : TextNumber = uo : TextCollection = zd : UndoTextActive = ᣥ
-        lineCount = ᢰ : SymbolNum = ᙊᙂ : SymbolActive = ᣣ : NumberAnnoLines = ᢰ : ShapeFillStyle = ᣞ : HatchStyle1 = ᣚ : LineColor = ᣛ
         ' This keeps the normal path from running into the error label.
         Exit Sub
 

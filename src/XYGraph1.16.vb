@@ -77,9 +77,9 @@ L0:
         TChart1.Refresh()
     End Sub
 
-    ''' <summary>The number of fill patterns: the hatch styles, numbered from 1.</summary>
+    ''' <summary>The number of fill patterns: the hatch styles (each value once), numbered from 1.</summary>
     Sub GetNumberPats()
-        GlobPatternNum = [Enum].GetValues(GetType(HatchStyle)).Length
+        GlobPatternNum = [Enum].GetValues(GetType(HatchStyle)).Cast(Of Integer).Distinct().Count()
     End Sub
 
     ''' <summary>Shows each fill pattern with its number.</summary>
@@ -138,7 +138,9 @@ L0:
     End Sub
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
+        CompactObjects() : ToUndoNames()
         ToolMenuItemDeleteAll_Click()
+        FromUndoNames()
     End Sub
 
     ''' <summary>Copy Diagram: the chart as a picture on the clipboard.</summary>
@@ -192,9 +194,8 @@ L0:
         End Using
     End Sub
 
-    ''' <summary>Symbol Descriptions: the symbol legend; Contents and About as on the main window.</summary>
-    Private Sub HelpItems_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click, ContentsToolStripMenuItem.Click, AboutContourMSToolStripMenuItem.Click
-        If sender Is SymbolDescriprtionsToolStripMenuItem Then SymbLeg1.Show()
+    ''' <summary>Contents and About as on the main window.</summary>
+    Private Sub HelpItems_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ContentsToolStripMenuItem.Click, AboutContourMSToolStripMenuItem.Click
         If sender Is ContentsToolStripMenuItem Then MDIForm1.ContentsToolStripMenuItem.PerformClick()
         If sender Is AboutContourMSToolStripMenuItem Then AboutBox1.ShowDialog()
     End Sub

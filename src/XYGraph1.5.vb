@@ -23,6 +23,7 @@ Partial Public Class XYGraph1
 		
 		
 		Call CompactObjects()
+		ToUndoNames()
 		
 		' Undo counts steps still available; at zero the menu item is disabled and the counter
 		' held at 0.
@@ -252,6 +253,7 @@ ErrHandler:
 		UnDoStatus()
 		EllipseDraw = True
 		HoldFilledEllipse = True
+		ᝈᙂ = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -290,6 +292,7 @@ ErrHandler:
 		UnDoStatus()
 		SymbolActive1 = True
 		SymbolHold = True
+		ᙋᙂ = True
 		NewSymbolFontName = NewSymbolFont.Name
 		NewSymbolFontSize = NewSymbolFont.Size
 		NewSymbolFontBold = NewSymbolFont.Bold
@@ -435,6 +438,7 @@ ErrHandler:
 		UnDoStatus()
 		BoxDraw = True
 		BoxHold = True
+		uk = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -447,6 +451,7 @@ ErrHandler:
 		UnDoStatus()
 		BoxHoldFilled = True
 		BoxHold = True
+		ចᙂ = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -459,6 +464,7 @@ ErrHandler:
 		UnDoStatus()
 		FilledEllipse = True
 		HoldFilledEllipse = True
+		ងᙂ = True
 		DrawLine1.Active = True
 		DrawLine1.Pen.Color = AxisFontColor
 		DrawLine1.Pen.Width = 1
@@ -473,6 +479,7 @@ ErrHandler:
 		UnDoStatus()
 		TextHold = True
 		TextAnno = True
+		um = True
 	End Sub
 	
 	Private Sub AnnotatePointsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -496,6 +503,7 @@ ErrHandler:
 	
 	Private Sub UndoDrawToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UndoDrawToolStripMenuItem.Click
 		Call Undo1()
+		FromUndoNames()
 	End Sub
 	
 	Private Sub ToolMenuItemUndo_Click()
