@@ -117,6 +117,8 @@ Err_Handler:
         On Error GoTo Err_Handler
         ' The size chosen in cm, in pixels (GetPapsize5), or the whole window.
         GetPapsize5() : winappSizexm = XL13 : winappSizeym = YL13 : WinMaxym = Autosizemap1
+        ' The window's own layout (and its scroll bars) keeps this size from now on.
+        ZoomFlag = WinMaxym : ChartWidth = XL13 : ChartHeight = YL13
 
         If WindowState = FormWindowState.Normal Then
             TChart1.Dock = Windows.Forms.DockStyle.None
@@ -205,6 +207,7 @@ Err_Handler:
             End If
         End If
 
+        XYGraph1_SizeChanged(Me, EventArgs.Empty)
         'draw the plot title/SampleID only
         PlotTitle()
 

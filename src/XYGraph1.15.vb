@@ -419,7 +419,7 @@ L5:
 
 
     Private Sub TrueToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem2.Click
-        ShowMinor = True
+        ShowMinor = True : gridsx = ShowMinor
         Me.Points1.Chart.Axes.Left.MinorTicks.Visible = True
         Me.Points1.Chart.Axes.Bottom.MinorTicks.Visible = True
         Me.Points1.Chart.Axes.Right.MinorTicks.Visible = True
@@ -429,7 +429,7 @@ L5:
 
 
     Private Sub FalseToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem2.Click
-        ShowMinor = False
+        ShowMinor = False : gridsx = ShowMinor
         Me.Points1.Chart.Axes.Left.MinorTicks.Visible = False
         Me.Points1.Chart.Axes.Bottom.MinorTicks.Visible = False
         Me.Points1.Chart.Axes.Right.MinorTicks.Visible = False

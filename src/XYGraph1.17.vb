@@ -82,13 +82,19 @@ Partial Public Class XYGraph1
         NTE = ᙊᙂ : FillText = ᣣ : TextGraph = ᤍ : TextSize = ᤎ : TextItalic = ur : FillBrush = ᤏ : TextColor = ᤒ : TextRotate = ᙆᙂ : RepTag = ᤖ : XSTlabel = Sng(zz) : YSTlabel = Sng(aaa)
     End Sub
 
-    ''' <summary>The pick looks at the texts (a box a text's height around its left middle) and at
-    ''' the lines and shapes, where they are now.</summary>
+    ''' <summary>The pick looks at the texts (a box a text's height around its left middle), at
+    ''' the lines and shapes, where they are now, and at the symbols (a box of the symbol's size
+    ''' about the click that placed it, from its top left corner).</summary>
     Private Sub ToPickNames()
         GetPositions()
         strtings = uo : Vp = ᣥ : TEXTX = Sng(ᝰᙂ) : TEXTY = Sng(wz) : LinePts = ᣒ : LinePts1 = ᣓ
         lE = If(zd, New RectangleTool() {}).Select(Function(t) If(t Is Nothing, 0.0F, CSng(t.Height))).ToArray()
         stringnum4 = ᢰ : Vp2 = ᣤ : DPts1X = ᣖ : DPts1Y = lineEndX : DPts2 = ᣀ : DPts2Y = lineEndY
+        s1 = ᙊᙂ : lP2 = ᣣ
+        If ᙊᙂ = 0 Then Exit Sub
+        SymbolG = Enumerable.Range(0, ᙊᙂ + 1).Select(Function(j) New RectangleTool() With {.Width = ᤎ(j), .Height = ᤎ(j)}).ToArray()
+        DPtsX = SymbolG.Select(Function(t, j) CSng(Points1.XScreenToValue(Points1.CalcXPosValue(zz(j)) - t.Width / 2))).ToArray()
+        DPtsY = SymbolG.Select(Function(t, j) CSng(Points1.YScreenToValue(Points1.CalcYPosValue(aaa(j)) - t.Height / 2))).ToArray()
     End Sub
 
     ''' <summary>The plan file's sections: lines and shapes (X, Y the start, Z, T the end), texts

@@ -558,7 +558,7 @@ ErrHandler:
 		On Error GoTo ErrHandler
 		' The colour picker is hidden, so the axis colour stays AxisFontColor.
 		FontDialog1.ShowColor = False
-		FontDialog1.ShowDialog()
+		If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = True
 		If CancelSelect = True Then
 			CancelSelect = False
 			Exit Sub

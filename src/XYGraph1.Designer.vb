@@ -162,7 +162,7 @@ Partial Class XYGraph1
         Me.ToolStripButton10 = New ToolStripButton("Colour") With {.Overflow = ToolStripItemOverflow.Always} : Me.ToolStripButton11 = New ToolStripButton("Delete All") With {.Overflow = ToolStripItemOverflow.Always}
         Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.ToolStripButton10, Me.ToolStripButton11})
         Me.ClientSize = New Size(800, 600)
-        Me.Controls.Add(Me.TChart1) : Me.Controls.Add(Me.HScrollBar1) : Me.Controls.Add(Me.VScrollBar1)
+        Me.Controls.Add(Me.HScrollBar1) : Me.Controls.Add(Me.VScrollBar1) : Me.Controls.Add(Me.TChart1)
         Me.Controls.Add(Me.ToolStrip1) : Me.Controls.Add(Me.MenuStrip1)
         ' The map keeps its own menu rather than merging it into the main window's.
         Me.MainMenuStrip = Me.MenuStrip1

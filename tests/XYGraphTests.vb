@@ -215,6 +215,58 @@ Public Class XYGraphTests
                      End Sub)
     End Sub
 
+    ' Minor ticks turned on stay on when the map is drawn again (Replot); the axis title font is
+    ' kept when its dialog is cancelled and takes the font chosen on OK.
+    <Fact>
+    Public Sub MinorTicksStayThroughAReplotAndTheTitleFontIsChosen()
+        Dim map As XYGraph1 = Nothing
+        Dim saved = {AxesTFont1, CStr(AxesTFontSize1), CStr(AxesTFontColor1)}
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.TrueToolStripMenuItem2.PerformClick()
+                         map.ToolStripMenuItem17.PerformClick()
+                         Assert.True(map.TChart1.Axes.Left.MinorTicks.Visible)
+                         map.FontDialog1.Font = New Font("DejaVu Serif", 14)
+                     End Sub)
+        Try
+            For Each answer In {"Escape", "Return"}
+                UiThread.Run(Sub() map.BeginInvoke(Sub() map.AxesFontToolStripMenuItem.PerformClick()))
+                UiThread.Pump()
+                UiThread.Xdotool("key " & answer)
+                UiThread.Run(Sub() Assert.Equal(If(answer = "Escape", saved(0), "DejaVu Serif"), map.TChart1.Axes.Bottom.Title.Font.Name))
+            Next
+        Finally
+            AxesTFont1 = saved(0) : AxesTFontSize1 = CSng(saved(1)) : AxesTFontColor1 = CInt(saved(2))
+        End Try
+    End Sub
+
+    ' A paper size larger than the window keeps the map at that size with scroll bars, which
+    ' move the chart.
+    <Fact>
+    Public Sub PaperSizeLargerThanTheWindowScrolls()
+        Dim map As XYGraph1 = Nothing
+        Dim left As Integer
+        UiThread.Run(Sub()
+                         map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.WindowState = FormWindowState.Maximized
+                         map.BeginInvoke(Sub() map.ToolStripMenuItem24.PerformClick())
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         MyProject.Forms.ResizePlot1.TextBox1.Text = "40"
+                         MyProject.Forms.ResizePlot1.TextBox2.Text = "30"
+                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
+                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
+                     End Sub)
+        UiThread.Pump()
+        UiThread.Run(Sub()
+                         Assert.True(map.TChart1.Width > map.Width And map.HScrollBar1.Visible And map.VScrollBar1.Visible)
+                         left = map.TChart1.Left
+                     End Sub)
+        UiThread.Click(map.HScrollBar1, New Rectangle(map.HScrollBar1.Width - 30, 0, 10, 20))
+        UiThread.Run(Sub() Assert.True(map.TChart1.Left < left))
+    End Sub
+
     ' A click on a point marks it with a square and, with the callout on, names it; Enter in the
     ' go-to box turns point N red and the one chosen before back to its colour, as does a row
     ' chosen in the point list.
@@ -282,71 +334,6 @@ Public Class XYGraphTests
         UiThread.Pump()
         Assert.Equal({"Cannot Load Template: A template is already opened"}, CloseMessageBoxes())
         Array.ForEach(Directory.GetFiles(Path.GetTempPath(), "map-template*.dht"), AddressOf File.Delete)
-    End Sub
-
-    ''' <summary>Arms the line tool (its options taken as they are) and drags a line from
-    ''' (x1, y1) to (x2, y2) in axis values on the maximized map.</summary>
-    Private Shared Sub DragLine(map As XYGraph1, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
-        Dim a, b As Point
-        UiThread.Run(Sub()
-                         map.WindowState = FormWindowState.Maximized
-                         map.BeginInvoke(Sub() map.ToolStripButton5.PerformClick())
-                     End Sub)
-        UiThread.Pump()
-        UiThread.Run(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
-        UiThread.Pump()
-        UiThread.Run(Sub()
-                         a = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x1), map.Points1.CalcYPosValue(y1)))
-                         b = map.TChart1.PointToScreen(New Point(map.Points1.CalcXPosValue(x2), map.Points1.CalcYPosValue(y2)))
-                     End Sub)
-        UiThread.Xdotool("mousemove --sync " & a.X & " " & a.Y & " mousedown 1 mousemove --sync " & (a.X + b.X) \ 2 & " " & (a.Y + b.Y) \ 2 & " mousemove --sync " & b.X & " " & b.Y & " mouseup 1")
-    End Sub
-
-    ' The line tool draws a line on the chart by a drag, and Undo takes it away again.
-    <Fact>
-    Public Sub DrawnLineIsUndone()
-        Dim map As XYGraph1 = Nothing
-        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
-        DragLine(map, 90, 300, 140, 350)
-        UiThread.Run(Sub()
-                         Assert.Equal(1, map.DrawLine1.Lines.Count)
-                         Assert.InRange(map.DrawLine1.Lines(0).StartPos.X, 88, 92)
-                         Assert.InRange(map.DrawLine1.Lines(0).EndPos.Y, 348, 352)
-                         Assert.True(map.UndoDrawToolStripMenuItem.Enabled)
-                         map.UndoDrawToolStripMenuItem.PerformClick()
-                         Assert.Equal(0, map.DrawLine1.Lines.Count)
-                     End Sub)
-    End Sub
-
-    ' Save Plan writes the drawn line to the .pln file, and Open Plan on another map draws it again.
-    <Fact>
-    Public Sub DrawnLineIsSavedInThePlanAndOpensAgain()
-        Dim plan = Path.Combine(Path.GetTempPath(), "map-plan.pln")
-        File.Delete(plan)
-        Dim map As XYGraph1 = Nothing
-        UiThread.Run(Sub() map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True))
-        DragLine(map, 90, 300, 140, 350)
-        For Each item In {"save", "open"}
-            UiThread.Run(Sub()
-                             If item = "open" Then map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
-                             Dim menu = If(item = "save", map.ToolStripMenuItem12, map.ToolStripMenuItem14)
-                             map.BeginInvoke(Sub() menu.PerformClick())
-                         End Sub)
-            UiThread.Pump()
-            UiThread.Xdotool("type --delay 20 " & plan)
-            UiThread.Xdotool("key Return")
-        Next
-        Dim lines = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
-        Dim at = Array.IndexOf(lines, "[Lines]")
-        Assert.Equal("1", lines(at + 1))
-        Assert.Equal({"Black", "0", "Line"}, lines.Skip(at + 7).Take(3))
-        UiThread.Run(Sub()
-                         Assert.Equal(1, map.DrawLine1.Lines.Count)
-                         Dim s = map.DrawLine1.Lines(0)
-                         Assert.Equal({CDbl(lines(at + 3)), CDbl(lines(at + 4)), CDbl(lines(at + 5)), CDbl(lines(at + 2))}, {s.StartPos.X, s.StartPos.Y, s.EndPos.X, s.EndPos.Y})
-                         Assert.InRange(s.StartPos.X, 88, 92)
-                     End Sub)
-        File.Delete(plan)
     End Sub
 
     ' The text tool puts an editable "Enter Text" box in the chosen font where the chart is

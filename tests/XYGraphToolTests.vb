@@ -157,9 +157,10 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
-    ' With the select tool a click on a line picks it, and the Delete key takes it off.
+    ' With the select tool a click on a line picks it, and the Delete key takes it off; so too a
+    ' symbol.
     <Fact>
-    Public Sub DeleteKeyRemovesThePickedLine()
+    Public Sub DeleteKeyRemovesThePickedLineAndSymbol()
         UiThread.Run(Sub()
                          Dim m = Map()
                          Try
@@ -171,6 +172,9 @@ Public Class XYGraphToolTests
                              Assert.Equal(0, m.DrawLine1.Lines.Count)
                              Assert.Equal(0, CInt(Field(m, "ᢰ")))
                              Assert.Equal(1, CInt(Field(m, "ᙊᙂ")))
+                             Mouse(m, "OnMouseDown", 302, 203)
+                             GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TChart1, {New KeyEventArgs(Keys.Delete)})
+                             Assert.Equal(0, CInt(Field(m, "ᙊᙂ")))
                          Finally
                              m.Dispose()
                          End Try
