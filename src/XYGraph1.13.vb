@@ -94,6 +94,7 @@ Err_Handler:
 
     Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
         On Error GoTo Err_Handler
+        Autosizemap1 = ZoomFlag ' the dialog opens on whether the map fits its window now
         ResizePlot1.ShowDialog()
         ' Cancel1 = -1 marks a cancelled dialog; it is reset to 0 so the next dialog does not look
         ' cancelled.

@@ -340,6 +340,7 @@ L5:
         ' DPI gives about 21 cm.
         XplotSize = XL13 / X13 * 2.54
         YPlotSize = YL13 / Y13 * 2.54
+        Autosizemap1 = ZoomFlag
         ResizePlot1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0

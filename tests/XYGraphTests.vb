@@ -240,8 +240,8 @@ Public Class XYGraphTests
         End Try
     End Sub
 
-    ' A paper size larger than the window keeps the map at that size with scroll bars, which
-    ' move the chart.
+    ' Paper Size opens on the map fitting its window; a size larger than the window keeps the map
+    ' at that size with scroll bars, which move the chart.
     <Fact>
     Public Sub PaperSizeLargerThanTheWindowScrolls()
         Dim map As XYGraph1 = Nothing
@@ -253,6 +253,7 @@ Public Class XYGraphTests
                      End Sub)
         UiThread.Pump()
         UiThread.Run(Sub()
+                         Assert.True(MyProject.Forms.ResizePlot1.CheckBox1.Checked)
                          MyProject.Forms.ResizePlot1.TextBox1.Text = "40"
                          MyProject.Forms.ResizePlot1.TextBox2.Text = "30"
                          MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
