@@ -340,6 +340,7 @@ L5:
         ' DPI gives about 21 cm.
         XplotSize = XL13 / X13 * 2.54
         YPlotSize = YL13 / Y13 * 2.54
+        Autosizemap1 = ZoomFlag
         ResizePlot1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
@@ -419,7 +420,7 @@ L5:
 
 
     Private Sub TrueToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem2.Click
-        ShowMinor = True
+        ShowMinor = True : gridsx = ShowMinor
         Me.Points1.Chart.Axes.Left.MinorTicks.Visible = True
         Me.Points1.Chart.Axes.Bottom.MinorTicks.Visible = True
         Me.Points1.Chart.Axes.Right.MinorTicks.Visible = True
@@ -429,7 +430,7 @@ L5:
 
 
     Private Sub FalseToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem2.Click
-        ShowMinor = False
+        ShowMinor = False : gridsx = ShowMinor
         Me.Points1.Chart.Axes.Left.MinorTicks.Visible = False
         Me.Points1.Chart.Axes.Bottom.MinorTicks.Visible = False
         Me.Points1.Chart.Axes.Right.MinorTicks.Visible = False
