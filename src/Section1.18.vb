@@ -93,7 +93,10 @@ Partial Public Class Section1
         ' is truncated.
         Call GetPositions()
         Call CompactObjects()
-        ᤏ = Title1 : ᣮᙂ = GlobHead1 : hu = ColorTranslator.FromOle(AxesTFontColor1) : ia = TTitleFont8
+        ' The curve slots PlotCurve1 filled (tracks 1 to 5) are the [Curves V3] records.
+        If rsd IsNot Nothing Then ᢒᙂ = 5 : ᢙᙂ = rse : ᢞᙂ = Lud2 : ᢟᙂ = Lud1 : ᢤᙂ = par2 : ᣲᙂ = Par1 : ᢗᙂ = Filur : ᢀᙂ = rsf : nd = rsd : ᣫᙂ = rsc : ᢑᙂ = lud : ᢾᙂ = par
+        ' The header kind is the one the header menus set (TemplateType), else the plot option's.
+        ᤏ = Title1 : ᣮᙂ = If(TemplateType, GlobHead1) : hu = ColorTranslator.FromOle(AxesTFontColor1) : ia = TTitleFont8
         ' Output mode creates the file or empties an existing one. File number 1 is fixed, so this
         ' fails if number 1 is already open elsewhere.
         FileOpen(1, FileName, OpenMode.Output) 'open the file as ASCII/Text

@@ -28,6 +28,8 @@ Partial Public Class Section1
         Dim File_Name As String = OpenFileDialog1.FileName
         Dim FileNbr As Integer = 0
 
+        ' PlotCurve1's curve slots, sized to the file's lines, take the [Curves V3] records.
+        CurveFile = File_Name : CurveArrays()
         ' File number 1 is fixed. Every exit after this point must call FileClose(1) or the number
         ' stays in use.
         FileOpen(1, File_Name, OpenMode.Input)
@@ -57,6 +59,9 @@ Partial Public Class Section1
         Dim i1, subchartnumber, iPos, InputLen, IlineDummy1, k1 As Integer
         Dim InCommas, PairText, ValueText As String
         Dim PointDummy, ILineDummy2 As Single
+        ' The [Curves V3] records are read into those slots: the sub chart names are PlotCurve1's.
+        ScLeft = rse : ScTop = Lud2 : ScBottom = Lud1 : ScMinimum = par2 : ScMaximum = Par1 : ScNumOfPoints = Filur : ScTitle = rsf : ScEnabled = rsd : ScdefChartType = rsc : ScPointX = lud : ScPointY = par
+        ReDim ScRight(6), ScScale(6), ScWidth(6), ScHeight(6), ScFontSize(6), sCOnumo(6), ScLogX(6), ScLogY(6), ScLabel(6), ScGrid(6), ScOffset(6), LineThick(6)
 
         ' The format is purely positional. Each section opens with a label line that is read and
         ' discarded. Adding, dropping or reordering a single line shifts every later field. If the
@@ -543,7 +548,7 @@ Partial Public Class Section1
             If ScEnabled(k1) = True Then
                 sCOnumo(k1) = k1
                 CurveChartType1 = ScdefChartType(k1)
-                SubChartNum = k1
+                SubChartNum = k1 : PlotCol = k1 : rsg(k1) = k1
                 CurrentScOffset = ScOffset(k1)
                 CurrentScWidth = ScWidth(k1)
                 Call GetSubChart()
@@ -554,6 +559,8 @@ Partial Public Class Section1
         ' Sub-charts are repositioned before the log is redrawn.
         RePosSubCharts()
         RedrawLog()
+        ' The header of the kind read (GlobHead1's names, as the plot's first drawing maps them).
+        TemplateType = Nothing : GetHeader(Math.Max(0, Array.IndexOf({"None", "Blank", "Core", "Enviro", "Oil", "Logo"}, ᣮᙂ)))
 
 
         Text = "logplot" & "-" & File_Name

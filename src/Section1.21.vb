@@ -124,7 +124,7 @@ bye:
         Dim i As Integer
         ' Set before the template is read so that the next header change maps indices by the
         ' Enviro layout.
-        GlobHeader1 = "Enviro"
+        GlobHeader1 = "Enviro" : TemplateType = GlobHeader1
         GlobHeaderInserted1 = True
         Me.SubChartTool1.Active = True
         GlobFileName1 = My.Application.Info.DirectoryPath & "\Templates\Enviro1.hdr"
@@ -334,7 +334,7 @@ bye:
         Dim i As Integer
         ' Set before the template is read so that the next header change maps indices by the Oil
         ' layout.
-        GlobHeader1 = "Oil"
+        GlobHeader1 = "Oil" : TemplateType = GlobHeader1
         GlobHeaderInserted1 = True
         Me.SubChartTool1.Active = True
         GlobFileName1 = My.Application.Info.DirectoryPath & "\Templates\OilLog1.hdr"

@@ -81,7 +81,7 @@ Partial Public Class Section1
         ' The old header is removed before its arrays are refilled, so nothing from the previous
         ' template stays drawn.
         RemoveHeader()
-        PrintHead1 = "Logo"
+        PrintHead1 = "Logo" : TemplateType = PrintHead1
         SubPlot1 = True
         SubChartTool1.Active = True
         ' The template is read from the Templates folder beside the program, not from the working

@@ -139,6 +139,50 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
+    ' A log with a LAS curve in track 1 and a Core Log header, saved and opened in a new log
+    ' window, shows the curve's points in track 1 and the Core header again.
+    <Fact>
+    Public Sub CurveAndHeaderAreSavedAndOpenAgain()
+        Dim las = Path.Combine(Path.GetTempPath(), "tools-curve.las")
+        File.WriteAllLines(las, {"~Curve", " DEPT.M :", " GR.API :", "~A DEPTH GR", "1.0 45.5", "2.0 -999.25", "3.0 60.25"})
+        Dim log = Path.Combine(Path.GetTempPath(), "tools-curve.drl")
+        File.Delete(log)
+        Dim plot As Section1 = Nothing, again As Section1 = Nothing, head = GlobHead1
+        UiThread.Run(Sub() plot = PlotLog())
+        UiThread.Run(Sub() plot.BeginInvoke(Sub() plot.ImportLASToolStripMenuItem.PerformClick()))
+        Dim fileDialog = WaitForDialog(Nothing)
+        UiThread.Xdotool("type --delay 20 " & las)
+        UiThread.Xdotool("key Return")
+        WaitForDialog(fileDialog)
+        UiThread.Run(Sub()
+                         Dim dlg = MyProject.Forms.Curveplot1
+                         dlg.TextBox3.Text = "1"
+                         dlg.ComboBox1.SelectedIndex = 0
+                         dlg.ComboBox2.SelectedItem = "Line"
+                         dlg.Button1.PerformClick()
+                     End Sub)
+        WaitGone()
+        UiThread.Run(Sub() plot.BeginInvoke(Sub() plot.CoreLogToolStripMenuItem.PerformClick()))
+        WaitForDialog(Nothing)
+        UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
+        WaitGone()
+        FileMenu(plot, plot.ToolStripMenuItem21, log)
+        UiThread.Run(Sub() again = PlotLog())
+        FileMenu(again, again.ToolStripMenuItem22, log, yes:=True)
+        UiThread.Run(Sub()
+                         Try
+                             Dim s = again.SubChartTool2.Charts(0)(0)
+                             Assert.Equal({"1:45.5", "3:60.25"}, Enumerable.Range(0, s.Count).Select(Function(i) s.YValues(i) & ":" & s.XValues(i)))
+                             Assert.True(again.SubChartTool1.Active)
+                             Assert.Contains("Borehole:", Texts(again))
+                         Finally
+                             GlobHead1 = head
+                             plot.Dispose()
+                             again.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
     ' Undo takes the newest object off (the line, then the text) and Redo puts the last one back.
     <Fact>
     Public Sub UndoRemovesTheLastObjectAndRedoRestoresIt()
