@@ -73,6 +73,14 @@ Public Class XYGraphToolTests
         Dim fileDialog = WaitForDialog(Nothing)
         UiThread.Xdotool("type --delay 20 " & file)
         UiThread.Xdotool("key Return")
+        ' A Return that comes while the dialog still lists the folder is lost: send it again.
+        For i = 1 To 10
+            Dim up As Boolean
+            Threading.Thread.Sleep(300)
+            UiThread.Run(Sub() up = fileDialog IsNot Nothing AndAlso fileDialog.Visible)
+            If Not up Then Exit For
+            UiThread.Xdotool("key Return")
+        Next
         If ok Then WaitForDialog(fileDialog) : UiThread.Xdotool("key Return")
         WaitGone()
     End Sub
