@@ -66,37 +66,6 @@ Public Class SectionToolTests
         Return plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).Select(Function(t) t.Text).ToArray()
     End Function
 
-    ''' <summary>Runs a menu item whose file dialog is answered with the path (and a Yes after).</summary>
-    Private Shared Sub FileMenu(plot As Section1, item As ToolStripMenuItem, file As String, Optional yes As Boolean = False)
-        UiThread.Run(Sub() plot.BeginInvoke(Sub() item.PerformClick()))
-        Dim fileDialog = WaitForDialog(Nothing)
-        UiThread.Xdotool("type --delay 20 " & file)
-        UiThread.Xdotool("key Return")
-        If yes Then WaitForDialog(fileDialog) : UiThread.Xdotool("key Return")
-        WaitGone()
-    End Sub
-
-    ''' <summary>Waits (up to 10 s) for a modal dialog other than the one given.</summary>
-    Private Shared Function WaitForDialog(other As Form) As Form
-        Dim shown As Form = Nothing
-        For i = 1 To 50
-            UiThread.Run(Sub() shown = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot other))
-            If shown IsNot Nothing Then Return shown
-            Threading.Thread.Sleep(200)
-        Next
-        Return Nothing
-    End Function
-
-    ''' <summary>Waits (up to 10 s) until no modal dialog is up.</summary>
-    Private Shared Sub WaitGone()
-        For i = 1 To 50
-            Dim up As Boolean
-            UiThread.Run(Sub() up = Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible))
-            If Not up Then Exit Sub
-            Threading.Thread.Sleep(200)
-        Next
-    End Sub
-
     ' A text placed with the text tool is a chart text at the clicked depth, and the saved .drl
     ' holds it where it was dragged to; the log opened again has the same text and line there.
     <Fact>
@@ -117,7 +86,7 @@ Public Class SectionToolTests
                          Drag(plot, 305, 305, 305, 345)
                          depth = plot.Points1.YScreenToValue(340)
                      End Sub)
-        FileMenu(plot, plot.ToolStripMenuItem21, log)
+        UiThread.FileMenu(plot.ToolStripMenuItem21, log)
         Dim saved = File.ReadAllLines(log).Select(Function(l) l.Trim()).ToArray()
         Dim at = Array.IndexOf(saved, "[Text]")
         Assert.Equal({"2", "Topsoil"}, {saved(at + 1), saved(at + 4)})
@@ -125,7 +94,7 @@ Public Class SectionToolTests
         Assert.Equal("Sandstone", saved(at + 12))
         Assert.Equal({"1", "Line"}, {saved(Array.IndexOf(saved, "[Lines]") + 1), saved(Array.IndexOf(saved, "[Lines]") + 9)})
         UiThread.Run(Sub() DirectCast(Field(plot, "gw"), String())(2) = "changed")
-        FileMenu(plot, plot.ToolStripMenuItem22, log, yes:=True)
+        UiThread.FileMenu(plot.ToolStripMenuItem22, log, ok:=True)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(2, CInt(Field(plot, "gu")))
@@ -149,7 +118,7 @@ Public Class SectionToolTests
         File.Delete(log)
         Dim plot As Section1 = Nothing, again As Section1 = Nothing, head = GlobHead1
         UiThread.Run(Sub() plot = PlotLog())
-        UiThread.Run(Sub() plot.BeginInvoke(Sub() plot.ImportLASToolStripMenuItem.PerformClick()))
+        Dim done = UiThread.Press(plot.ImportLASToolStripMenuItem)
         Dim fileDialog = WaitForDialog(Nothing)
         UiThread.Xdotool("type --delay 20 " & las)
         UiThread.Xdotool("key Return")
@@ -161,14 +130,14 @@ Public Class SectionToolTests
                          dlg.ComboBox2.SelectedItem = "Line"
                          dlg.Button1.PerformClick()
                      End Sub)
-        WaitGone()
-        UiThread.Run(Sub() plot.BeginInvoke(Sub() plot.CoreLogToolStripMenuItem.PerformClick()))
+        done.Wait(10000)
+        done = UiThread.Press(plot.CoreLogToolStripMenuItem)
         WaitForDialog(Nothing)
         UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
-        WaitGone()
-        FileMenu(plot, plot.ToolStripMenuItem21, log)
+        done.Wait(10000)
+        UiThread.FileMenu(plot.ToolStripMenuItem21, log)
         UiThread.Run(Sub() again = PlotLog())
-        FileMenu(again, again.ToolStripMenuItem22, log, yes:=True)
+        UiThread.FileMenu(again.ToolStripMenuItem22, log, ok:=True)
         UiThread.Run(Sub()
                          Try
                              Dim s = again.SubChartTool2.Charts(0)(0)
@@ -286,11 +255,11 @@ Public Class SectionToolTests
         UiThread.Run(Sub()
                          plot = PlotLog()
                          DrawTextAndLine(plot)
-                         plot.BeginInvoke(Sub() plot.DeleteAllToolStripMenuItem.PerformClick())
                      End Sub)
+        Dim done = UiThread.Press(plot.DeleteAllToolStripMenuItem)
         WaitForDialog(Nothing)
         UiThread.Xdotool("key Return")
-        WaitGone()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(0, plot.DrawLine1.Lines.Count)
@@ -332,7 +301,7 @@ Public Class SectionToolTests
         File.WriteAllLines(bad, {"Logplotms Log File", "now", "[Lines]", "1", "1", "2", "3", "4", "1", "NoSuchColour", "0", "Line", "0"})
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = PlotLog())
-        FileMenu(plot, plot.ToolStripMenuItem22, bad, yes:=True)
+        UiThread.FileMenu(plot.ToolStripMenuItem22, bad, ok:=True)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(1, FreeFile())

@@ -59,4 +59,49 @@ Public Module UiThread
         Run(Sub() p = c.PointToScreen(New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)))
         Xdotool("mousemove --sync " & p.X & " " & p.Y & " click 1")
     End Sub
+
+    ''' <summary>Clicks item from the message loop, as a user's click comes, so the test can answer the
+    ''' modal dialogs its handler opens; the event returned is set once that handler has returned.</summary>
+    Public Function Press(item As ToolStripItem) As ManualResetEventSlim
+        Dim done As New ManualResetEventSlim
+        Run(Sub() invoker.BeginInvoke(Sub()
+                                          Try
+                                              item.PerformClick()
+                                          Finally
+                                              done.Set()
+                                          End Try
+                                      End Sub))
+        Return done
+    End Function
+
+    ''' <summary>Waits (up to 10 s) for a modal dialog other than the one given.</summary>
+    Public Function WaitForDialog(other As Form) As Form
+        Dim shown As Form = Nothing
+        For i = 1 To 50
+            Run(Sub() shown = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot other))
+            If shown IsNot Nothing Then Return shown
+            Thread.Sleep(200)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Runs a menu item whose file dialog is answered with the path (and the next dialog
+    ''' with Return when ok), and waits (up to 10 s) until its handler has returned.</summary>
+    Public Sub FileMenu(item As ToolStripItem, file As String, Optional ok As Boolean = False)
+        Dim done = Press(item)
+        Dim fileDialog = WaitForDialog(Nothing)
+        Xdotool("type --delay 20 " & file)
+        Xdotool("key Return")
+        ' A Return that comes while the dialog still lists the folder is lost: send it again, while
+        ' no other dialog is above it.
+        For i = 1 To 10
+            Dim up As Boolean
+            Thread.Sleep(300)
+            Run(Sub() up = fileDialog IsNot Nothing AndAlso fileDialog.Visible AndAlso Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot fileDialog))
+            If Not up Then Exit For
+            Xdotool("key Return")
+        Next
+        If ok Then WaitForDialog(fileDialog) : Xdotool("key Return")
+        done.Wait(10000)
+    End Sub
 End Module

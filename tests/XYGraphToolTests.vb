@@ -67,43 +67,6 @@ Public Class XYGraphToolTests
         Mouse(map, "OnMouseUp", 300, 200)
     End Sub
 
-    ''' <summary>Runs a menu item whose file dialog is answered with the path (and Return after).</summary>
-    Private Shared Sub FileMenu(map As XYGraph1, item As ToolStripItem, file As String, Optional ok As Boolean = False)
-        UiThread.Run(Sub() map.BeginInvoke(Sub() item.PerformClick()))
-        Dim fileDialog = WaitForDialog(Nothing)
-        UiThread.Xdotool("type --delay 20 " & file)
-        UiThread.Xdotool("key Return")
-        ' A Return that comes while the dialog still lists the folder is lost: send it again.
-        For i = 1 To 10
-            Dim up As Boolean
-            Threading.Thread.Sleep(300)
-            UiThread.Run(Sub() up = fileDialog IsNot Nothing AndAlso fileDialog.Visible)
-            If Not up Then Exit For
-            UiThread.Xdotool("key Return")
-        Next
-        If ok Then WaitForDialog(fileDialog) : UiThread.Xdotool("key Return")
-        WaitGone()
-    End Sub
-
-    Private Shared Function WaitForDialog(other As Form) As Form
-        Dim shown As Form = Nothing
-        For i = 1 To 50
-            UiThread.Run(Sub() shown = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot other))
-            If shown IsNot Nothing Then Return shown
-            Threading.Thread.Sleep(200)
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Sub WaitGone()
-        For i = 1 To 50
-            Dim up As Boolean
-            UiThread.Run(Sub() up = Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible))
-            If Not up Then Exit Sub
-            Threading.Thread.Sleep(200)
-        Next
-    End Sub
-
     Private Shared Function Texts(map As XYGraph1) As String()
         Return map.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active And t.Text <> "").Select(Function(t) t.Text).ToArray()
     End Function
@@ -196,11 +159,11 @@ Public Class XYGraphToolTests
         UiThread.Run(Sub()
                          m = Map()
                          DrawLineAndSymbol(m)
-                         m.BeginInvoke(Sub() m.DeleteAllToolStripMenuItem.PerformClick())
                      End Sub)
+        Dim done = UiThread.Press(m.DeleteAllToolStripMenuItem)
         WaitForDialog(Nothing)
         UiThread.Xdotool("key Return")
-        WaitGone()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(0, m.DrawLine1.Lines.Count)
@@ -224,16 +187,16 @@ Public Class XYGraphToolTests
                          DrawLineAndSymbol(m)
                          x1 = DirectCast(Field(m, "ᣖ"), Double())(1)
                      End Sub)
-        UiThread.Run(Sub() m.BeginInvoke(Sub() m.ToolStripButton7.PerformClick()))
+        Dim done = UiThread.Press(m.ToolStripButton7)
         WaitForDialog(Nothing)
         UiThread.Xdotool("key Return")
-        WaitGone()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Mouse(m, "OnMouseDown", 250, 120)
                          Mouse(m, "OnMouseUp", 250, 120)
                          Assert.Contains("Enter Text", Texts(m))
                      End Sub)
-        FileMenu(m, m.ToolStripMenuItem12, plan)
+        UiThread.FileMenu(m.ToolStripMenuItem12, plan)
         Dim saved = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
         Dim at = Array.IndexOf(saved, "[Lines]")
         Assert.Equal("1", saved(at + 1))
@@ -248,7 +211,7 @@ Public Class XYGraphToolTests
                          Assert.Equal({"Enter Text"}, Texts(m))
                          m.UndoDrawToolStripMenuItem.PerformClick()
                      End Sub)
-        FileMenu(m, m.ToolStripMenuItem14, plan)
+        UiThread.FileMenu(m.ToolStripMenuItem14, plan)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(1, m.DrawLine1.Lines.Count)
@@ -270,12 +233,12 @@ Public Class XYGraphToolTests
         File.WriteAllLines(bad, {"Logplotms MS Plan File", "now", "[Lines]", "1", "1", "2", "3", "4", "1", "NoSuchColour"})
         Dim m As XYGraph1 = Nothing
         UiThread.Run(Sub() m = Map())
-        FileMenu(m, m.ToolStripMenuItem14, bad)
+        UiThread.FileMenu(m.ToolStripMenuItem14, bad)
         UiThread.Run(Sub()
                          Assert.Equal(1, FreeFile())
                          m.OpenFileDialog1.FilterIndex = 2
                      End Sub)
-        FileMenu(m, m.ToolStripMenuItem14, bad, ok:=True)
+        UiThread.FileMenu(m.ToolStripMenuItem14, bad, ok:=True)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(0, m.DrawLine1.Lines.Count)
@@ -297,7 +260,7 @@ Public Class XYGraphToolTests
                          m = Map()
                          m.OpenFileDialog1.FilterIndex = 8
                      End Sub)
-        FileMenu(m, m.ChangeToolStripMenuItem, png)
+        UiThread.FileMenu(m.ChangeToolStripMenuItem, png)
         UiThread.Run(Sub()
                          Try
                              Assert.True(m.ChartImage1.Active)
