@@ -43,12 +43,12 @@ Public Class SectionLayoutTests
     Public Sub CoreHeaderShowsTheEnteredBorehole()
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.CoreLogToolStripMenuItem)
+        Dim done = StartModal(plot.CoreLogToolStripMenuItem)
         UiThread.Run(Sub()
                          MyProject.Forms.CoreEdit.TextBox1.Text = "BH-7"
                          MyProject.Forms.CoreEdit.Button1.PerformClick()
                      End Sub)
-        UiThread.Pump()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Dim shown = Texts(plot)
                          Assert.Contains("BH-7", shown)
@@ -58,9 +58,9 @@ Public Class SectionLayoutTests
                          Assert.DoesNotContain("BH-7", Texts(plot))
                          Assert.False(plot.SubChartTool1.Active)
                      End Sub)
-        StartModal(plot, plot.CoreLogToolStripMenuItem)
+        done = StartModal(plot.CoreLogToolStripMenuItem)
         UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
-        UiThread.Pump()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Assert.Contains("BH-7", Texts(plot))
@@ -70,20 +70,13 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
-    ''' <summary>Runs a menu item whose dialog is modal and waits (up to 10 s) for the dialog.</summary>
-    Private Shared Sub StartModal(plot As Section1, item As ToolStripMenuItem)
-        Dim before As Integer
-        UiThread.Run(Sub()
-                         before = Application.OpenForms.Count
-                         plot.BeginInvoke(Sub() item.PerformClick())
-                     End Sub)
-        Dim now As Integer
-        For i = 1 To 50
-            UiThread.Pump()
-            UiThread.Run(Sub() now = Application.OpenForms.Count)
-            If now > before Then Exit For
-        Next
-    End Sub
+    ''' <summary>Runs a menu item whose dialog is modal and waits (up to 10 s) for the dialog; the
+    ''' event returned is set when the item's handler has returned.</summary>
+    Private Shared Function StartModal(item As ToolStripMenuItem) As Threading.ManualResetEventSlim
+        Dim done = UiThread.Press(item)
+        WaitForDialog(Nothing)
+        Return done
+    End Function
 
     ''' <summary>A file in the temp folder with the given lines.</summary>
     Private Shared Function TempFile(name As String, ParamArray lines As String()) As String
@@ -106,25 +99,22 @@ Public Class SectionLayoutTests
                            "~A DEPTH GR RES", "1.0 45.5 3.0", "2.0 -999.25 4.0", "3.0 60.25 5.5")
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.ImportLASToolStripMenuItem)
-        UiThread.Xdotool("type --delay 20 " & las)
-        UiThread.Xdotool("key Return")
-        UiThread.Run(Sub() MyProject.Forms.Curveplot1.BeginInvoke(Sub() MyProject.Forms.Curveplot1.Button3.PerformClick()))
-        UiThread.Pump()
-        UiThread.Run(Sub()
-                         Assert.Contains("~A DEPTH GR RES", MyProject.Forms.FileViewer1.RichTextBoxPrintCtrl1.Text)
-                         MyProject.Forms.FileViewer1.Close()
-                     End Sub)
-        UiThread.Pump()
-        UiThread.Run(Sub()
-                         Dim dlg = MyProject.Forms.Curveplot1
-                         dlg.TextBox1.Text = "Gamma"
-                         dlg.TextBox3.Text = "1"
-                         dlg.ComboBox1.SelectedIndex = 0
-                         dlg.ComboBox2.SelectedItem = "Line"
-                         dlg.Button1.PerformClick()
-                     End Sub)
-        UiThread.Pump()
+        UiThread.FileMenu(plot.ImportLASToolStripMenuItem, las, answer:=
+                          Sub()
+                              Dim curves = WaitForDialog(Nothing)
+                              UiThread.Run(Sub() curves.BeginInvoke(Sub() MyProject.Forms.Curveplot1.Button3.PerformClick()))
+                              WaitForDialog(curves)
+                              UiThread.Run(Sub()
+                                               Assert.Contains("~A DEPTH GR RES", MyProject.Forms.FileViewer1.RichTextBoxPrintCtrl1.Text)
+                                               MyProject.Forms.FileViewer1.Close()
+                                               Dim dlg = MyProject.Forms.Curveplot1
+                                               dlg.TextBox1.Text = "Gamma"
+                                               dlg.TextBox3.Text = "1"
+                                               dlg.ComboBox1.SelectedIndex = 0
+                                               dlg.ComboBox2.SelectedItem = "Line"
+                                               dlg.Button1.PerformClick()
+                                           End Sub)
+                          End Sub)
         UiThread.Run(Sub()
                          Try
                              Assert.True(plot.SubChartTool2.Active)
@@ -145,19 +135,16 @@ Public Class SectionLayoutTests
         Dim txt = TempFile("sechdr2.txt", "Depth" & vbTab & "GR" & vbTab & "RES", "2" & vbTab & "50" & vbTab & "7.5", "5" & vbTab & "55" & vbTab & "8.25")
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.ImportTextDataToolStripMenuItem)
-        UiThread.Xdotool("type --delay 20 " & txt)
-        UiThread.Xdotool("key Return")
-        UiThread.Run(Sub()
-                         Dim dlg = MyProject.Forms.Curveplot2
-                         dlg.TextBox3.Text = "1"
-                         dlg.TextBox4.Text = "3"
-                         dlg.TextBox5.Text = "1"
-                         dlg.ComboBox1.SelectedIndex = 1
-                         dlg.ComboBox2.SelectedItem = "Points"
-                         dlg.Button1.PerformClick()
-                     End Sub)
-        UiThread.Pump()
+        UiThread.FileMenu(plot.ImportTextDataToolStripMenuItem, txt, answer:=
+                          Sub() UiThread.Run(Sub()
+                                                 Dim dlg = MyProject.Forms.Curveplot2
+                                                 dlg.TextBox3.Text = "1"
+                                                 dlg.TextBox4.Text = "3"
+                                                 dlg.TextBox5.Text = "1"
+                                                 dlg.ComboBox1.SelectedIndex = 1
+                                                 dlg.ComboBox2.SelectedItem = "Points"
+                                                 dlg.Button1.PerformClick()
+                                             End Sub))
         UiThread.Run(Sub()
                          Try
                              Assert.Equal({"2:7.5", "5:8.25"}, CurvePoints(plot.SubChartTool3))
@@ -209,9 +196,7 @@ Public Class SectionLayoutTests
         Dim dht = TempFile("sechdr4.dht", "10,20,1,3", "50,10,4,2")
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.OpenTemplateToolStripMenuItem)
-        UiThread.Xdotool("type --delay 20 " & dht)
-        UiThread.Xdotool("key Return")
+        UiThread.FileMenu(plot.OpenTemplateToolStripMenuItem, dht)
         UiThread.Run(Sub()
                          Try
                              Dim boxes = plot.DrawLine5.Lines
@@ -250,13 +235,13 @@ Public Class SectionLayoutTests
     Public Sub ResizeTakesThePlotShape()
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.ToolStripMenuItem10)
+        Dim done = StartModal(plot.ToolStripMenuItem10)
         UiThread.Run(Sub()
                          MyProject.Forms.ResizePlot1.TextBox1.Text = "10"
                          MyProject.Forms.ResizePlot1.TextBox2.Text = "20"
                          MyProject.Forms.ResizePlot1.Button1.PerformClick()
                      End Sub)
-        UiThread.Pump()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(plot.ClientSize.Height \ 2, plot.TChart1.Width)
@@ -271,13 +256,13 @@ Public Class SectionLayoutTests
     Public Sub EnvironmentalHeaderShowsItsFields()
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.EnvironmentalToolStripMenuItem)
+        Dim done = StartModal(plot.EnvironmentalToolStripMenuItem)
         UiThread.Run(Sub()
                          MyProject.Forms.EnvironEdit.TextBox1.Text = "MW-3"
                          MyProject.Forms.EnvironEdit.TextBox9.Text = "J. Smith"
                          MyProject.Forms.EnvironEdit.Button1.PerformClick()
                      End Sub)
-        UiThread.Pump()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Dim shown = Texts(plot)
@@ -297,13 +282,13 @@ Public Class SectionLayoutTests
     Public Sub LogoHeaderPlacesItsFields()
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.LogoToolStripMenuItem)
+        Dim done = StartModal(plot.LogoToolStripMenuItem)
         UiThread.Run(Sub()
                          MyProject.Forms.LogoEdit.TextBox1.Text = "BH-9"
                          MyProject.Forms.LogoEdit.TextBox5.Text = "A. Jones"
                          MyProject.Forms.LogoEdit.Button1.PerformClick()
                      End Sub)
-        UiThread.Pump()
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Dim tools = plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).ToList()
@@ -321,8 +306,9 @@ Public Class SectionLayoutTests
     Public Sub AxesLabelFontIsTheLabelsFont()
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        StartModal(plot, plot.AxesLabelFontToolStripMenuItem)
+        Dim done = StartModal(plot.AxesLabelFontToolStripMenuItem)
         UiThread.Xdotool("key Return")
+        done.Wait(10000)
         UiThread.Run(Sub()
                          Try
                              Assert.Equal(plot.FontDialog1.Font.Name, AxesFont1)

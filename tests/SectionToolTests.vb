@@ -118,20 +118,15 @@ Public Class SectionToolTests
         File.Delete(log)
         Dim plot As Section1 = Nothing, again As Section1 = Nothing, head = GlobHead1
         UiThread.Run(Sub() plot = PlotLog())
-        Dim done = UiThread.Press(plot.ImportLASToolStripMenuItem)
-        Dim fileDialog = WaitForDialog(Nothing)
-        UiThread.Xdotool("type --delay 20 " & las)
-        UiThread.Xdotool("key Return")
-        WaitForDialog(fileDialog)
-        UiThread.Run(Sub()
-                         Dim dlg = MyProject.Forms.Curveplot1
-                         dlg.TextBox3.Text = "1"
-                         dlg.ComboBox1.SelectedIndex = 0
-                         dlg.ComboBox2.SelectedItem = "Line"
-                         dlg.Button1.PerformClick()
-                     End Sub)
-        done.Wait(10000)
-        done = UiThread.Press(plot.CoreLogToolStripMenuItem)
+        Dim lineInTrack1 As Action = Sub()
+                                         Dim dlg = MyProject.Forms.Curveplot1
+                                         dlg.TextBox3.Text = "1"
+                                         dlg.ComboBox1.SelectedIndex = 0
+                                         dlg.ComboBox2.SelectedItem = "Line"
+                                         dlg.Button1.PerformClick()
+                                     End Sub
+        UiThread.FileMenu(plot.ImportLASToolStripMenuItem, las, answer:=Sub() UiThread.Run(lineInTrack1))
+        Dim done = UiThread.Press(plot.CoreLogToolStripMenuItem)
         WaitForDialog(Nothing)
         UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
         done.Wait(10000)

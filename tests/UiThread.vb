@@ -18,6 +18,9 @@ Public Module UiThread
                                              Try
                                                  invoker = New Control
                                                  invoker.CreateControl()
+                                                 ' Mono's X11 loop can miss the wake-up of a posted call:
+                                                 ' a timer wakes it every 100 ms.
+                                                 Dim wake As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
                                              Finally
                                                  ready.Set()
                                              End Try
@@ -49,7 +52,7 @@ Public Module UiThread
 
     ''' <summary>Types or clicks as a user does: xdotool sends real X events to the display.</summary>
     Public Sub Xdotool(args As String)
-        Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False}).WaitForExit()
+        Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False}).WaitForExit(10000)
         Pump()
     End Sub
 
@@ -85,9 +88,10 @@ Public Module UiThread
         Return Nothing
     End Function
 
-    ''' <summary>Runs a menu item whose file dialog is answered with the path (and the next dialog
-    ''' with Return when ok), and waits (up to 10 s) until its handler has returned.</summary>
-    Public Sub FileMenu(item As ToolStripItem, file As String, Optional ok As Boolean = False)
+    ''' <summary>Runs a menu item whose file dialog is answered with the path, and the dialog after it
+    ''' with Return when ok, or by answer (on the test's thread); then waits (up to 10 s) until the
+    ''' item's handler has returned.</summary>
+    Public Sub FileMenu(item As ToolStripItem, file As String, Optional ok As Boolean = False, Optional answer As Action = Nothing)
         Dim done = Press(item)
         Dim fileDialog = WaitForDialog(Nothing)
         Xdotool("type --delay 20 " & file)
@@ -102,6 +106,7 @@ Public Module UiThread
             Xdotool("key Return")
         Next
         If ok Then WaitForDialog(fileDialog) : Xdotool("key Return")
+        If answer IsNot Nothing Then WaitForDialog(fileDialog) : answer()
         done.Wait(10000)
     End Sub
 End Module
