@@ -15,12 +15,6 @@ Public Class DialogTests
         New String() {"S3", "andesite", "2", "1", "150", "290", "8"},
         New String() {"S4", "granite", "4", "3", "95.4", "365", "4"}}
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
     Private sheetsBefore As Form()
 
     ' Each test closes the sheets it opened, so the main window keeps the sheet it started with,
@@ -48,14 +42,7 @@ Public Class DialogTests
 
     ''' <summary>A new sheet holding the given rows from grid row 1 (call on the UI thread).</summary>
     Private Shared Function NewSheet(rows As String()()) As Grid
-        Main.Show()
-        Module1.GenNew()
-        Dim g = ActiveGrid()
-        For r = 0 To rows.Length - 1
-            For c = 0 To rows(r).Length - 1
-                g.Cell(r + 1, c + 1).Text = rows(r)(c)
-            Next
-        Next
+        Dim g = Sheets.NewSheet(rows)
         g.Cell(1, 1).SetFocus()
         Return g
     End Function

@@ -7,12 +7,6 @@ Imports Logplotms.My
 Public Class MenuTests
     Implements IDisposable
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
     Private sheetsBefore As Form()
 
     Public Sub New()

@@ -7,29 +7,9 @@ Imports Logplotms.My
 ' item on a log window opened from a sheet.
 Public Class SectionLayoutTests
 
-    Private Shared Function Field(plot As Section1, name As String) As Object
-        Return GetType(Section1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(plot)
-    End Function
-
     ''' <summary>A log window on a small sheet, opened with Logplotopt's OK (call on the UI thread).</summary>
     Private Shared Function NewPlot() As Section1
-        Dim main = MyProject.Forms.MDIForm1
-        main.Show()
-        Module1.GenNew()
-        Dim g = DirectCast(main.ActiveMdiChild.ActiveControl, Grid)
-        Dim rows = {"Depth|Pattern|Color|Text", "0|10|2|Topsoil", "4|21|3|Clay", "10|||"}
-        For r = 0 To rows.Length - 1
-            Dim cells = rows(r).Split("|"c)
-            For c = 0 To cells.Length - 1
-                g.Cell(r + 1, c + 1).Text = cells(c)
-            Next
-        Next
-        Dim sheet = main.ActiveMdiChild
-        MyProject.Forms.Logplotopt.Show()
-        MyProject.Forms.Logplotopt.Button1.PerformClick()
-        FState(Val(sheet.Tag)).Edit1 = False
-        sheet.Close()
-        Return DirectCast(main.ActiveMdiChild, Section1)
+        Return PlotSheet({"Depth|Pattern|Color|Text", "0|10|2|Topsoil", "4|21|3|Clay", "10|||"}.Select(Function(r) r.Split("|"c)).ToArray())
     End Function
 
     ''' <summary>Texts the plot shows in its text boxes.</summary>
@@ -100,8 +80,7 @@ Public Class SectionLayoutTests
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
         UiThread.FileMenu(plot.ImportLASToolStripMenuItem, las, answer:=
-                          Sub()
-                              Dim curves = WaitForDialog(Nothing)
+                          Sub(curves)
                               UiThread.Run(Sub() curves.BeginInvoke(Sub() MyProject.Forms.Curveplot1.Button3.PerformClick()))
                               WaitForDialog(curves)
                               UiThread.Run(Sub()
@@ -136,15 +115,15 @@ Public Class SectionLayoutTests
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
         UiThread.FileMenu(plot.ImportTextDataToolStripMenuItem, txt, answer:=
-                          Sub() UiThread.Run(Sub()
-                                                 Dim dlg = MyProject.Forms.Curveplot2
-                                                 dlg.TextBox3.Text = "1"
-                                                 dlg.TextBox4.Text = "3"
-                                                 dlg.TextBox5.Text = "1"
-                                                 dlg.ComboBox1.SelectedIndex = 1
-                                                 dlg.ComboBox2.SelectedItem = "Points"
-                                                 dlg.Button1.PerformClick()
-                                             End Sub))
+                          Sub(curves) UiThread.Run(Sub()
+                                                       Dim dlg = MyProject.Forms.Curveplot2
+                                                       dlg.TextBox3.Text = "1"
+                                                       dlg.TextBox4.Text = "3"
+                                                       dlg.TextBox5.Text = "1"
+                                                       dlg.ComboBox1.SelectedIndex = 1
+                                                       dlg.ComboBox2.SelectedItem = "Points"
+                                                       dlg.Button1.PerformClick()
+                                                   End Sub))
         UiThread.Run(Sub()
                          Try
                              Assert.Equal({"2:7.5", "5:8.25"}, CurvePoints(plot.SubChartTool3))

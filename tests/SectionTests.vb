@@ -7,40 +7,6 @@ Imports Logplotms.My
 ' window it opens.
 Public Class SectionTests
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
-    Private Shared Function Field(plot As Section1, name As String) As Object
-        Return GetType(Section1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(plot)
-    End Function
-
-    ''' <summary>Fills a new sheet with the rows, runs Logplotopt with its OK button (top and
-    ''' bottom depth as given, else as the sheet has them) and returns the log window it opened
-    ''' (call on the UI thread).</summary>
-    Private Shared Function PlotSheet(rows As String()(), Optional top As String = Nothing, Optional bottom As String = Nothing) As Section1
-        Main.Show()
-        Module1.GenNew()
-        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
-        For r = 0 To rows.Length - 1
-            For c = 0 To rows(r).Length - 1
-                g.Cell(r + 1, c + 1).Text = rows(r)(c)
-            Next
-        Next
-        Dim sheet = Main.ActiveMdiChild
-        Dim opt = MyProject.Forms.Logplotopt
-        opt.Show()
-        opt.TextBox1.Text = "Test log"
-        If top IsNot Nothing Then opt.TextBox2.Text = top : opt.TextBox3.Text = bottom
-        opt.Button1.PerformClick()
-        Dim plot = DirectCast(Main.ActiveMdiChild, Section1)
-        FState(Val(sheet.Tag)).Edit1 = False
-        sheet.Close()
-        Return plot
-    End Function
-
     ' Pattern 0 gives no box, colour 20 (outside 1 to 14) falls back to ColSet1(5), and an empty
     ' text gives no note.
     <Fact>
@@ -51,7 +17,7 @@ Public Class SectionTests
                              New String() {"0", "10", "2", "Topsoil"},
                              New String() {"2.5", "0", "3", "Clay"},
                              New String() {"6", "24", "20", ""},
-                             New String() {"10", "", "", ""}})
+                             New String() {"10", "", "", ""}}, "Test log")
                          Try
                              Assert.Equal("Test log", plot.TChart1.Chart.Header.Text)
                              Assert.Equal(2, CInt(Field(plot, "CatNumber")))
@@ -81,7 +47,7 @@ Public Class SectionTests
                              New String() {"Depth", "Pattern", "Color", "Text"},
                              New String() {"0", "10", "2", "Topsoil"},
                              New String() {"4", "21", "3", "Clay"},
-                             New String() {"8", "", "", ""}}, "3", "8")
+                             New String() {"8", "", "", ""}}, "Test log", "3", "8")
                          Try
                              Assert.Equal({3.0, 8.0}, {plot.Points1.Chart.Axes.Left.Minimum, plot.Points1.Chart.Axes.Left.Maximum})
                              Assert.True(plot.Points1.Chart.Axes.Left.Inverted)

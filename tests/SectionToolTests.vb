@@ -6,46 +6,10 @@ Imports Logplotms.My
 ' The log window's drawing tools, undo and redo, Delete All, the .drl log files and the print page.
 Public Class SectionToolTests
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
-    Private Shared Function Field(plot As Section1, name As String) As Object
-        Return GetType(Section1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(plot)
-    End Function
-
     ''' <summary>A log of two intervals from a new sheet, through Plot > Log Plot's options (UI thread).</summary>
     Private Shared Function PlotLog() As Section1
-        Main.Show()
-        Module1.GenNew()
-        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
-        Dim rows = {"Depth,Pattern,Color,Text", "0,10,2,Topsoil", "5,24,3,", "10,,,"}
-        For r = 0 To rows.Length - 1
-            Dim cells = rows(r).Split(","c)
-            For c = 0 To cells.Length - 1
-                g.Cell(r + 1, c + 1).Text = cells(c)
-            Next
-        Next
-        Dim sheet = Main.ActiveMdiChild
-        MyProject.Forms.Logplotopt.Show()
-        MyProject.Forms.Logplotopt.Button1.PerformClick()
-        FState(Val(sheet.Tag)).Edit1 = False
-        sheet.Close()
-        Return DirectCast(Main.ActiveMdiChild, Section1)
+        Return PlotSheet({"Depth,Pattern,Color,Text", "0,10,2,Topsoil", "5,24,3,", "10,,,"}.Select(Function(r) r.Split(","c)).ToArray())
     End Function
-
-    ''' <summary>Presses (or moves, releases) the mouse on the chart at pixel x, y.</summary>
-    Private Shared Sub Mouse(plot As Section1, what As String, x As Integer, y As Integer)
-        GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-    End Sub
-
-    Private Shared Sub Drag(plot As Section1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
-        Mouse(plot, "OnMouseDown", x1, y1)
-        Mouse(plot, "OnMouseMove", x2, y2)
-        Mouse(plot, "OnMouseUp", x2, y2)
-    End Sub
 
     ''' <summary>Arms the text tool with the given text (its dialog answered OK), and a click then
     ''' places it; the line tool (its options answered OK) and a drag draws a line.</summary>
@@ -55,11 +19,11 @@ Public Class SectionToolTests
                              MyProject.Forms.TypeTextBox1.Button1.PerformClick()
                          End Sub)
         plot.ToolStripButton7.PerformClick()
-        Mouse(plot, "OnMouseDown", 300, 300)
-        Mouse(plot, "OnMouseUp", 300, 300)
+        Mouse(plot.TChart1, "OnMouseDown", 300, 300)
+        Mouse(plot.TChart1, "OnMouseUp", 300, 300)
         plot.BeginInvoke(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
         plot.ToolStripButton5.PerformClick()
-        Drag(plot, 320, 420, 450, 520)
+        Drag(plot.TChart1, 320, 420, 450, 520)
     End Sub
 
     Private Shared Function Texts(plot As Section1) As String()
@@ -83,7 +47,7 @@ Public Class SectionToolTests
                          Assert.Equal(1, plot.DrawLine1.Lines.Count)
                          ' Dragged 40 px down with no tool armed, the text is saved where it lies.
                          plot.ToolStripButton3.PerformClick()
-                         Drag(plot, 305, 305, 305, 345)
+                         Drag(plot.TChart1, 305, 305, 305, 345)
                          depth = plot.Points1.YScreenToValue(340)
                      End Sub)
         UiThread.FileMenu(plot.ToolStripMenuItem21, log)
@@ -125,7 +89,7 @@ Public Class SectionToolTests
                                          dlg.ComboBox2.SelectedItem = "Line"
                                          dlg.Button1.PerformClick()
                                      End Sub
-        UiThread.FileMenu(plot.ImportLASToolStripMenuItem, las, answer:=Sub() UiThread.Run(lineInTrack1))
+        UiThread.FileMenu(plot.ImportLASToolStripMenuItem, las, answer:=Sub(curves) UiThread.Run(lineInTrack1))
         Dim done = UiThread.Press(plot.CoreLogToolStripMenuItem)
         WaitForDialog(Nothing)
         UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
@@ -231,8 +195,8 @@ Public Class SectionToolTests
                          Try
                              DrawTextAndLine(plot)
                              plot.ToolStripButton1.PerformClick()
-                             Mouse(plot, "OnMouseDown", 305, 305)
-                             Mouse(plot, "OnMouseUp", 305, 305)
+                             Mouse(plot.TChart1, "OnMouseDown", 305, 305)
+                             Mouse(plot.TChart1, "OnMouseUp", 305, 305)
                              GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.TChart1, {New KeyEventArgs(Keys.Delete)})
                              Assert.DoesNotContain("Sandstone", Texts(plot))
                              Assert.Equal({"Topsoil"}, DirectCast(Field(plot, "gw"), String()).Skip(1).Take(CInt(Field(plot, "gu"))))

@@ -14,12 +14,6 @@ Public Class SheetTests
         New String() {"S2", "basalt", "5", "4", "80.1", "310", "3"},
         New String() {"S3", "andesite", "2", "1", "150", "290", "8"}}
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "sheet-tests")
     Private sheetsBefore As Form()
 
@@ -47,14 +41,7 @@ Public Class SheetTests
 
     ''' <summary>A new sheet holding the rows from grid row 1 (call on the UI thread).</summary>
     Private Shared Function NewSheet(Optional rows As String()() = Nothing) As Grid
-        Module1.GenNew()
-        Dim g = ActiveGrid()
-        rows = If(rows, Samples)
-        For r = 0 To rows.Length - 1
-            For c = 0 To rows(r).Length - 1
-                g.Cell(r + 1, c + 1).Text = rows(r)(c)
-            Next
-        Next
+        Dim g = Sheets.NewSheet(If(rows, Samples))
         g.Cell(1, 1).SetFocus()
         Return g
     End Function

@@ -89,9 +89,9 @@ Public Module UiThread
     End Function
 
     ''' <summary>Runs a menu item whose file dialog is answered with the path, and the dialog after it
-    ''' with Return when ok, or by answer (on the test's thread); then waits (up to 10 s) until the
-    ''' item's handler has returned.</summary>
-    Public Sub FileMenu(item As ToolStripItem, file As String, Optional ok As Boolean = False, Optional answer As Action = Nothing)
+    ''' with Return when ok, or by answer (given that dialog, on the test's thread); then waits (up to
+    ''' 10 s) until the item's handler has returned.</summary>
+    Public Sub FileMenu(item As ToolStripItem, file As String, Optional ok As Boolean = False, Optional answer As Action(Of Form) = Nothing)
         Dim done = Press(item)
         Dim fileDialog = WaitForDialog(Nothing)
         Xdotool("type --delay 20 " & file)
@@ -106,7 +106,7 @@ Public Module UiThread
             Xdotool("key Return")
         Next
         If ok Then WaitForDialog(fileDialog) : Xdotool("key Return")
-        If answer IsNot Nothing Then WaitForDialog(fileDialog) : answer()
+        If answer IsNot Nothing Then answer(WaitForDialog(fileDialog))
         done.Wait(10000)
     End Sub
 End Module

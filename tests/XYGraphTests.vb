@@ -16,12 +16,6 @@ Public Class XYGraphTests
         New String() {"S3", "andesite", "2", "1", "150", "290", "8"},
         New String() {"S4", "granite", "4", "3", "95.4", "365", "4"}}
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
     Private before As Form()
     Private columns As Integer()
 
@@ -54,22 +48,12 @@ Public Class XYGraphTests
     ''' <summary>A new sheet holding the rows from grid row 1, then XYOpt from the Plot menu, set by
     ''' setOptions and confirmed; gives back the map it opened (call on the UI thread).</summary>
     Private Shared Function MapOf(rows As String()(), setOptions As Action(Of XYOpt)) As XYGraph1
-        Module1.GenNew()
-        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
-        For r = 0 To rows.Length - 1
-            For c = 0 To rows(r).Length - 1
-                g.Cell(r + 1, c + 1).Text = rows(r)(c)
-            Next
-        Next
+        NewSheet(rows)
         Main.ClassificationPlotToolStripMenuItem.PerformClick()
         Dim opt = MyProject.Forms.XYOpt
         setOptions(opt)
         opt.Button1.PerformClick()
         Return XYPlot(ArrayCount3)
-    End Function
-
-    Private Shared Function Field(map As XYGraph1, name As String) As Object
-        Return GetType(XYGraph1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(map)
     End Function
 
     Private Shared Function MarkText(map As XYGraph1, i As Integer) As String

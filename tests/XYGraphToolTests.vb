@@ -7,29 +7,10 @@ Imports Logplotms.My
 ' image, patterns, the symbol legend and the print page.
 Public Class XYGraphToolTests
 
-    Private Shared ReadOnly Property Main As MDIForm1
-        Get
-            Return MyProject.Forms.MDIForm1
-        End Get
-    End Property
-
-    Private Shared Function Field(map As XYGraph1, name As String) As Object
-        Return GetType(XYGraph1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(map)
-    End Function
-
     ''' <summary>A map of three samples from a new sheet, through XYOpt with autoscale (UI thread);
     ''' the sheet is closed after.</summary>
     Private Shared Function Map() As XYGraph1
-        Main.Show()
-        Module1.GenNew()
-        Dim g = DirectCast(Main.ActiveMdiChild.ActiveControl, Grid)
-        Dim rows = {"ID #,Name,Symbol,Color,Easting,Northing", "S1,granite,3,2,100,300", "S2,basalt,5,4,200,400", "S3,andesite,2,1,150,350"}
-        For r = 0 To rows.Length - 1
-            Dim cells = rows(r).Split(","c)
-            For c = 0 To cells.Length - 1
-                g.Cell(r + 1, c + 1).Text = cells(c)
-            Next
-        Next
+        NewSheet({"ID #,Name,Symbol,Color,Easting,Northing", "S1,granite,3,2,100,300", "S2,basalt,5,4,200,400", "S3,andesite,2,1,150,350"}.Select(Function(r) r.Split(","c)).ToArray())
         Dim sheet = Main.ActiveMdiChild
         Dim columns = {SampleCol, NameCol, SymbolCol, ColorCol, XCol, YCol}
         SampleCol = 1 : NameCol = 2 : SymbolCol = 3 : ColorCol = 4 : XCol = 5 : YCol = 6
@@ -42,29 +23,19 @@ Public Class XYGraphToolTests
         Return XYPlot(ArrayCount3)
     End Function
 
-    Private Shared Sub Mouse(map As XYGraph1, what As String, x As Integer, y As Integer)
-        GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(map.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-    End Sub
-
-    Private Shared Sub Drag(map As XYGraph1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
-        Mouse(map, "OnMouseDown", x1, y1)
-        Mouse(map, "OnMouseMove", x2, y2)
-        Mouse(map, "OnMouseUp", x2, y2)
-    End Sub
-
     ''' <summary>A line (its options answered OK) dragged from (200, 150) to (400, 300), then a
     ''' symbol (character 40, turned 30 degrees) placed at (300, 200).</summary>
     Private Shared Sub DrawLineAndSymbol(map As XYGraph1)
         map.BeginInvoke(Sub() MyProject.Forms.boxoptions1.Button1.PerformClick())
         map.ToolStripButton5.PerformClick()
-        Drag(map, 200, 150, 400, 300)
+        Drag(map.TChart1, 200, 150, 400, 300)
         map.BeginInvoke(Sub()
                             MyProject.Forms.Font2.NumericUpDown1.Value = 40 : MyProject.Forms.Font2.NumericUpDown2.Value = 30
                             MyProject.Forms.Font2.Button1.PerformClick()
                         End Sub)
         map.ToolStripButton6.PerformClick()
-        Mouse(map, "OnMouseDown", 300, 200)
-        Mouse(map, "OnMouseUp", 300, 200)
+        Mouse(map.TChart1, "OnMouseDown", 300, 200)
+        Mouse(map.TChart1, "OnMouseUp", 300, 200)
     End Sub
 
     Private Shared Function Texts(map As XYGraph1) As String()
@@ -93,7 +64,7 @@ Public Class XYGraphToolTests
                                                MyProject.Forms.boxoptions1.Button1.PerformClick()
                                            End Sub)
                              m.ToolStripButton12.PerformClick()
-                             Drag(m, 150, 100, 250, 180)
+                             Drag(m.TChart1, 150, 100, 250, 180)
                              Assert.Equal(2, m.DrawLine1.Lines.Count)
                              Assert.Equal("FilledBox", DirectCast(Field(m, "ᣞ"), String())(2))
                              Assert.Equal(Drawing2D.HatchStyle.Cross, DirectCast(Field(m, "ᣚ"), Drawing2D.HatchStyle())(2))
@@ -137,13 +108,13 @@ Public Class XYGraphToolTests
                          Try
                              DrawLineAndSymbol(m)
                              m.ToolStripButton9.PerformClick()
-                             Mouse(m, "OnMouseDown", 300, 225)
-                             Mouse(m, "OnMouseUp", 300, 225)
+                             Mouse(m.TChart1, "OnMouseDown", 300, 225)
+                             Mouse(m.TChart1, "OnMouseUp", 300, 225)
                              GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TChart1, {New KeyEventArgs(Keys.Delete)})
                              Assert.Equal(0, m.DrawLine1.Lines.Count)
                              Assert.Equal(0, CInt(Field(m, "ᢰ")))
                              Assert.Equal(1, CInt(Field(m, "ᙊᙂ")))
-                             Mouse(m, "OnMouseDown", 302, 203)
+                             Mouse(m.TChart1, "OnMouseDown", 302, 203)
                              GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TChart1, {New KeyEventArgs(Keys.Delete)})
                              Assert.Equal(0, CInt(Field(m, "ᙊᙂ")))
                          Finally
@@ -192,8 +163,8 @@ Public Class XYGraphToolTests
         UiThread.Xdotool("key Return")
         done.Wait(10000)
         UiThread.Run(Sub()
-                         Mouse(m, "OnMouseDown", 250, 120)
-                         Mouse(m, "OnMouseUp", 250, 120)
+                         Mouse(m.TChart1, "OnMouseDown", 250, 120)
+                         Mouse(m.TChart1, "OnMouseUp", 250, 120)
                          Assert.Contains("Enter Text", Texts(m))
                      End Sub)
         UiThread.FileMenu(m.ToolStripMenuItem12, plan)
