@@ -686,38 +686,12 @@ L0:
         TChart1.Draw()
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
-        ToolStripMenuItem5.Checked = False
-        ToolStripMenuItem6.Checked = True
-        ToolStripMenuItem7.Checked = False
-        ToolStripMenuItem8.Checked = False
-        ToolStripMenuItem9.Checked = False
-
-        BordSize1 = 2
-        InitXY()
-        TChart1.Draw()
-    End Sub
-
-    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
-        ToolStripMenuItem5.Checked = False
-        ToolStripMenuItem6.Checked = False
-        ToolStripMenuItem7.Checked = False
-        ToolStripMenuItem8.Checked = True
-        ToolStripMenuItem9.Checked = False
-
-        BordSize1 = 4
-        InitXY()
-        TChart1.Draw()
-    End Sub
-
-    Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
-        ToolStripMenuItem5.Checked = False
-        ToolStripMenuItem6.Checked = False
-        ToolStripMenuItem7.Checked = False
-        ToolStripMenuItem8.Checked = False
-        ToolStripMenuItem9.Checked = True
-
-        BordSize1 = 5
+    ''' <summary>Border sizes 2, 4 and 5, as items 5 and 7 set 1 and 3.</summary>
+    Private Sub BorderSize_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem6.Click, ToolStripMenuItem8.Click, ToolStripMenuItem9.Click
+        For Each item As ToolStripMenuItem In {ToolStripMenuItem5, ToolStripMenuItem6, ToolStripMenuItem7, ToolStripMenuItem8, ToolStripMenuItem9}
+            item.Checked = item Is sender
+        Next
+        BordSize1 = Val(CType(sender, ToolStripMenuItem).Text)
         InitXY()
         TChart1.Draw()
     End Sub
