@@ -186,7 +186,7 @@ err_Renamed:
         NumHeadLines1 = 0
     End Sub
 
-    Private Sub AddPatternToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click
+    Private Sub AddPatternToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click, LogPatternsToolStripMenuItem.Click
         On Error GoTo err_Renamed
         ' The current box count and depth range are copied out so the pattern dialog can read
         ' them.

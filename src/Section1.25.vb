@@ -62,54 +62,22 @@ Partial Public Class Section1
         InitLine1 = gv - 1 : InitText1 = gu - 1 : MyGradeTool3 = [me]
     End Sub
 
-    Private Sub DeleteAllToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
+    Private Sub DeleteAllToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteAllToolStripMenuItem.Click, ToolStripButton11.Click
         ToUndoNames()
         DeleteAll1_Click()
         FromUndoNames()
     End Sub
 
-    ' The tool bar buttons with no code of their own: the ellipse the Draw menu lacks, the draw
-    ' colour and Delete All.
+    ' The tool bar buttons with no code of their own: the ellipse the Draw menu lacks and the draw
+    ' colour (Delete All's button runs the menu item's handler).
     Private Sub ToolStripButton9_Click(sender As Object, e As EventArgs) Handles ToolStripButton9.Click
         LineWidth1 = LineWidthY
         boxoptions1.ShowDialog()
         If Cancel1 = -1 Then Cancel1 = 0 Else Ellipse1()
     End Sub
 
-    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
-        DeleteAllToolStripMenuItem.PerformClick()
-    End Sub
-
     Private Sub DrawColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DrawColorToolStripMenuItem.Click, ToolStripButton10.Click
         Color1()
-    End Sub
-
-    Private Sub FontsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FontsToolStripMenuItem.Click
-        ChangeFonts()
-    End Sub
-
-    Private Sub InsertTextToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InsertTextToolStripMenuItem.Click
-        InsertTextBox1()
-    End Sub
-
-    Private Sub SymbolToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SymbolToolStripMenuItem.Click
-        SymbolText()
-    End Sub
-
-    Private Sub SymbolPenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SymbolPenToolStripMenuItem.Click
-        PenDraw1()
-    End Sub
-
-    Private Sub LineDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LineDrawToolStripMenuItem.Click
-        ToolStripButton5.PerformClick()
-    End Sub
-
-    Private Sub BoxDraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BoxDraToolStripMenuItem.Click
-        ToolStripButton4.PerformClick()
-    End Sub
-
-    Private Sub LogPatternsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LogPatternsToolStripMenuItem.Click
-        ToolStripButton15.PerformClick()
     End Sub
 
     ''' <summary>The chart as a picture, as it shows on the screen.</summary>

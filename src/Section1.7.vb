@@ -536,7 +536,7 @@ ErHandler:
     End Sub
 
     'Call PenDraw subroutine
-    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
+    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click, SymbolPenToolStripMenuItem.Click
         PenDraw1()
     End Sub
 

@@ -196,7 +196,7 @@ Partial Public Class Section1
 Err:
         FromCompactNames()
     End Sub
-    Private Sub ToolStripButton4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+    Private Sub ToolStripButton4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click, BoxDraToolStripMenuItem.Click
         ' Seeds the shared dialog with the current width. Cancel1 = -1 marks a cancelled dialog.
         ' It is reset to 0 so the next opening does not inherit it, and width and style change
         ' only on accept.
@@ -210,7 +210,7 @@ Err:
             BoxDraw1()
         End If
     End Sub
-    Private Sub ToolStripButton5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
+    Private Sub ToolStripButton5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click, LineDrawToolStripMenuItem.Click
         ' Same dialog flow as the box button, but it starts line drawing.
         LineWidth1 = currentLineWidth
         boxoptions1.ShowDialog()
@@ -222,15 +222,15 @@ Err:
             LineDraw1()
         End If
     End Sub
-    Private Sub ToolStripButton7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub ToolStripButton7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, InsertTextToolStripMenuItem.Click
         InsertTextBox1()
     End Sub
 
 
-    Private Sub ToolStripButton8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+    Private Sub ToolStripButton8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click, FontsToolStripMenuItem.Click
         ChangeFonts()
     End Sub
-    Private Sub ToolStripButton6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+    Private Sub ToolStripButton6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click, SymbolToolStripMenuItem.Click
         SymbolText()
     End Sub
     Public Sub LineDraw1()

@@ -137,7 +137,7 @@ L0:
         TChart1.Refresh()
     End Sub
 
-    Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
+    Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click, ToolStripButton11.Click
         CompactObjects() : ToUndoNames()
         ToolMenuItemDeleteAll_Click()
         FromUndoNames()
@@ -186,7 +186,7 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Error")
     End Sub
 
-    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage, PrintDocument2.PrintPage
         Using bmp As New Bitmap(TChart1.Width, TChart1.Height)
             TChart1.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
             Dim scale As Single = Math.Min(e.MarginBounds.Width / bmp.Width, e.MarginBounds.Height / bmp.Height)
@@ -201,7 +201,7 @@ L0:
     End Sub
 
     ''' <summary>The draw colour: Color1 keeps it as NewColor; the drawing tools draw in these.</summary>
-    Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DrawColorToolStripMenuItem.Click
+    Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DrawColorToolStripMenuItem.Click, ToolStripButton10.Click
         Color1()
         drawcoltemp = NewColor : AxisFontColor = NewColor : vv = NewColor
     End Sub

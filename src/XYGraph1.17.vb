@@ -129,24 +129,6 @@ Partial Public Class XYGraph1
         TChart1.Refresh()
     End Sub
 
-    ' Symbol Pen on the Draw menu; the tool bar's Colour and Delete All are the menus' items; the
-    ' second print document prints the same page.
-    Private Sub SymbolPenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SymbolPenToolStripMenuItem.Click
-        PenDraw1()
-    End Sub
-
-    Private Sub ToolStripButton10_Click(sender As Object, e As EventArgs) Handles ToolStripButton10.Click
-        DrawColorToolStripMenuItem.PerformClick()
-    End Sub
-
-    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
-        DeleteAllToolStripMenuItem.PerformClick()
-    End Sub
-
-    Private Sub PrintDocument2_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
-        PrintDocument1_PrintPage(sender, e)
-    End Sub
-
     ''' <summary>The legend window: each symbol of the map with its colour and rock name.</summary>
     Private Sub SymbolDescriprtionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click
         SymbLeg1.Show()

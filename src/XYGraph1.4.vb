@@ -606,7 +606,7 @@ err1:
         FromUndoNames()
     End Sub
 
-    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+    Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click, SymbolPenToolStripMenuItem.Click
         PenDraw1()
     End Sub
 
