@@ -6,7 +6,6 @@ Public Class Logplotopt
 
     Private Sub Logplotopt_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The depth range starts as the sheet's first and last depth.
-        DepthCol = 1 : PatternCol = 2 : Color2Col = 3 : TextCol = 4
         ReadGridLog()
         TextBox1.Text = Title11
         If Num > 0 Then
@@ -31,14 +30,23 @@ Public Class Logplotopt
         GlobPages = NumericUpDown1.Value
         GlobContinuousLog = CheckBox1.Checked
         Plotfromspread = True
+        ' ReadGridLog has told the user what is wrong with the sheet when it sets CancelSelect.
+        CancelSelect = False
         ReadGridLog()
+        If CancelSelect Or Num = 0 Then Exit Sub
         Close()
         ' As GenNew does for sheets: the new window is the next of Section1Form.
         ArrayCount2 = ArrayCount2 + 1
         ReDim Preserve Section1Form(ArrayCount2)
         Section1Form(ArrayCount2) = New Section1
         Section1Form(ArrayCount2).MdiParent = MDIForm1
+        ' Section1's Load names it after the active child, which is by then the new window.
+        Section1Form(ArrayCount2).Text = MDIForm1.ActiveMdiChild.Text
         Section1Form(ArrayCount2).Show()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Me.Close()
     End Sub
 
 End Class

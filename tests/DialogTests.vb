@@ -51,34 +51,6 @@ Public Class DialogTests
         Return Enumerable.Range(2, count).Select(Function(r) g.Cell(r, col).Text).ToArray()
     End Function
 
-    ''' <summary>
-    ''' Runs a step on the UI thread, answering the message boxes it shows; gives back each box's
-    ''' "title: text".
-    ''' </summary>
-    Private Shared Function Answering(stepToRun As Action) As List(Of String)
-        Dim shown As New List(Of String)
-        UiThread.Run(Sub()
-                         Dim t As New Timer With {.Interval = 100}
-                         AddHandler t.Tick, Sub()
-                                                For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                                    If f.GetType().Name = "MessageBoxForm" Then
-                                                        Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                                                        shown.Add(f.Text & ": " & CStr(text))
-                                                        f.Close()
-                                                    End If
-                                                Next
-                                            End Sub
-                         t.Start()
-                         Try
-                             stepToRun()
-                         Finally
-                             t.Stop()
-                             t.Dispose()
-                         End Try
-                     End Sub)
-        Return shown
-    End Function
-
     <Fact>
     Public Sub SortPlacesTheRowsInOrderInANewSheet()
         Dim source As Grid = Nothing

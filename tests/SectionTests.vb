@@ -59,4 +59,57 @@ Public Class SectionTests
                      End Sub)
     End Sub
 
+    ' Plot > Log Plot reads the sheet by the columns Options > Define Columns for Log Plot chose,
+    ' and names the window after the sheet.
+    <Fact>
+    Public Sub LogPlotReadsTheDefinedColumns()
+        UiThread.Run(Sub()
+                         NewSheet({New String() {"Pattern", "Depth", "Color", "Text"}, New String() {"10", "0", "2", "Topsoil"}, New String() {"", "10", "", ""}})
+                         Dim sheet = Main.ActiveMdiChild
+                         sheet.Text = "Sheet9-well.plt"
+                         Main.ToolStripMenuItem5.PerformClick()
+                         MyProject.Forms.DefColsLog.NumericUpDown1.Value = 2
+                         MyProject.Forms.DefColsLog.NumericUpDown2.Value = 1
+                         MyProject.Forms.DefColsLog.Button1.PerformClick()
+                         Try
+                             Main.LogPlotToolStripMenuItem.PerformClick()
+                             MyProject.Forms.Logplotopt.Button1.PerformClick()
+                             Dim plot = DirectCast(Main.ActiveMdiChild, Section1)
+                             Assert.Equal({0.0, 10.0}, {DirectCast(Field(plot, "RectLeft"), Double())(1), DirectCast(Field(plot, "RectRight"), Double())(1)})
+                             Assert.Equal(CType(9, Drawing2D.HatchStyle), DirectCast(Field(plot, "HatchStyle2"), Drawing2D.HatchStyle())(1))
+                             Assert.Equal("LogPlot (" & ArrayCount2 & ")-well.plt", plot.Text)
+                             plot.Dispose()
+                         Finally
+                             DepthCol = 1 : PatternCol = 2
+                             FState(Val(sheet.Tag)).Edit1 = False
+                             sheet.Close()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A negative depth is reported and opens no log window: the options stay, and Cancel closes them.
+    <Fact>
+    Public Sub NegativeDepthOpensNoLogWindow()
+        Dim windows = 0, sheet As Form = Nothing
+        Dim shown = Answering(Sub()
+                                  NewSheet({New String() {"Depth", "Pattern", "Color", "Text"}, New String() {"-10", "10", "2", "Topsoil"}})
+                                  sheet = Main.ActiveMdiChild
+                                  windows = Main.MdiChildren.Length
+                                  Main.LogPlotToolStripMenuItem.PerformClick()
+                                  MyProject.Forms.Logplotopt.Button1.PerformClick()
+                              End Sub)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(windows, Main.MdiChildren.Length)
+                             Assert.Contains("Error Reading Data: Enter a positive depth value, Check Data", shown)
+                             Assert.True(MyProject.Forms.Logplotopt.Visible)
+                             MyProject.Forms.Logplotopt.Button2.PerformClick()
+                             Assert.False(MyProject.Forms.Logplotopt.Visible)
+                         Finally
+                             FState(Val(sheet.Tag)).Edit1 = False
+                             sheet.Close()
+                         End Try
+                     End Sub)
+    End Sub
+
 End Class

@@ -50,33 +50,6 @@ Public Class SheetTests
         Return Enumerable.Range(1, rows).Select(Function(r) Enumerable.Range(1, cols).Select(Function(c) g.Cell(r, c).Text).ToArray()).ToArray()
     End Function
 
-    ''' <summary>Answers each message box with the given button (or closes it); gives back each
-    ''' box's "title: text". Call on the UI thread, and stop the timer it returns.</summary>
-    Private Shared Function AnswerBoxes(shown As List(Of String), Optional answer As DialogResult = DialogResult.None) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name = "MessageBoxForm" Then
-                                       Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                                       shown.Add(f.Text & ": " & CStr(text))
-                                       If answer = DialogResult.None Then f.Close() Else f.DialogResult = answer
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function Answering(stepToRun As Action, Optional answer As DialogResult = DialogResult.None) As List(Of String)
-        Dim shown As New List(Of String)
-        UiThread.Run(Sub()
-                         Using t = AnswerBoxes(shown, answer)
-                             stepToRun()
-                         End Using
-                     End Sub)
-        Return shown
-    End Function
-
     ''' <summary>Runs a step that is to show no message box: one shown fails the test (it is closed,
     ''' so the step does not wait for an answer).</summary>
     Private Shared Sub Quietly(stepToRun As Action)

@@ -58,4 +58,32 @@ Public Module Sheets
         Mouse(chart, "OnMouseMove", x2, y2)
         Mouse(chart, "OnMouseUp", x2, y2)
     End Sub
+
+    ''' <summary>Answers each message box with the given button (or closes it); gives back each
+    ''' box's "title: text". Call on the UI thread, and stop the timer it returns.</summary>
+    Public Function AnswerBoxes(shown As List(Of String), Optional answer As DialogResult = DialogResult.None) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name = "MessageBoxForm" Then
+                                       Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                                       shown.Add(f.Text & ": " & CStr(text))
+                                       If answer = DialogResult.None Then f.Close() Else f.DialogResult = answer
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>Runs a step on the UI thread, its message boxes answered as AnswerBoxes does.</summary>
+    Public Function Answering(stepToRun As Action, Optional answer As DialogResult = DialogResult.None) As List(Of String)
+        Dim shown As New List(Of String)
+        UiThread.Run(Sub()
+                         Using t = AnswerBoxes(shown, answer)
+                             stepToRun()
+                         End Using
+                     End Sub)
+        Return shown
+    End Function
 End Module
