@@ -118,9 +118,9 @@ Dang:
 
     Private Sub ExitToolsStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
 
-        ' Application.Exit raises FormClosing on open forms, so MDIForm1_Closing still gets to
-        ' save the settings.
-        Application.Exit()
+        ' Closing the main window closes the sheets (each asks to save its changes), then
+        ' MDIForm1_Closing saves the settings, and the program ends with its main window.
+        Me.Close()
 
     End Sub
     Private Sub CutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CutToolStripMenuItem.Click

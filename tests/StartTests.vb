@@ -55,4 +55,28 @@ Public Class StartTests
                      End Sub)
     End Sub
 
+    ' File > Exit with an edited sheet, its save prompt answered No, closes the main window and
+    ' ends its message loop, as the program's own loop ends: on a thread of its own, with its own
+    ' main window.
+    <Fact>
+    Public Sub ExitAfterTheSavePromptEndsTheLoop()
+        Dim shown As New List(Of String)
+        ' Its start numbers the sheets anew: the open sheets' numbers are put back after it.
+        Dim keep = (DirectCast(FState.Clone(), FormState()), ArrayCount, NewFile, Module1.Main)
+        Dim t As New Threading.Thread(Sub()
+                                          Dim window = MyProject.Forms.MDIForm1
+                                          AddHandler window.Shown, Sub()
+                                                                     FState(Val(window.ActiveMdiChild.Tag)).Edit1 = True
+                                                                     AnswerBoxes(shown, DialogResult.No)
+                                                                     window.ExitToolStripMenuItem.PerformClick()
+                                                                 End Sub
+                                          System.Windows.Forms.Application.Run(window)
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(20000))
+        FState = keep.Item1 : ArrayCount = keep.Item2 : NewFile = keep.Item3 : Module1.Main = keep.Item4
+        Assert.Single(shown.Where(Function(s) s.StartsWith("Save File: Save changes to")))
+    End Sub
+
 End Class
