@@ -338,8 +338,9 @@ DrawingResizeError1:
         Points1.Chart.Panel.MarginTop = 0
         Points1.Chart.Panel.MarginBottom = 0
 
-        If TextFlag = True Then
-            Annotation1So(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
+        ' The notes' records, as GetPositions names them, put each note back at its depth.
+        Total_T_Annotations = gu : Annotations1 = [me] : LineRedX1 = ឍᙂ : LineRedY1 = ណᙂ
+        If Total_T_Annotations > 0 Then
             Dim X1 As Single
             Dim Y1 As Single
             For i = 1 To Total_T_Annotations
@@ -358,6 +359,7 @@ DrawingResizeError1:
                 Annotations1(i).Top = IntY
             Next
         End If
+        RePosSubCharts()
 
         PlotTitle()
         TChart1.Draw()

@@ -121,6 +121,13 @@ PrintError:
         If NewTitle = "" Then Exit Sub
         Title1 = NewTitle
         PlotTitle()
+        ' The title's room moves the depth axis: the notes and curve labels go with their depths.
+        TChart1.Draw()
+        For m As Integer = 1 To gu
+            [me](m).Top = Points1.CalcYPosValue(ណᙂ(m))
+        Next
+        RePosSubCharts()
+        TChart1.Draw()
     End Sub
 
     Private Sub DiagramColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DiagramColorToolStripMenuItem.Click

@@ -50,6 +50,53 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
+    ''' <summary>The pixel row of the note with the given text.</summary>
+    Private Shared Function NoteTop(plot As Section1, text As String) As Integer
+        Return plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().First(Function(t) t.Active And t.Text = text).Top
+    End Function
+
+    ' A header moves the depth axis down, and the notes with it: each stays at its depth.
+    <Fact>
+    Public Sub NotesStayAtTheirDepthsUnderAHeader()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        Dim done = StartModal(plot.CoreLogToolStripMenuItem)
+        UiThread.Run(Sub() MyProject.Forms.CoreEdit.Button1.PerformClick())
+        done.Wait(10000)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.True(plot.Points1.CalcYPosValue(0) > 200)
+                             Assert.Equal(plot.Points1.CalcYPosValue(4), NoteTop(plot, "Clay"))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Set Title shows the title above the log; the notes keep their depths, and Save writes them.
+    <Fact>
+    Public Sub NotesKeepTheirDepthsAfterSetTitle()
+        Dim log = IO.Path.Combine(IO.Path.GetTempPath(), "sectitle.drl")
+        IO.File.Delete(log)
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = NewPlot())
+        Dim done = UiThread.Press(plot.SetTitleToolStripMenuItem)
+        Dim box = WaitForDialog(Nothing)
+        UiThread.Run(Sub()
+                         box.Controls.OfType(Of TextBox)().First().Text = "Hole7"
+                         box.AcceptButton.PerformClick()
+                     End Sub)
+        done.Wait(10000)
+        UiThread.Run(Sub() Assert.Equal("Hole7", plot.TChart1.Chart.Header.Text))
+        UiThread.FileMenu(plot.ToolStripMenuItem21, log)
+        UiThread.Run(Sub() plot.Dispose())
+        Dim saved = IO.File.ReadAllLines(log).Select(Function(l) l.Trim()).ToArray()
+        Dim at = Array.IndexOf(saved, "[Text]")
+        Assert.Equal({"Topsoil", "Clay"}, {saved(at + 4), saved(at + 12)})
+        Assert.Equal(0.0, Val(saved(at + 3)), 1)
+        Assert.Equal(4.0, Val(saved(at + 11)), 1)
+    End Sub
+
     ''' <summary>Runs a menu item whose dialog is modal and waits (up to 10 s) for the dialog; the
     ''' event returned is set when the item's handler has returned.</summary>
     Private Shared Function StartModal(item As ToolStripMenuItem) As Threading.ManualResetEventSlim
