@@ -382,11 +382,17 @@ L9:
         ' with strips of 50 gives a height of 765, and with IncludeWidth 1.5 a width of 600. An
         ' IncludeWidth of 0 gives infinity, the Integer assignment raises, and the handler exits.
         TChart1.Width = (Me.ClientSize.Height / IncludeWidth)
-        P.X = ((Me.Width / 2) - (TChart1.Width / 2))
+        ' The depth axis spans the new height as ResizeLog1 lays it out.
+        Points1.Chart.Axes.Left.EndPosition = TChart1.Height - If(IntercalateFlag, 100, 50)
+        ' A chart wider than the window starts at its left edge, and the window scrolls to the rest.
+        P.X = Math.Max(0, ((Me.Width / 2) - (TChart1.Width / 2)))
         P.Y = ToolStrip1.Height + MenuStrip1.Height
         TChart1.Location = P
+        AutoScroll = True
 
-        If TextFlag = True Then
+        ' The notes go back to their depths, as in ResizeLog1.
+        Total_T_Annotations = gu : Annotations1 = [me] : LineRedX1 = ឍᙂ : LineRedY1 = ណᙂ
+        If Total_T_Annotations > 0 Then
             Dim X1 As Single
             Dim Y1 As Single
             For i = 1 To Total_T_Annotations
@@ -397,11 +403,10 @@ L9:
                 ConvXtoPix2(X1, Y1, IntX)
                 Annotations1(i).Left = IntX
                 ConvYtoPix2(X1, Y1, IntY)
-                ' Unlike ResizeLog1, labels here are shifted down by a quarter of their own
-                ' height.
-                Annotations1(i).Top = IntY + (Annotations1(i).Height / 4)
+                Annotations1(i).Top = IntY
             Next
         End If
+        RePosSubCharts()
 
         PlotTitle()
 

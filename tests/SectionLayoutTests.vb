@@ -256,21 +256,26 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
-    ' Resize: the chart takes ResizePlot1's plot shape (width = client height * width / height).
+    ' Resize: the chart takes ResizePlot1's plot shape (width = client height * width / height),
+    ' from the window's left edge when wider than it, the depth axis over its height and the notes
+    ' at their depths.
     <Fact>
     Public Sub ResizeTakesThePlotShape()
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
         Dim done = StartModal(plot.ToolStripMenuItem10)
         UiThread.Run(Sub()
-                         MyProject.Forms.ResizePlot1.TextBox1.Text = "10"
+                         MyProject.Forms.ResizePlot1.TextBox1.Text = "30"
                          MyProject.Forms.ResizePlot1.TextBox2.Text = "20"
                          MyProject.Forms.ResizePlot1.Button1.PerformClick()
                      End Sub)
         done.Wait(10000)
         UiThread.Run(Sub()
                          Try
-                             Assert.Equal(plot.ClientSize.Height \ 2, plot.TChart1.Width)
+                             Assert.InRange(plot.TChart1.Width, plot.ClientSize.Height * 3 \ 2 - 1, plot.ClientSize.Height * 3 \ 2 + 1)
+                             Assert.True(plot.TChart1.Left >= 0 And plot.AutoScroll)
+                             Assert.InRange(plot.Points1.CalcYPosValue(10), plot.TChart1.Height - 50, plot.TChart1.Height)
+                             Assert.Equal(plot.Points1.CalcYPosValue(4), NoteTop(plot, "Clay"))
                          Finally
                              plot.Dispose()
                          End Try
