@@ -116,6 +116,8 @@ Err_Handler:
 
         ' Any error ends the resize with no message, and PlotTitle is then skipped.
         On Error GoTo Err_Handler
+        ' The drawn texts' data coordinates, taken where they sit before the chart changes size.
+        GetPositions()
         ' The size chosen in cm, in pixels (GetPapsize5), or the whole window.
         GetPapsize5() : winappSizexm = XL13 : winappSizeym = YL13 : WinMaxym = Autosizemap1
         ' The window's own layout (and its scroll bars) keeps this size from now on.
@@ -211,6 +213,11 @@ Err_Handler:
         XYGraph1_SizeChanged(Me, EventArgs.Empty)
         'draw the plot title/SampleID only
         PlotTitle()
+        ' The drawn texts follow the new size from their data coordinates, as RedoLast1 places them.
+        TChart1.Draw()
+        For count = 1 To uo
+            zd(count).Left = Points1.CalcXPosValue(ᝰᙂ(count)) : zd(count).Top = Points1.CalcYPosValue(wz(count)) - zd(count).Height / 2
+        Next count
 
         Exit Sub
 

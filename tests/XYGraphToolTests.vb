@@ -196,6 +196,42 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
+    ' A text stays at its place on the map when Resize Plot changes the chart's size.
+    <Fact>
+    Public Sub TextFollowsResizePlot()
+        Dim m As XYGraph1 = Nothing
+        Dim place As Double()
+        UiThread.Run(Sub() m = Map())
+        Dim done = UiThread.Press(m.ToolStripButton7)
+        WaitForDialog(Nothing)
+        UiThread.Xdotool("key Return")
+        done.Wait(10000)
+        UiThread.Run(Sub()
+                         Mouse(m.TChart1, "OnMouseDown", 250, 120)
+                         Mouse(m.TChart1, "OnMouseUp", 250, 120)
+                         place = {m.Points1.XScreenToValue(250), m.Points1.YScreenToValue(120)}
+                     End Sub)
+        done = UiThread.Press(m.ToolStripMenuItem10)
+        WaitForDialog(Nothing)
+        UiThread.Run(Sub()
+                         MyProject.Forms.ResizePlot1.TextBox1.Text = "12"
+                         MyProject.Forms.ResizePlot1.TextBox2.Text = "9"
+                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
+                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
+                     End Sub)
+        done.Wait(10000)
+        UiThread.Run(Sub()
+                         Try
+                             m.TChart1.Draw()
+                             Dim text = m.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().First(Function(t) t.Active And t.Text = "Enter Text")
+                             Assert.InRange(text.Left, m.Points1.CalcXPosValue(place(0)) - 1, m.Points1.CalcXPosValue(place(0)) + 1)
+                             Assert.InRange(text.Top + text.Height \ 2, m.Points1.CalcYPosValue(place(1)) - 1, m.Points1.CalcYPosValue(place(1)) + 1)
+                         Finally
+                             m.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
     ' A plan file that does not read through ends the Open quietly and frees file number 1; the
     ' All Files filter is refused with a message.
     <Fact>
