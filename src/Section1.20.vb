@@ -69,9 +69,9 @@ err_Renamed:
         SymbLeg1.RichTextBoxPrintCtrl1.Rtf = ""
         ' The box stays hidden while the text is built and is shown again at the end.
         SymbLeg1.RichTextBoxPrintCtrl1.Visible = False
-        ' Each Chr(13) adds an empty line at the caret.
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
+        ' Each vbCrLf adds an empty line at the caret.
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
@@ -79,8 +79,8 @@ err_Renamed:
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "Symbol/Pattern Legend"
         Dim count1 As Integer
         count1 = 0
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
         For i = 1 To NumSymbol2
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
@@ -89,7 +89,7 @@ err_Renamed:
             ' Each legend entry is one character, its code taken from SymbolLabel2, in the
             ' symbol's own font and colour.
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(SymbolLabel2(i))
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
         Next i
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionStart = 1
         SymbLeg1.RichTextBoxPrintCtrl1.Visible = True
@@ -111,7 +111,8 @@ err_Renamed:
         ' When UND is zero or less the outer loop never runs and the legend stays empty.
         NumSymbol2 = 0
 
-        For U = 0 To UND - 1
+        For U = 1 To UND
+            llMatched = False
             For U1 = U + 1 To UND
                 ' A symbol is counted only when no later entry has the same label and font, so
                 ' each label and font pair enters the legend once, however many times it was
@@ -129,9 +130,9 @@ err_Renamed:
                 ' The legend arrays are used from index 1 and grow by one for each distinct
                 ' symbol, so NumSymbol2 is always their upper bound.
                 ReDim Preserve SymbolLabel2(NumSymbol2), SymbolFont2(NumSymbol2), SymbolColor2(NumSymbol2)
-                SymbolLabel2(NumSymbol2) = SNo2(U + 1)
-                SymbolFont2(NumSymbol2) = SymbFormNam1(U + 1)
-                SymbolColor2(NumSymbol2) = StrikeSymbCol(U + 1)
+                SymbolLabel2(NumSymbol2) = SNo2(U)
+                SymbolFont2(NumSymbol2) = SymbFormNam1(U)
+                SymbolColor2(NumSymbol2) = StrikeSymbCol(U)
             Else
 
             End If
@@ -191,6 +192,7 @@ err_Renamed:
         ' The current box count and depth range are copied out so the pattern dialog can read
         ' them.
         GlobNumPatBoxes = NumPatBoxes
+        LYMin = YMin : LYMax = YMax
         GlobLYMin = LYMin
         GlobLYMax = LYMax
 

@@ -62,6 +62,7 @@ Partial Public Class Section1
 		ᝋᙂ = False
 		ᙙᙂ = False
 		ᙛᙂ = False
+		DrawStrikeSymb = False
 		នᙂ = False
 		បᙂ = False
 		ᝋᙂ = False

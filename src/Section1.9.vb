@@ -469,7 +469,7 @@ line220:
 
         On Error GoTo 1000
 
-        Me.ColorDialog1.ShowDialog()
+        If Me.ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub

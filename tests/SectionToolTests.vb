@@ -26,6 +26,18 @@ Public Class SectionToolTests
         Drag(plot.TChart1, 320, 420, 450, 520)
     End Sub
 
+    ''' <summary>Arms the Symbol tool with character code (its dialog answered OK) and places
+    ''' the symbol at (300, y).</summary>
+    Private Shared Sub PlaceSymbol(plot As Section1, code As Integer, y As Integer)
+        plot.BeginInvoke(Sub()
+                             MyProject.Forms.Font2.NumericUpDown1.Value = code
+                             MyProject.Forms.Font2.Button1.PerformClick()
+                         End Sub)
+        plot.ToolStripButton6.PerformClick()
+        Mouse(plot.TChart1, "OnMouseDown", 300, y)
+        Mouse(plot.TChart1, "OnMouseUp", 300, y)
+    End Sub
+
     Private Shared Function Texts(plot As Section1) As String()
         Return plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).Select(Function(t) t.Text).ToArray()
     End Function
@@ -139,9 +151,66 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
-    ' A pattern box with typed depths is added at once over the log column, and Undo takes it off.
+    ' Draw Colour's Cancel keeps the pen's colour, though a colour (red) was clicked in the dialog.
+    <Fact>
+    Public Sub DrawColourCancelKeepsThePenColour()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        Dim done = UiThread.Press(plot.DrawColorToolStripMenuItem)
+        UiThread.Click(WaitForDialog(Nothing), New Rectangle(14, 54, 1, 1))
+        UiThread.Xdotool("key Escape")
+        done.Wait(10000)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal(System.Drawing.Color.Black, Field(plot, "ColorChoice"))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' After a strike symbol, the Symbol tool places the chosen plain symbol (character 40).
+    <Fact>
+    Public Sub SymbolToolAfterAStrikeSymbolPlacesAPlainSymbol()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             Module1.Cancel1 = 0
+                             plot.BeginInvoke(Sub() MyProject.Forms.StrikeSymb1.Button1.PerformClick())
+                             plot.ToolStripButton14.PerformClick()
+                             Mouse(plot.TChart1, "OnMouseDown", 300, 300)
+                             Mouse(plot.TChart1, "OnMouseUp", 300, 300)
+                             PlaceSymbol(plot, 40, 400)
+                             Assert.Equal("DrillSymbol", DirectCast(Field(plot, "ᤝ"), String())(1))
+                             Assert.NotEqual("DrillSymbol", DirectCast(Field(plot, "ᤝ"), String())(2))
+                             Assert.Equal(40, DirectCast(Field(plot, "ᙖᙂ"), Single())(2))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Draw > Symbol Legend lists each distinct symbol once, a line each.
+    <Fact>
+    Public Sub SymbolLegendListsEachSymbolOnce()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             PlaceSymbol(plot, 74, 300) : PlaceSymbol(plot, 65, 350) : PlaceSymbol(plot, 74, 400)
+                             plot.ToolStripMenuItem4.PerformClick()
+                             Assert.Equal({"Symbol/Pattern Legend", "A", "J"}, MyProject.Forms.SymbLeg1.RichTextBoxPrintCtrl1.Lines.Where(Function(l) l <> ""))
+                         Finally
+                             MyProject.Forms.SymbLeg1.Close()
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' A pattern box with typed depths is added at once over the log column (its dialog shows the
+    ' log's depths), and Undo takes it off.
     <Fact>
     Public Sub PatternBoxAtTypedDepthsIsAddedAtOnce()
+        Dim shown = ""
         UiThread.Run(Sub()
                          Dim plot = PlotLog()
                          Try
@@ -150,10 +219,12 @@ Public Class SectionToolTests
                                                       .CheckBox1.Checked = True
                                                       .TextBox1.Text = "8" : .TextBox2.Text = "9.5"
                                                       .ComboBox2.SelectedItem = "Cross"
+                                                      shown = .Label1.Text
                                                       .Button1.PerformClick()
                                                   End With
                                               End Sub)
                              plot.ToolStripButton15.PerformClick()
+                             Assert.EndsWith("Depths 0 to 10", shown)
                              Assert.Equal(3, CInt(Field(plot, "ᡄᙂ")))
                              Assert.Equal({8.0, 9.5}, {DirectCast(Field(plot, "ᣤ"), Double())(3), DirectCast(Field(plot, "ᣥ"), Double())(3)})
                              Assert.Equal(Drawing2D.HatchStyle.Cross, DirectCast(Field(plot, "ᣨ"), Drawing2D.HatchStyle())(3))
