@@ -39,9 +39,9 @@ Partial Public Class Section1
     End Sub
 
     ''' <summary>Counts the object Undo1 took off back in (its record is still in place), puts its
-    ''' undo tag back and draws the texts and lines again; then Redo1 finds them where it looks.</summary>
+    ''' undo tag back and draws the texts (each at the place it was dragged to, the one taken off
+    ''' too) and lines again; then Redo1 finds them where it looks.</summary>
     Private Sub RedoLast1()
-        Dim ShownTexts As Integer = gu
         Select Case ActionsRestart1
             Case "UndoLine" : gv = gv + 1 : ᣲ(gv) = True
             Case "UndoText" : gu = gu + 1 : gz(gu) = True
@@ -52,8 +52,9 @@ Partial Public Class Section1
         ឋᙂ = ឋᙂ + 1
         ReDim Preserve ដᙂ(ឋᙂ)
         ដᙂ(ឋᙂ) = If(ActionsRestart1 = "PatternBox", "UndoPattern", ActionsRestart1)
-        For m As Integer = 1 To ShownTexts
+        For m As Integer = 1 To gu
             gw(m) = [me](m).Text
+            ឍᙂ(m) = Points1.XScreenToValue([me](m).Left) : ណᙂ(m) = Points1.YScreenToValue([me](m).Top)
             [me](m).Dispose()
         Next
         DrawLine1.Lines.Clear()

@@ -151,6 +151,28 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
+    ' A dragged text stays where it was dragged to when Redo puts back the line or the text itself.
+    <Fact>
+    Public Sub RedoKeepsADraggedTextWhereItWasDragged()
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Dim top = Function() plot.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().First(Function(t) t.Active And t.Text = "Sandstone").Top
+                         Try
+                             DrawTextAndLine(plot)
+                             plot.ToolStripButton3.PerformClick()
+                             Drag(plot.TChart1, 305, 305, 305, 355)
+                             plot.ToolStripButton2.PerformClick()
+                             plot.ToolStripMenuItem11.PerformClick()
+                             Assert.Equal(350, top())
+                             plot.ToolStripButton2.PerformClick() : plot.ToolStripButton2.PerformClick()
+                             plot.ToolStripMenuItem11.PerformClick()
+                             Assert.Equal(350, top())
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
     ' Draw Colour's Cancel keeps the pen's colour, though a colour (red) was clicked in the dialog.
     <Fact>
     Public Sub DrawColourCancelKeepsThePenColour()
