@@ -58,7 +58,7 @@ Partial Public Class Section1
 
     ''' <summary>Asks before a log file replaces the plot; No sets Cancel1.</summary>
     Public Sub AbortLoadProcedure()
-        If MsgBox("Opening a log file replaces the current plot. Continue?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Cancel1 = True Else ToUndoNames() : DeleteAll2()
+        If MsgBox("Opening a log file replaces the current plot. Continue?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Cancel1 = True Else ToUndoNames() : DeleteAll2() : FromUndoNames()
     End Sub
 
     ''' <summary>The select tool: ends every drawing mode.</summary>

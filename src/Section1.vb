@@ -526,6 +526,8 @@ errcur:
     ''' </summary>
     Public Sub DeleteSubChart2()
         On Error Resume Next
+        ' The sub charts' three labels each are the ones InitClassLabel made.
+        mub = LabelTools
         SubChartTool2.Active = False
         mub(1).Active = False
         mub(2).Active = False

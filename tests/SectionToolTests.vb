@@ -345,6 +345,53 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
+    ' Open of a file that is not a log, answered Yes, clears the drawings' records with the screen.
+    <Fact>
+    Public Sub OpenOfANonLogFileClearsTheRecords()
+        Dim notes = Path.Combine(Path.GetTempPath(), "tools-notes.drl")
+        File.WriteAllLines(notes, {"Some notes"})
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub()
+                         plot = PlotLog()
+                         DrawTextAndLine(plot)
+                     End Sub)
+        UiThread.FileMenu(plot.ToolStripMenuItem22, notes, ok:=True)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.Equal({0, 0}, {CInt(Field(plot, "gu")), CInt(Field(plot, "gv"))})
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
+    ' Open of a log without curves takes the curve labels (the scale ends) of the log shown off.
+    <Fact>
+    Public Sub OpenOfALogWithoutCurvesTakesTheCurveLabelsOff()
+        Dim las = Path.Combine(Path.GetTempPath(), "tools-labels.las")
+        File.WriteAllLines(las, {"~Curve", " DEPT.M :", " GR.API :", "~A DEPTH GR", "1.0 45.5", "3.0 60.25"})
+        Dim log = Path.Combine(Path.GetTempPath(), "tools-labels.drl")
+        File.Delete(log)
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        UiThread.FileMenu(plot.ToolStripMenuItem21, log)
+        UiThread.FileMenu(plot.ImportLASToolStripMenuItem, las, answer:=Sub(curves) UiThread.Run(Sub()
+                                                                                                  With MyProject.Forms.Curveplot1
+                                                                                                      .TextBox3.Text = "1" : .ComboBox1.SelectedIndex = 0 : .ComboBox2.SelectedItem = "Line"
+                                                                                                      .Button1.PerformClick()
+                                                                                                  End With
+                                                                                              End Sub))
+        UiThread.Run(Sub() Assert.Contains("60.25", Texts(plot)))
+        UiThread.FileMenu(plot.ToolStripMenuItem22, log, ok:=True)
+        UiThread.Run(Sub()
+                         Try
+                             Assert.DoesNotContain("60.25", Texts(plot))
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
     ' A log file that does not read through (a colour name no converter knows) ends the Open
     ' quietly and frees file number 1.
     <Fact>
