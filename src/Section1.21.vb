@@ -39,6 +39,7 @@ Partial Public Class Section1
         ' This section's count and Y range are copied into the shared fields before the dialog
         ' opens.
         GlobNumPatBoxes = GlobPatBoxCount1
+        GlobLYMin1 = YMin : GlobLYMax1 = YMax
         GlobLYMin = GlobLYMin1
         GlobLYMax = GlobLYMax1
         patboxoptions1.ShowDialog()
