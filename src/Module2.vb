@@ -74,6 +74,41 @@ Module Module2
     Public PlotCol1, ColtoClear1 As Short
     Public PlotColDepth1, NumTicks1 As Integer
 
+    ''' <summary>Options > Set Ticks on a plot (the map or the log): SetTicks1 opens on the plot's
+    ''' count of major ticks (NumTicks); on OK each axis steps through its range in that count.</summary>
+    Public Sub SetTicks(ByVal Points1 As Steema.TeeChart.Styles.Points, ByVal TChart1 As Steema.TeeChart.TChart, ByRef NumTicks As Integer)
+        ' NumTicks1 passes the current count into the dialog and carries the new one back.
+        NumTicks1 = NumTicks
+        SetTicks1.ShowDialog()
+        If CancelSelect = -1 Then
+            CancelSelect = 0
+        Else
+            NumTicks = NumTicks1
+            Dim ylenm As Single
+            Dim xlenm As Single
+            ylenm = CSng(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum)
+            xlenm = CSng(Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum)
+            ' Step = axis range / tick count. Example: 0 to 100 with 5 ticks gives a step of 20.
+            ' The right and top axes use the left and bottom ranges so all four axes match.
+            Points1.Chart.Axes.Left.Increment = CDbl(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
+            Points1.Chart.Axes.Bottom.Increment = xlenm / NumTicks
+            Points1.Chart.Axes.Right.Increment = CDbl(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
+            Points1.Chart.Axes.Top.Increment = CDbl(Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum) / NumTicks
+            TChart1.Refresh()
+        End If
+
+
+    End Sub
+
+    ''' <summary>Options > Minor Ticks on a plot: shown or hidden on all four axes.</summary>
+    Public Sub ShowMinorTicks(ByVal Points1 As Steema.TeeChart.Styles.Points, ByVal TChart1 As Steema.TeeChart.TChart, ByVal Visible As Boolean)
+        Points1.Chart.Axes.Left.MinorTicks.Visible = Visible
+        Points1.Chart.Axes.Bottom.MinorTicks.Visible = Visible
+        Points1.Chart.Axes.Right.MinorTicks.Visible = Visible
+        Points1.Chart.Axes.Top.MinorTicks.Visible = Visible
+        TChart1.Refresh()
+    End Sub
+
 End Module
 
 Namespace Global.RustemSoft.Skater

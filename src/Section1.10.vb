@@ -218,6 +218,8 @@ Err_Renamed:
         oops = False
         Counter = 1
         Cancel1 = 0
+        ' The axes' ticks, which InitXY draws, as the map's: 7 px long, 1 px wide, black.
+        TickLength1 = 7 : TickSize1 = 1 : TickColor1 = System.Drawing.Color.Black
         Total = Num
         ᢛ = Total
 

@@ -8,6 +8,8 @@ Imports Steema.TeeChart.Drawing
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 
+    Private NumTicks As Integer
+
     Private Sub ToUndoNames()
         Undo = ដᙂ : Undopoin = ឋᙂ : numtext = gu : numline1 = gv : numsymbol1 = ᙚᙂ : numRun = ᡄᙂ
         TypeTextArray = [me] : Fb1 = gz : LineDown = ᣲ : SymbolDown = ᣱ : PatDown = nb : UndoStatus1 = ""
@@ -100,10 +102,17 @@ Partial Public Class Section1
         TChart1.ShowEditor()
     End Sub
 
-    ''' <summary>The preview, whose print button prints the diagram.</summary>
-    Private Sub PrintDiagramToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintDiagramToolStripMenuItem.Click
+    ''' <summary>Page Setup, Print Preview and Print Diagram, as on the map: the diagram on one page
+    ''' (PrintDocument1), printed through PrintDialog1.</summary>
+    Private Sub Print_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click, ToolStripMenuItem2.Click, PrintDiagramToolStripMenuItem.Click
         On Error GoTo PrintError
-        PrintPreviewDialog1.ShowDialog(Me)
+        If sender Is ToolStripMenuItem1 Then
+            PageSetupDialog1.ShowDialog(Me)
+        ElseIf sender Is ToolStripMenuItem2 Then
+            PrintPreviewDialog1.ShowDialog(Me)
+        ElseIf PrintDialog1.ShowDialog(Me) = DialogResult.OK Then
+            PrintDocument1.Print()
+        End If
         Exit Sub
 PrintError:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Print Diagram")
@@ -114,6 +123,25 @@ PrintError:
         Dim image As Bitmap = ChartImage1()
         Dim scale As Single = Math.Min(e.MarginBounds.Width / image.Width, e.MarginBounds.Height / image.Height)
         e.Graphics.DrawImage(image, e.MarginBounds.Left, e.MarginBounds.Top, image.Width * scale, image.Height * scale)
+    End Sub
+
+    ''' <summary>Paper Size, as on the map: ResizePlot1 opens on the chart's size in cm; OK gives the
+    ''' chart the size chosen, or the log's own size in the window when it is to fit the window.</summary>
+    Private Sub PaperSize_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem24.Click
+        XplotSize = TChart1.Width / Xpi * 2.54 : YPlotSize = TChart1.Height / Ypi * 2.54
+        ResizePlot1.ShowDialog()
+        If Cancel1 = -1 Then Cancel1 = 0 : Exit Sub
+        If Autosizemap1 Then Size_ChangedBU() Else TChart1.Size = New Size(XplotSize / 2.54 * Xpi, YPlotSize / 2.54 * Ypi)
+    End Sub
+
+    Private Sub SetTicks_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem25.Click
+        SetTicks(Points1, TChart1, NumTicks)
+    End Sub
+
+    ''' <summary>Axis Scroll and Minor Ticks are on while their item is checked.</summary>
+    Private Sub AxisScrollOrMinorTicks_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem26.Click, ToolStripMenuItem27.Click
+        AxisScroll1.Active = ToolStripMenuItem26.Checked
+        ShowMinorTicks(Points1, TChart1, ToolStripMenuItem27.Checked)
     End Sub
 
     Private Sub SetTitleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetTitleToolStripMenuItem.Click

@@ -297,10 +297,10 @@ PComp:
 		Points1.Chart.Axes.Left.Logarithmic = False
 		Points1.Chart.Axes.Top.Logarithmic = False
 		
-		Points1.Chart.Axes.Bottom.MinorTicks.Visible = True
-		Points1.Chart.Axes.Left.MinorTicks.Visible = True
-		Points1.Chart.Axes.Right.MinorTicks.Visible = True
-		Points1.Chart.Axes.Top.MinorTicks.Visible = True
+		Points1.Chart.Axes.Bottom.MinorTicks.Visible = ToolStripMenuItem27.Checked
+		Points1.Chart.Axes.Left.MinorTicks.Visible = ToolStripMenuItem27.Checked
+		Points1.Chart.Axes.Right.MinorTicks.Visible = ToolStripMenuItem27.Checked
+		Points1.Chart.Axes.Top.MinorTicks.Visible = ToolStripMenuItem27.Checked
 		
 		' Nine minor ticks split each bottom and top interval into ten parts. Left and right get
 		' 100.

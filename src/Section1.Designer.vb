@@ -1034,9 +1034,11 @@ Partial Class Section1
         Me.LogPatternsToolStripMenuItem.Text = "Log &Patterns..."
         Me.ToolStripMenuItem20.DropDownItems.AddRange(New ToolStripItem() {Me.ImportLASToolStripMenuItem, Me.ImportTextDataToolStripMenuItem, Me.LogPatternsToolStripMenuItem})
         Me.SaveDiagramAsToolStripMenuItem.Text = "Save Diagram &As..."
+        Me.ToolStripMenuItem1.Text = "Page Set&up..."
+        Me.ToolStripMenuItem2.Text = "Print Pre&view..."
         Me.PrintDiagramToolStripMenuItem.Text = "&Print Diagram..."
         Me.CloseToolStripMenuItem.Text = "&Close"
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem22, Me.ToolStripMenuItem21, Me.ToolStripSeparator1, Me.OpenTemplateToolStripMenuItem, Me.ToolStripMenuItem20, Me.ToolStripSeparator2, Me.SaveDiagramAsToolStripMenuItem, Me.PrintDiagramToolStripMenuItem, Me.ToolStripSeparator3, Me.CloseToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem22, Me.ToolStripMenuItem21, Me.ToolStripSeparator1, Me.OpenTemplateToolStripMenuItem, Me.ToolStripMenuItem20, Me.ToolStripSeparator2, Me.SaveDiagramAsToolStripMenuItem, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.PrintDiagramToolStripMenuItem, Me.ToolStripSeparator3, Me.CloseToolStripMenuItem})
         Me.EditToolStripMenuItem.Text = "&Edit"
         Me.UndoDrawToolStripMenuItem.Text = "&Undo Draw"
         Me.ToolStripMenuItem11.Text = "&Redo"
@@ -1044,7 +1046,7 @@ Partial Class Section1
         Me.CopyDiagramToolStripMenuItem.Text = "&Copy Diagram"
         Me.ChartEditorToolStripMenuItem.Text = "Chart &Editor..."
         Me.EditToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.UndoDrawToolStripMenuItem, Me.ToolStripMenuItem11, Me.DeleteAllToolStripMenuItem, Me.ToolStripSeparator4, Me.CopyDiagramToolStripMenuItem, Me.ChartEditorToolStripMenuItem})
-        Me.ToolStripMenuItem28.Text = "&Draw"
+        Me.ToolStripMenuItem3.Text = "&Draw"
         Me.LineDrawToolStripMenuItem.Text = "&Line"
         Me.BoxDraToolStripMenuItem.Text = "&Box"
         Me.ToolStripMenuItem16.Text = "&Filled Box"
@@ -1055,7 +1057,7 @@ Partial Class Section1
         Me.SymbolPenToolStripMenuItem.Text = "Symbol P&en"
         Me.ToolStripMenuItem23.Text = "St&rike Symbol"
         Me.ToolStripMenuItem4.Text = "Symbol &Legend"
-        Me.ToolStripMenuItem28.DropDownItems.AddRange(New ToolStripItem() {Me.LineDrawToolStripMenuItem, Me.BoxDraToolStripMenuItem, Me.ToolStripMenuItem16, Me.ToolStripMenuItem15, Me.ToolStripMenuItem19, Me.ToolStripSeparator5, Me.InsertTextToolStripMenuItem, Me.SymbolToolStripMenuItem, Me.SymbolPenToolStripMenuItem, Me.ToolStripMenuItem23, Me.ToolStripMenuItem4})
+        Me.ToolStripMenuItem3.DropDownItems.AddRange(New ToolStripItem() {Me.LineDrawToolStripMenuItem, Me.BoxDraToolStripMenuItem, Me.ToolStripMenuItem16, Me.ToolStripMenuItem15, Me.ToolStripMenuItem19, Me.ToolStripSeparator5, Me.InsertTextToolStripMenuItem, Me.SymbolToolStripMenuItem, Me.SymbolPenToolStripMenuItem, Me.ToolStripMenuItem23, Me.ToolStripMenuItem4})
         Me.OptionsToolStripMenuItem.Text = "&Options"
         Me.ToolStripMenuItem29.Text = "&Header"
         Me.NoneToolStripMenuItem.Text = "&None"
@@ -1099,8 +1101,15 @@ Partial Class Section1
         Me.BorderSizeToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9})
         Me.ShowGridToolStripMenuItem.Text = "Show &Grid"
         Me.DChartToolStripMenuItem.Text = "&3D"
+        Me.ToolStripMenuItem25.Text = "&Set Ticks..."
+        Me.ToolStripMenuItem27.Text = "&Minor Ticks"
+        Me.ToolStripMenuItem27.CheckOnClick = True
+        Me.ToolStripMenuItem27.Checked = True
+        Me.ToolStripMenuItem26.Text = "A&xis Scroll"
+        Me.ToolStripMenuItem26.CheckOnClick = True
+        Me.ToolStripMenuItem24.Text = "&Paper Size..."
         Me.ToolStripMenuItem10.Text = "Re&size..."
-        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem29, Me.ToolStripMenuItem30, Me.ToolStripMenuItem31, Me.ToolStripMenuItem17, Me.ToolStripSeparator7, Me.AxesFontToolStripMenuItem, Me.AxesLabelFontToolStripMenuItem, Me.FontsToolStripMenuItem, Me.DiagramColorToolStripMenuItem, Me.DrawColorToolStripMenuItem, Me.SetTitleToolStripMenuItem, Me.BorderSizeToolStripMenuItem, Me.ShowGridToolStripMenuItem, Me.DChartToolStripMenuItem, Me.ToolStripMenuItem10})
+        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ToolStripMenuItem29, Me.ToolStripMenuItem30, Me.ToolStripMenuItem31, Me.ToolStripMenuItem17, Me.ToolStripSeparator7, Me.AxesFontToolStripMenuItem, Me.AxesLabelFontToolStripMenuItem, Me.FontsToolStripMenuItem, Me.DiagramColorToolStripMenuItem, Me.DrawColorToolStripMenuItem, Me.SetTitleToolStripMenuItem, Me.BorderSizeToolStripMenuItem, Me.ShowGridToolStripMenuItem, Me.ToolStripMenuItem25, Me.ToolStripMenuItem27, Me.DChartToolStripMenuItem, Me.ToolStripMenuItem26, Me.ToolStripMenuItem24, Me.ToolStripMenuItem10})
         Me.ToolStripMenuItem32.Text = "&Tools"
         Me.DipCalculatorToolStripMenuItem.Text = "&Dip Calculator..."
         Me.TrueVerticalDepthCalculatorToolStripMenuItem.Text = "&True Vertical Depth Calculator..."
@@ -1110,7 +1119,7 @@ Partial Class Section1
         Me.RockClassificationWizardToolStripMenuItem.Text = "&Rock Classification Wizard"
         Me.AboutContourMSToolStripMenuItem.Text = "&About"
         Me.HelpToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator22, Me.RockClassificationWizardToolStripMenuItem, Me.ToolStripSeparator23, Me.AboutContourMSToolStripMenuItem})
-        Me.MenuStrip1.Items.AddRange(New ToolStripItem() {Me.FileToolStripMenuItem, Me.EditToolStripMenuItem, Me.ToolStripMenuItem28, Me.OptionsToolStripMenuItem, Me.ToolStripMenuItem32, Me.HelpToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New ToolStripItem() {Me.FileToolStripMenuItem, Me.EditToolStripMenuItem, Me.ToolStripMenuItem3, Me.OptionsToolStripMenuItem, Me.ToolStripMenuItem32, Me.HelpToolStripMenuItem})
         Me.ToolStripButton1.Text = "Select"
         Me.ToolStripButton2.Text = "Undo"
         Me.ToolStripButton3.Text = "Pen"

@@ -367,27 +367,7 @@ L5:
 
 
     Private Sub SetTicks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem25.Click
-        ' NumTicks1 passes the current count into the dialog and carries the new one back.
-        NumTicks1 = NumTicks
-        SetTicks1.ShowDialog()
-        If CancelSelect = -1 Then
-            CancelSelect = 0
-        Else
-            NumTicks = NumTicks1
-            Dim ylenm As Single
-            Dim xlenm As Single
-            ylenm = CSng(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum)
-            xlenm = CSng(Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum)
-            ' Step = axis range / tick count. Example: 0 to 100 with 5 ticks gives a step of 20.
-            ' The right and top axes use the left and bottom ranges so all four axes match.
-            Points1.Chart.Axes.Left.Increment = CDbl(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
-            Points1.Chart.Axes.Bottom.Increment = xlenm / NumTicks
-            Points1.Chart.Axes.Right.Increment = CDbl(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
-            Points1.Chart.Axes.Top.Increment = CDbl(Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum) / NumTicks
-            TChart1.Refresh()
-        End If
-
-
+        SetTicks(Points1, TChart1, NumTicks)
     End Sub
 
     Private Sub ToolStripTextBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.Click
@@ -421,21 +401,13 @@ L5:
 
     Private Sub TrueToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem2.Click
         ShowMinor = True : gridsx = ShowMinor
-        Me.Points1.Chart.Axes.Left.MinorTicks.Visible = True
-        Me.Points1.Chart.Axes.Bottom.MinorTicks.Visible = True
-        Me.Points1.Chart.Axes.Right.MinorTicks.Visible = True
-        Me.Points1.Chart.Axes.Top.MinorTicks.Visible = True
-        Me.TChart1.Refresh()
+        ShowMinorTicks(Points1, TChart1, ShowMinor)
     End Sub
 
 
     Private Sub FalseToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem2.Click
         ShowMinor = False : gridsx = ShowMinor
-        Me.Points1.Chart.Axes.Left.MinorTicks.Visible = False
-        Me.Points1.Chart.Axes.Bottom.MinorTicks.Visible = False
-        Me.Points1.Chart.Axes.Right.MinorTicks.Visible = False
-        Me.Points1.Chart.Axes.Top.MinorTicks.Visible = False
-        Me.TChart1.Refresh()
+        ShowMinorTicks(Points1, TChart1, ShowMinor)
     End Sub
 
 

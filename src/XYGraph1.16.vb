@@ -108,8 +108,9 @@ L0:
         GetGraphType()
     End Sub
 
-    ''' <summary>Show Grid and Tick Marks turn their item's check over; InitXY reads the checks.</summary>
-    Private Sub GridOrTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click, TickMarksToolStripMenuItem.Click
+    ''' <summary>Show Grid, Tick Marks and Borders (the frame of axis lines) turn their item's check
+    ''' over; InitXY reads the checks.</summary>
+    Private Sub GridOrTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click, TickMarksToolStripMenuItem.Click, BordersToolStripMenuItem.Click
         CType(sender, ToolStripMenuItem).Checked = Not CType(sender, ToolStripMenuItem).Checked
         TickMarksOn = TickMarksToolStripMenuItem.Checked
         InitXY()

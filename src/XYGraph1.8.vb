@@ -208,6 +208,10 @@ Partial Public Class XYGraph1
         Points1.Chart.Axes.Right.AxisPen.Width = BordSize1
         Points1.Chart.Axes.Left.AxisPen.Width = BordSize1
         Points1.Chart.Axes.Top.AxisPen.Width = BordSize1
+        Points1.Chart.Axes.Bottom.AxisPen.Visible = BordersToolStripMenuItem.Checked
+        Points1.Chart.Axes.Right.AxisPen.Visible = BordersToolStripMenuItem.Checked
+        Points1.Chart.Axes.Left.AxisPen.Visible = BordersToolStripMenuItem.Checked
+        Points1.Chart.Axes.Top.AxisPen.Visible = BordersToolStripMenuItem.Checked
         ' Values other than 1, 2 or 3 leave each axis's visibility as it was from the previous
         ' call.
         Select Case YAxsitick

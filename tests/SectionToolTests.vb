@@ -230,6 +230,32 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
+    ' Options > Set Ticks steps the depth axis in the count chosen; Minor Ticks hides the minor
+    ' ticks and they stay hidden when the log is drawn again (Show Depth Title).
+    <Fact>
+    Public Sub SetTicksAndMinorTicksReachTheAxes()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        Try
+            Dim done = UiThread.Press(plot.ToolStripMenuItem25)
+            UiThread.WaitForDialog(Nothing)
+            UiThread.Run(Sub()
+                             MyProject.Forms.SetTicks1.NumericUpDown1.Value = 4
+                             MyProject.Forms.SetTicks1.Button1.PerformClick()
+                         End Sub)
+            done.Wait(10000)
+            UiThread.Run(Sub()
+                             Dim depth = plot.TChart1.Axes.Left
+                             Assert.Equal((depth.Maximum - depth.Minimum) / 4, depth.Increment, 6)
+                             plot.ToolStripMenuItem27.PerformClick()
+                             plot.ToolStripMenuItem17.PerformClick()
+                             Assert.False(plot.TChart1.Axes.Left.MinorTicks.Visible Or plot.TChart1.Axes.Bottom.MinorTicks.Visible)
+                         End Sub)
+        Finally
+            UiThread.Run(Sub() plot.Dispose())
+        End Try
+    End Sub
+
     ' The print page draws the chart inside the margins.
     <Fact>
     Public Sub PrintRendersTheDiagramOnAPage()

@@ -199,6 +199,19 @@ Public Class XYGraphTests
                      End Sub)
     End Sub
 
+    ' Borders hides the frame of axis lines, also when the map is drawn again, and shows it again.
+    <Fact>
+    Public Sub BordersHidesAndShowsTheFrame()
+        UiThread.Run(Sub()
+                         Dim map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
+                         map.BordersToolStripMenuItem.PerformClick()
+                         map.ToolStripMenuItem17.PerformClick()
+                         Assert.False(map.BordersToolStripMenuItem.Checked Or map.TChart1.Axes.Left.AxisPen.Visible Or map.TChart1.Axes.Bottom.AxisPen.Visible)
+                         map.BordersToolStripMenuItem.PerformClick()
+                         Assert.True(map.BordersToolStripMenuItem.Checked And map.TChart1.Axes.Left.AxisPen.Visible And map.TChart1.Axes.Bottom.AxisPen.Visible)
+                     End Sub)
+    End Sub
+
     ' Minor ticks turned on stay on when the map is drawn again (Replot); the axis title font is
     ' kept when its dialog is cancelled and takes the font chosen on OK.
     <Fact>
