@@ -111,6 +111,8 @@ Partial Public Class Section1
         ElseIf sender Is ToolStripMenuItem2 Then
             PrintPreviewDialog1.ShowDialog(Me)
         ElseIf PrintDialog1.ShowDialog(Me) = DialogResult.OK Then
+            ' Mono's preview leaves its preview controller on the document: print through the printer's.
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
             PrintDocument1.Print()
         End If
         Exit Sub

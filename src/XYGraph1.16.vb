@@ -180,6 +180,8 @@ L0:
             PrintPreviewDialog1.ShowDialog()
         Else
             PrintDialog1 = New PrintDialog() With {.Document = PrintDocument1}
+            ' Mono's preview leaves its preview controller on the document: print through the printer's.
+            PrintDocument1.PrintController = New Printing.StandardPrintController()
             If PrintDialog1.ShowDialog() = DialogResult.OK Then PrintDocument1.Print()
         End If
         Exit Sub

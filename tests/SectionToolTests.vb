@@ -256,26 +256,27 @@ Public Class SectionToolTests
         End Try
     End Sub
 
-    ' The print page draws the chart inside the margins.
+    ' Print Diagram after Print Preview, answered OK in the print dialog, sends the diagram to the
+    ' default printer: the PDF queue (.ci/run) writes it in ~/PDF.
     <Fact>
-    Public Sub PrintRendersTheDiagramOnAPage()
-        UiThread.Run(Sub()
-                         Dim plot = PlotLog()
-                         Try
-                             ' Mono's Print wants an installed printer, so the page is raised as Print raises it.
-                             Dim page As New Bitmap(850, 1100)
-                             Using g = Graphics.FromImage(page)
-                                 g.Clear(System.Drawing.Color.White)
-                                 Dim args As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
-                                 GetType(Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.PrintDocument1, {args})
-                             End Using
-                             Dim inked = Enumerable.Range(0, 80).Count(Function(i) page.GetPixel(100 + i * 8, 300).ToArgb() <> System.Drawing.Color.White.ToArgb())
-                             Assert.True(inked > 0)
-                             Assert.Equal(System.Drawing.Color.White.ToArgb(), page.GetPixel(20, 20).ToArgb())
-                         Finally
-                             plot.Dispose()
-                         End Try
-                     End Sub)
+    Public Sub PrintDiagramAfterPreviewWritesAPdf()
+        Dim before = Pdfs()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        Try
+            Dim done = UiThread.Press(plot.ToolStripMenuItem2)
+            Dim preview = UiThread.WaitForDialog(Nothing)
+            UiThread.Pump()
+            UiThread.Run(Sub() preview.Close())
+            done.Wait(10000)
+            done = UiThread.Press(plot.PrintDiagramToolStripMenuItem)
+            UiThread.WaitForDialog(Nothing)
+            UiThread.Xdotool("key Return")
+            done.Wait(10000)
+            Assert.Contains(NewPdfs(before), Function(f) File.ReadAllText(f).Contains("/Image"))
+        Finally
+            UiThread.Run(Sub() plot.Dispose())
+        End Try
     End Sub
 
     ' A log file that does not read through (a colour name no converter knows) ends the Open

@@ -277,7 +277,7 @@ Public Class SheetTests
     End Sub
 
     ' Print Preview of a report sheet sets the report's page and shows the pages; Page Setup
-    ' keeps what is chosen; Print goes to the machine's printer (here none is installed).
+    ' keeps what is chosen; Print goes to the machine's printer, the PDF queue (.ci/run).
     <Fact>
     Public Sub PreviewShowsThePagesAndPrintGoesToThePrinter()
         Dim g As Grid = Nothing
@@ -307,6 +307,7 @@ Public Class SheetTests
         UiThread.Pump()
         Dim shown As New List(Of String)
         Dim timer As Timer = Nothing
+        Dim before = Pdfs()
         UiThread.Run(Sub()
                          Assert.Equal({50, 0}, {g.PageSetup.Zoom, If(g.PageSetup.Landscape, 1, 0)})
                          timer = AnswerBoxes(shown)
@@ -316,7 +317,8 @@ Public Class SheetTests
         UiThread.Xdotool("key Return")
         UiThread.Pump()
         UiThread.Run(Sub() timer.Dispose())
-        Assert.Equal({"Logplotms: No printers are installed."}, shown)
+        Assert.NotEmpty(NewPdfs(before))
+        Assert.Empty(shown)
     End Sub
 
     ' Help > Demo Data (Log Plot) opens the example log shipped beside the program.

@@ -48,6 +48,23 @@ Public Module Sheets
         Return plot
     End Function
 
+    ''' <summary>The PDFs the printer stand-in (.ci/run's default queue) has written in ~/PDF.</summary>
+    Public Function Pdfs() As String()
+        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Return If(Directory.Exists(folder), Directory.GetFiles(folder), {})
+    End Function
+
+    ''' <summary>The PDFs written since before, once the first is whole (waits up to 30 s).</summary>
+    Public Function NewPdfs(before As String()) As String()
+        Dim written As String() = {}
+        For i = 1 To 60
+            written = Pdfs().Except(before).ToArray()
+            If written.Length > 0 AndAlso File.ReadAllText(written(0)).Contains("%%EOF") Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Return written
+    End Function
+
     ''' <summary>Presses (or moves, releases) the mouse on the chart at pixel x, y.</summary>
     Public Sub Mouse(chart As Control, what As String, x As Integer, y As Integer)
         GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
