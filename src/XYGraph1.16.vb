@@ -108,8 +108,9 @@ L0:
         GetGraphType()
     End Sub
 
-    ''' <summary>Show Grid and Tick Marks turn their item's check over; InitXY reads the checks.</summary>
-    Private Sub GridOrTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click, TickMarksToolStripMenuItem.Click
+    ''' <summary>Show Grid, Tick Marks and Borders (the frame of axis lines) turn their item's check
+    ''' over; InitXY reads the checks.</summary>
+    Private Sub GridOrTicks_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ShowGridToolStripMenuItem.Click, TickMarksToolStripMenuItem.Click, BordersToolStripMenuItem.Click
         CType(sender, ToolStripMenuItem).Checked = Not CType(sender, ToolStripMenuItem).Checked
         TickMarksOn = TickMarksToolStripMenuItem.Checked
         InitXY()
@@ -179,6 +180,8 @@ L0:
             PrintPreviewDialog1.ShowDialog()
         Else
             PrintDialog1 = New PrintDialog() With {.Document = PrintDocument1}
+            ' Mono's preview leaves its preview controller on the document: print through the printer's.
+            PrintDocument1.PrintController = New Printing.StandardPrintController()
             If PrintDialog1.ShowDialog() = DialogResult.OK Then PrintDocument1.Print()
         End If
         Exit Sub

@@ -323,26 +323,53 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
-    ' The print page draws the chart inside the margins.
+    ' Options > Set Ticks steps the depth axis in the count chosen; Minor Ticks hides the minor
+    ' ticks and they stay hidden when the log is drawn again (Show Depth Title).
     <Fact>
-    Public Sub PrintRendersTheDiagramOnAPage()
-        UiThread.Run(Sub()
-                         Dim plot = PlotLog()
-                         Try
-                             ' Mono's Print wants an installed printer, so the page is raised as Print raises it.
-                             Dim page As New Bitmap(850, 1100)
-                             Using g = Graphics.FromImage(page)
-                                 g.Clear(System.Drawing.Color.White)
-                                 Dim args As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
-                                 GetType(Printing.PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(plot.PrintDocument1, {args})
-                             End Using
-                             Dim inked = Enumerable.Range(0, 80).Count(Function(i) page.GetPixel(100 + i * 8, 300).ToArgb() <> System.Drawing.Color.White.ToArgb())
-                             Assert.True(inked > 0)
-                             Assert.Equal(System.Drawing.Color.White.ToArgb(), page.GetPixel(20, 20).ToArgb())
-                         Finally
-                             plot.Dispose()
-                         End Try
-                     End Sub)
+    Public Sub SetTicksAndMinorTicksReachTheAxes()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        Try
+            Dim done = UiThread.Press(plot.ToolStripMenuItem25)
+            UiThread.WaitForDialog(Nothing)
+            UiThread.Run(Sub()
+                             MyProject.Forms.SetTicks1.NumericUpDown1.Value = 4
+                             MyProject.Forms.SetTicks1.Button1.PerformClick()
+                         End Sub)
+            done.Wait(10000)
+            UiThread.Run(Sub()
+                             Dim depth = plot.TChart1.Axes.Left
+                             Assert.Equal((depth.Maximum - depth.Minimum) / 4, depth.Increment, 6)
+                             plot.ToolStripMenuItem27.PerformClick()
+                             plot.ToolStripMenuItem17.PerformClick()
+                             Assert.False(plot.TChart1.Axes.Left.MinorTicks.Visible Or plot.TChart1.Axes.Bottom.MinorTicks.Visible)
+                         End Sub)
+        Finally
+            UiThread.Run(Sub() plot.Dispose())
+        End Try
+    End Sub
+
+    ' Print Diagram after Print Preview, answered OK in the print dialog, sends the diagram to the
+    ' default printer: the PDF queue (.ci/run) writes it in ~/PDF.
+    <Fact>
+    Public Sub PrintDiagramAfterPreviewWritesAPdf()
+        Dim before = Pdfs()
+        Dim plot As Section1 = Nothing
+        UiThread.Run(Sub() plot = PlotLog())
+        Try
+            Dim done = UiThread.Press(plot.ToolStripMenuItem2)
+            Dim preview = UiThread.WaitForDialog(Nothing)
+            UiThread.Pump()
+            UiThread.Run(Sub() preview.Close())
+            done.Wait(10000)
+            done = UiThread.Press(plot.PrintDiagramToolStripMenuItem)
+            UiThread.WaitForDialog(Nothing)
+            UiThread.Xdotool("key Return")
+            done.Wait(10000)
+            Assert.Contains(NewPdfs(before), Function(f) File.ReadAllText(f).Contains("/Image"))
+        Finally
+            UiThread.Run(Sub() plot.Dispose())
+        End Try
     End Sub
 
     ' Open of a file that is not a log, answered Yes, clears the drawings' records with the screen.
