@@ -38,6 +38,18 @@ Public Class XYGraphToolTests
         Mouse(map.TChart1, "OnMouseUp", 300, 200)
     End Sub
 
+    ''' <summary>The text tool (its text dialog answered with Return) places its text at (250, 120).</summary>
+    Private Shared Sub PlaceText(map As XYGraph1)
+        Dim done = UiThread.Press(map.ToolStripButton7)
+        WaitForDialog(Nothing)
+        UiThread.Xdotool("key Return")
+        done.Wait(10000)
+        UiThread.Run(Sub()
+                         Mouse(map.TChart1, "OnMouseDown", 250, 120)
+                         Mouse(map.TChart1, "OnMouseUp", 250, 120)
+                     End Sub)
+    End Sub
+
     Private Shared Function Texts(map As XYGraph1) As String()
         Return map.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active And t.Text <> "").Select(Function(t) t.Text).ToArray()
     End Function
@@ -158,15 +170,8 @@ Public Class XYGraphToolTests
                          DrawLineAndSymbol(m)
                          x1 = DirectCast(Field(m, "ᣖ"), Double())(1)
                      End Sub)
-        Dim done = UiThread.Press(m.ToolStripButton7)
-        WaitForDialog(Nothing)
-        UiThread.Xdotool("key Return")
-        done.Wait(10000)
-        UiThread.Run(Sub()
-                         Mouse(m.TChart1, "OnMouseDown", 250, 120)
-                         Mouse(m.TChart1, "OnMouseUp", 250, 120)
-                         Assert.Contains("Enter Text", Texts(m))
-                     End Sub)
+        PlaceText(m)
+        UiThread.Run(Sub() Assert.Contains("Enter Text", Texts(m)))
         UiThread.FileMenu(m.ToolStripMenuItem12, plan)
         Dim saved = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
         Dim at = Array.IndexOf(saved, "[Lines]")
@@ -202,16 +207,9 @@ Public Class XYGraphToolTests
         Dim m As XYGraph1 = Nothing
         Dim place As Double()
         UiThread.Run(Sub() m = Map())
-        Dim done = UiThread.Press(m.ToolStripButton7)
-        WaitForDialog(Nothing)
-        UiThread.Xdotool("key Return")
-        done.Wait(10000)
-        UiThread.Run(Sub()
-                         Mouse(m.TChart1, "OnMouseDown", 250, 120)
-                         Mouse(m.TChart1, "OnMouseUp", 250, 120)
-                         place = {m.Points1.XScreenToValue(250), m.Points1.YScreenToValue(120)}
-                     End Sub)
-        done = UiThread.Press(m.ToolStripMenuItem10)
+        PlaceText(m)
+        UiThread.Run(Sub() place = {m.Points1.XScreenToValue(250), m.Points1.YScreenToValue(120)})
+        Dim done = UiThread.Press(m.ToolStripMenuItem10)
         WaitForDialog(Nothing)
         UiThread.Run(Sub()
                          MyProject.Forms.ResizePlot1.TextBox1.Text = "12"
