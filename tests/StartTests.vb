@@ -62,7 +62,7 @@ Public Class StartTests
     Public Sub ExitAfterTheSavePromptEndsTheLoop()
         Dim shown As New List(Of String)
         ' Its start numbers the sheets anew: the open sheets' numbers are put back after it.
-        Dim keep = (DirectCast(FState.Clone(), FormState()), ArrayCount, NewFile, Module1.Main)
+        Dim keep = (FState, ArrayCount, NewFile, Module1.Main)
         Dim t As New Threading.Thread(Sub()
                                           Dim window = MyProject.Forms.MDIForm1
                                           AddHandler window.Shown, Sub()
