@@ -368,7 +368,9 @@ DrawingResizeError1:
 L9:
         Exit Sub
     End Sub
-    Public Sub ResizePlots1()
+    ''' <summary>Lays the log out on a new chart size: PaperSize when given, else the window's
+    ''' height in the plot shape IncludeWidth.</summary>
+    Public Sub ResizePlots1(Optional PaperSize As Size = Nothing)
 
         Dim IntX As Integer
         Dim IntY As Integer
@@ -377,11 +379,15 @@ L9:
         On Error GoTo bye7
 
         TChart1.Dock = DockStyle.None
-        TChart1.Height = ((Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) * 0.9)
-        ' Width is derived from height, so IncludeWidth sets the shape. Example: client height 900
-        ' with strips of 50 gives a height of 765, and with IncludeWidth 1.5 a width of 600. An
-        ' IncludeWidth of 0 gives infinity, the Integer assignment raises, and the handler exits.
-        TChart1.Width = (Me.ClientSize.Height / IncludeWidth)
+        If PaperSize.IsEmpty Then
+            TChart1.Height = ((Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) * 0.9)
+            ' Width is derived from height, so IncludeWidth sets the shape. Example: client height 900
+            ' with strips of 50 gives a height of 765, and with IncludeWidth 1.5 a width of 600. An
+            ' IncludeWidth of 0 gives infinity, the Integer assignment raises, and the handler exits.
+            TChart1.Width = (Me.ClientSize.Height / IncludeWidth)
+        Else
+            TChart1.Size = PaperSize
+        End If
         ' The depth axis spans the new height as ResizeLog1 lays it out.
         Points1.Chart.Axes.Left.EndPosition = TChart1.Height - If(IntercalateFlag, 100, 50)
         ' A chart wider than the window starts at its left edge, and the window scrolls to the rest.

@@ -38,7 +38,7 @@ Partial Public Class Section1
         On Error GoTo bye
         ' This section's count and Y range are copied into the shared fields before the dialog
         ' opens.
-        GlobNumPatBoxes = GlobPatBoxCount1
+        GlobNumPatBoxes = NumPatBoxes
         GlobLYMin1 = YMin : GlobLYMax1 = YMax
         GlobLYMin = GlobLYMin1
         GlobLYMax = GlobLYMax1

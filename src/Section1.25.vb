@@ -134,7 +134,7 @@ PrintError:
         XplotSize = TChart1.Width / Xpi * 2.54 : YPlotSize = TChart1.Height / Ypi * 2.54
         ResizePlot1.ShowDialog()
         If Cancel1 = -1 Then Cancel1 = 0 : Exit Sub
-        If Autosizemap1 Then Size_ChangedBU() Else TChart1.Size = New Size(XplotSize / 2.54 * Xpi, YPlotSize / 2.54 * Ypi)
+        If Autosizemap1 Then Size_ChangedBU() Else ResizePlots1(New Size(XplotSize / 2.54 * Xpi, YPlotSize / 2.54 * Ypi))
     End Sub
 
     Private Sub SetTicks_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem25.Click

@@ -261,19 +261,36 @@ Public Class SectionLayoutTests
     ' at their depths.
     <Fact>
     Public Sub ResizeTakesThePlotShape()
+        LaysOutOnNewSize(Function(p) p.ToolStripMenuItem10, "30", "20",
+                         Sub(plot)
+                             Assert.InRange(plot.TChart1.Width, plot.ClientSize.Height * 3 \ 2 - 1, plot.ClientSize.Height * 3 \ 2 + 1)
+                             Assert.True(plot.TChart1.Left >= 0 And plot.AutoScroll)
+                         End Sub)
+    End Sub
+
+    ' Paper Size lays the log out on the size typed in (8 x 8 cm) in the same way.
+    <Fact>
+    Public Sub PaperSizeLaysTheLogOutOnTheChosenSize()
+        LaysOutOnNewSize(Function(p) p.ToolStripMenuItem24, "8", "8", Sub(plot) Assert.InRange(plot.TChart1.Height, 290, 320))
+    End Sub
+
+    ''' <summary>Sizes a new log window through the given item's Plot Size dialog, answered OK with
+    ''' the size across and down in cm (the map's fit-to-window box off); then checks the chart's
+    ''' size, and that the whole depth range lies within the chart and the notes at their depths.</summary>
+    Private Shared Sub LaysOutOnNewSize(item As Func(Of Section1, ToolStripMenuItem), across As String, down As String, checkSize As Action(Of Section1))
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
-        Dim done = StartModal(plot.ToolStripMenuItem10)
+        Dim done = StartModal(item(plot))
         UiThread.Run(Sub()
-                         MyProject.Forms.ResizePlot1.TextBox1.Text = "30"
-                         MyProject.Forms.ResizePlot1.TextBox2.Text = "20"
+                         MyProject.Forms.ResizePlot1.TextBox1.Text = across
+                         MyProject.Forms.ResizePlot1.TextBox2.Text = down
+                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
                          MyProject.Forms.ResizePlot1.Button1.PerformClick()
                      End Sub)
         done.Wait(10000)
         UiThread.Run(Sub()
                          Try
-                             Assert.InRange(plot.TChart1.Width, plot.ClientSize.Height * 3 \ 2 - 1, plot.ClientSize.Height * 3 \ 2 + 1)
-                             Assert.True(plot.TChart1.Left >= 0 And plot.AutoScroll)
+                             checkSize(plot)
                              Assert.InRange(plot.Points1.CalcYPosValue(10), plot.TChart1.Height - 50, plot.TChart1.Height)
                              Assert.Equal(plot.Points1.CalcYPosValue(4), NoteTop(plot, "Clay"))
                          Finally

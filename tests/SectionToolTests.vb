@@ -259,6 +259,25 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
+    ' Draw > Pattern Box opens its dialog on the log's count of pattern boxes.
+    <Fact>
+    Public Sub PatternBoxDialogShowsTheLogsBoxCount()
+        Dim shown = ""
+        UiThread.Run(Sub()
+                         Dim plot = PlotLog()
+                         Try
+                             plot.BeginInvoke(Sub()
+                                                  shown = MyProject.Forms.patboxoptions1.Label1.Text
+                                                  MyProject.Forms.patboxoptions1.Button2.PerformClick()
+                                              End Sub)
+                             plot.ToolStripMenuItem19.PerformClick()
+                             Assert.StartsWith("Boxes: 2 ", shown)
+                         Finally
+                             plot.Dispose()
+                         End Try
+                     End Sub)
+    End Sub
+
     ' A right click edits the text under the pointer, and the edit is what Save writes.
     <Fact>
     Public Sub RightClickEditsTheTextUnderThePointer()
