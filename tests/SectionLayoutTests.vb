@@ -281,12 +281,7 @@ Public Class SectionLayoutTests
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = NewPlot())
         Dim done = StartModal(item(plot))
-        UiThread.Run(Sub()
-                         MyProject.Forms.ResizePlot1.TextBox1.Text = across
-                         MyProject.Forms.ResizePlot1.TextBox2.Text = down
-                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
-                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
-                     End Sub)
+        UiThread.Run(Sub() AnswerPlotSize(across, down))
         done.Wait(10000)
         UiThread.Run(Sub()
                          Try

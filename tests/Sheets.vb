@@ -93,6 +93,15 @@ Public Module Sheets
         Return t
     End Function
 
+    ''' <summary>Answers the open Plot Size dialog (ResizePlot1) OK with the size across and down
+    ''' in cm and its fit-the-window box off.</summary>
+    Public Sub AnswerPlotSize(across As String, down As String)
+        MyProject.Forms.ResizePlot1.TextBox1.Text = across
+        MyProject.Forms.ResizePlot1.TextBox2.Text = down
+        MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
+        MyProject.Forms.ResizePlot1.Button1.PerformClick()
+    End Sub
+
     ''' <summary>Runs a step on the UI thread, its message boxes answered as AnswerBoxes does.</summary>
     Public Function Answering(stepToRun As Action, Optional answer As DialogResult = DialogResult.None) As List(Of String)
         Dim shown As New List(Of String)

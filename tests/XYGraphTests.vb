@@ -185,12 +185,7 @@ Public Class XYGraphTests
                          map.BeginInvoke(Sub() map.ToolStripMenuItem10.PerformClick())
                      End Sub)
         UiThread.Pump()
-        UiThread.Run(Sub()
-                         MyProject.Forms.ResizePlot1.TextBox1.Text = "10"
-                         MyProject.Forms.ResizePlot1.TextBox2.Text = "8"
-                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
-                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
-                     End Sub)
+        UiThread.Run(Sub() AnswerPlotSize("10", "8"))
         UiThread.Pump()
         UiThread.Run(Sub()
                          Using g = map.CreateGraphics()
@@ -251,10 +246,7 @@ Public Class XYGraphTests
         UiThread.Pump()
         UiThread.Run(Sub()
                          Assert.True(MyProject.Forms.ResizePlot1.CheckBox1.Checked)
-                         MyProject.Forms.ResizePlot1.TextBox1.Text = "40"
-                         MyProject.Forms.ResizePlot1.TextBox2.Text = "30"
-                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
-                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
+                         AnswerPlotSize("40", "30")
                      End Sub)
         UiThread.Pump()
         UiThread.Run(Sub()

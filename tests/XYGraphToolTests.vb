@@ -211,12 +211,7 @@ Public Class XYGraphToolTests
         UiThread.Run(Sub() place = {m.Points1.XScreenToValue(250), m.Points1.YScreenToValue(120)})
         Dim done = UiThread.Press(m.ToolStripMenuItem10)
         WaitForDialog(Nothing)
-        UiThread.Run(Sub()
-                         MyProject.Forms.ResizePlot1.TextBox1.Text = "12"
-                         MyProject.Forms.ResizePlot1.TextBox2.Text = "9"
-                         MyProject.Forms.ResizePlot1.CheckBox1.Checked = False
-                         MyProject.Forms.ResizePlot1.Button1.PerformClick()
-                     End Sub)
+        UiThread.Run(Sub() AnswerPlotSize("12", "9"))
         done.Wait(10000)
         UiThread.Run(Sub()
                          Try
