@@ -318,7 +318,7 @@ Err_Renamed:
         Exit Sub
 
 Err_Renamed:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
     End Sub
 
     Public Sub GetFillPattern()

@@ -138,6 +138,9 @@ On Error GoTo expG
             NBarPath.AddRectangle(NBarRect)
             Dim myRegion3 As New System.Drawing.Region(NBarPath)
             e.FillRegion(hBrush1, myRegion3)
+            myRegion3.Dispose()
+            hBrush1.Dispose()
+            NBarPath.Dispose()
         Next
 
         For J = 1 To Labels
@@ -168,6 +171,8 @@ On Error GoTo expG
             fontdescent = myFamily.GetCellDescent(e.Font.Style) * e.Font.Size / myFamily.GetEmHeight(e.Font.Style)
             fontascent = myFamily.GetCellAscent(e.Font.Style) * e.Font.Size / myFamily.GetEmHeight(e.Font.Style)
             fontdescent = fontlinespace - fontascent
+            Font.Dispose()
+            myFamily.Dispose()
 
             fontheight = e.Font.DrawingFont.Height
             fontascent2 = e.Font.DrawingFont.Height

@@ -329,6 +329,7 @@ Handler:
                     lineItem.StartPos = i
                     lineItem.EndPos = o
             End Select
+            RectF1.Dispose()
         Next
         ' Once restoring is done, drawing is turned off so a mouse drag does not start a new line.
         UndoDrawToolStripMenuItem.Enabled = False

@@ -192,6 +192,8 @@ Partial Public Class Section1
 
 BadFile1:
         CantOpenFileString1 = Err.Description
+        If s IsNot Nothing Then s.Close()
+        If flow IsNot Nothing Then flow.Close()
         MsgBox(CantOpenFileString1, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
     ''' <summary>

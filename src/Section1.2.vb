@@ -364,7 +364,7 @@ Check1:
         Call InitClassLabel(6, CInt(LeftX), CInt(LeftY), Text2)
         Exit Sub
 Check1:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
     End Sub
 
 End Class

@@ -564,7 +564,7 @@ err_Renamed:
         PlotHeader()
         Exit Sub
 err_Renamed:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Template Error")
     End Sub
 
     Private Sub BlankToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BlankToolStripMenuItem.Click

@@ -29,7 +29,7 @@ Partial Public Class Section1
     Private PrintHead1 As String
 
     Private Sub LogoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles LogoToolStripMenuItem.Click
-        ' Any runtime error in this handler ends it at ErrHand with no message shown.
+        ' Any runtime error in this handler ends it at ErrHand, which closes the template file and shows the error.
         On Error GoTo ErrHand
         ' Copies the text of the header now on screen back into the Glob fields before the edit
         ' dialog opens. The indices are fixed slots past the template entries, so they depend on
@@ -197,6 +197,9 @@ Partial Public Class Section1
         PlotHeader()
 Exit Sub
 ErrHand:
+        If StrmRead IsNot Nothing Then StrmRead.Close()
+        If FileOpen2 IsNot Nothing Then FileOpen2.Close()
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Template Error")
     End Sub
 
     Private Sub ToolStripMenuItem20_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem20.Click

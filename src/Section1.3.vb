@@ -424,7 +424,7 @@ ErrorHandler:
 
         Exit Sub
 ErrorHandler:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
     End Sub
 
 End Class

@@ -135,7 +135,8 @@ Partial Public Class Section1
         PlotHeader()
         Exit Sub
 L0:
-
+        If sr IsNot Nothing Then sr.Close()
+        If fs IsNot Nothing Then fs.Close()
     End Sub
 
     Public Sub PlotHeader()

@@ -52,7 +52,7 @@ Partial Public Class Section1
         PlotCol = PlotCol1
         ' PlotCol indexes every per-curve array, so larger values are stopped before any of them
         ' is written.
-        If PlotCol > 6 Then
+        If PlotCol > 5 Then
             lou = "You Have Exceeded 5 Curves on One Plot. Delete Some Curves"
             Call MsgBox(lou, MsgBoxStyle.Exclamation, "Plotting Error")
             Exit Sub
