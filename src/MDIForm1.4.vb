@@ -19,8 +19,7 @@ Partial Public Class MDIForm1
 
         Dim Filen As String
         Dim Filt As Integer
-        ' Any runtime error, in the dialog or inside Open1, jumps to Dang and ends the handler
-        ' with no message.
+        ' Any runtime error, in the dialog or inside Open1, jumps to Dang, which shows it.
         On Error GoTo Dang
         Dim dlg As New OpenFileDialog
         dlg.Filter = "Flexcell Files (*.flx)|*.flx" & "|" & "LogplotMS Files (*.plt)|*.plt" & "|" &
@@ -74,13 +73,14 @@ Partial Public Class MDIForm1
         Exit Sub
 
 Dang:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     Private Sub SaveAsMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveAs.Click
 
         Dim Filen As String
         Dim Filt As Integer
 
-        ' Any error, including one raised inside SaveAs1, ends the handler with nothing shown.
+        ' Any error, including one raised inside SaveAs1, ends the handler with its message.
         On Error GoTo Dang
 
         Dim dlg As New SaveFileDialog
@@ -102,7 +102,7 @@ Dang:
         Exit Sub
 
 Dang:
-
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     Friend WithEvents ToolStripButton1 As ToolStripButton
     Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem

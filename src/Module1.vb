@@ -1517,7 +1517,7 @@ line1:
             For j = 1 To NumCols
                 myGrid.Cell(1, j).Text = ColTitle(j)
             Next
-            For i = 2 To Num + 2 'myrow
+            For i = 2 To Num + 1 'myrow
                 For j = 1 To NumCols
                     myGrid.Cell(i, j).Text = DataB(j, i - 1)
                 Next
@@ -1613,9 +1613,8 @@ line1:
     End Sub
 
     ''' <summary>
-    ''' Clears all 100 header cells, then labels the ID, name, symbol and colour columns from the
-    ''' current column settings. X, Y and Z always go to columns 5, 6 and 7 to match the
-    ''' ConvertChem1 layout.
+    ''' Clears all 100 header cells, then labels columns 1 to 7 ID, name, symbol, colour, X, Y and Z
+    ''' to match the ConvertChem1 layout.
     ''' </summary>
     Public Sub PlaceHead()
         Dim i As Short
@@ -1628,18 +1627,10 @@ line1:
             For i = 1 To 100
                 myGrid.Cell(1, i).Text = ""
             Next
-            If SampleCol <> 0 Then
-                myGrid.Cell(1, SampleCol).Text = "ID #"
-            End If
-            If NameCol <> 0 Then
-                myGrid.Cell(1, NameCol).Text = "Name"
-            End If
-            If SymbolCol <> 0 Then
-                myGrid.Cell(1, SymbolCol).Text = "Symbol"
-            End If
-            If ColorCol <> 0 Then
-                myGrid.Cell(1, ColorCol).Text = "Color"
-            End If
+            myGrid.Cell(1, 1).Text = "ID #"
+            myGrid.Cell(1, 2).Text = "Name"
+            myGrid.Cell(1, 3).Text = "Symbol"
+            myGrid.Cell(1, 4).Text = "Color"
             myGrid.Cell(1, 5).Text = "X"
             myGrid.Cell(1, 6).Text = "Y"
             myGrid.Cell(1, 7).Text = "Z"
@@ -1845,8 +1836,8 @@ line1:
 
     ''' <summary>
     ''' Saves the active grid in the format chosen by Filter1: 1 the grid's own file, 2 and 3
-    ''' tab-delimited text, 4 CSV, 5 Excel, 6 XML, 7 PDF, 8 HTML. The title and saved state are
-    ''' updated even when the save fails.
+    ''' tab-delimited text, 4 CSV, 5 Excel, 6 XML, 7 PDF, 8 HTML. A save that fails shows the error
+    ''' and leaves the title and saved state as they were.
     ''' </summary>
     Public Sub SaveAs1(ByVal [Filename1], ByVal [Filter1])
         Dim FileT1 As System.IO.FileStream
@@ -1906,6 +1897,8 @@ line1:
                 End If
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "Open Error", MessageBoxButtons.OK)
+                Cursor.Current = Cursors.Default
+                Exit Sub
             End Try
         End If
         ' Only tab-delimited text saves are added to the recent-files list.
