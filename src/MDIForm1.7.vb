@@ -177,10 +177,14 @@ Partial Public Class MDIForm1
 
     End Sub
     Private Sub MeliliteOlPxCPX_PlutonicToolStripMenuItem_Click(sender As Object, e As EventArgs)
+        Dim I As Short
         If Not Main Is Nothing Then
             Dim grdMain As Grid
             grdMain = ActiveMdiChild.ActiveControl
             If Not grdMain Is Nothing Then
+                For I = 1 To 100
+                    grdMain.Cell(1, I).Text = ""
+                Next I
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "Melilite-Plutonic"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
                 grdMain.Cell(1, 1).Text = "Sample #"
@@ -546,7 +550,7 @@ Partial Public Class MDIForm1
         Dim I As Int16
         If Not Main Is Nothing Then
             Dim grdMain As Grid
-            grdMain = ActiveMdiChild.ActiveControl
+            grdMain = TryCast(ActiveMdiChild?.ActiveControl, Grid)
             If Not grdMain Is Nothing Then
                 For I = 1 To 100
                     grdMain.Cell(1, I).Text = ""

@@ -557,6 +557,7 @@ Partial Public Class MDIForm1
         ' the Bitmap constructor throw with the window open. GDI+ keeps the file open for as long
         ' as the Bitmap is in use.
         Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = tempBitmap
         ' AutoSize makes the PictureBox take the image's pixel size, so the chart is shown
         ' unscaled.
@@ -569,6 +570,7 @@ Partial Public Class MDIForm1
         ' Same sequence as the igneous grain size chart. The window opens first, then the file is
         ' read, and the image keeps the file open.
         Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -579,6 +581,7 @@ Partial Public Class MDIForm1
         GraphicsFile1 = AppPath + "\diagrams\Roundness.jpg"
         ' Same sequence as the grain size charts, with a throw if the jpg is missing.
         Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -589,6 +592,7 @@ Partial Public Class MDIForm1
         GraphicsFile1 = AppPath + "\diagrams\Volume.jpg"
         ' Same sequence as the grain size charts, with a throw if the jpg is missing.
         Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -599,6 +603,7 @@ Partial Public Class MDIForm1
         GraphicsFile1 = AppPath + "\diagrams\Birefringence.jpg"
         ' Same sequence as the grain size charts, with a throw if the jpg is missing.
         Dim tempBitmap As Bitmap = New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = tempBitmap
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub

@@ -20,6 +20,7 @@ Partial Public Class MDIForm1
         ' Bitmap is created.
         GraphicsFile1 = AppPath & "\diagrams\PeriodicTable.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ' AutoSize makes the picture box match the image so the whole chart can be scrolled.
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
@@ -29,6 +30,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Colorchart.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -37,6 +39,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Geoage.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -45,6 +48,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Mapsymbols1.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -53,6 +57,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Mapsymbols2.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -61,6 +66,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Paleosymbols.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -69,6 +75,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Sedsymbol.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -77,6 +84,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale1.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -85,6 +93,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale2.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -93,6 +102,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale3.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -101,6 +111,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Timescale4.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -111,6 +122,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Conglomerates.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub DynamometamorphicToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DynamometamorphicToolStripMenuItem1.Click
@@ -118,6 +130,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Dyno.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub LamprophyresToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LamprophyresToolStripMenuItem1.Click
@@ -125,6 +138,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Lamprophyres.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub LimestonesToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LimestonesToolStripMenuItem3.Click
@@ -132,6 +146,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Limestones.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub MeteoritesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MeteoritesToolStripMenuItem1.Click
@@ -139,6 +154,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Meteorites.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub MudstonesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MudstonesToolStripMenuItem1.Click
@@ -146,6 +162,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Mudstones.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub PhosphoritesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PhosphoritesToolStripMenuItem1.Click
@@ -153,6 +170,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Phosphorites.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub PyroclasticsToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PyroclasticsToolStripMenuItem2.Click
@@ -160,6 +178,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Pyro2.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub SubdivisionsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SubdivisionsToolStripMenuItem1.Click
@@ -167,6 +186,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Subdivisions.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub VolcaniclasticsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VolcaniclasticsToolStripMenuItem.Click
@@ -174,12 +194,14 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Volcaniclastics.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
     End Sub
     Private Sub ListOfElementsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
         ShowPicture1.Show()
         GraphicsFile1 = AppPath & "\diagrams\Elements.jpg"
         Dim bmp2 As New Bitmap(GraphicsFile1.Replace("\"c, IO.Path.DirectorySeparatorChar))
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -198,6 +220,7 @@ Partial Public Class MDIForm1
         Next
         g.Dispose()
         ShowPicture1.Show()
+        ShowPicture1.PictureBox1.Image?.Dispose()
         ShowPicture1.PictureBox1.Image = bmp2
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -215,6 +238,7 @@ Partial Public Class MDIForm1
         Dim z As Short
         ' The window title may hold a prefix before the file path. Only a dash within the first 20
         ' characters counts as the separator; with none, the whole title is used as the file name.
+        If ActiveMDIChild Is Nothing Then Exit Sub
         Filename1 = ActiveMDIChild.Text
         For z = 1 To 20
             If Mid(Filename1, z, 1) = "-" Then
@@ -254,8 +278,7 @@ Partial Public Class MDIForm1
         End If
     End Sub
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSave.Click
-        ' Any error in the dialog or in SaveAs1 jumps to the empty handler, so a failed save ends
-        ' with no message.
+        ' Any error in the dialog or in SaveAs1 jumps to the handler, which shows it.
         On Error GoTo ErrorHandler
         Dim SF As New SaveFileDialog
         SF.Filter = "Flexcell Files (*.flx)|*.flx|LogplotMS File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
@@ -266,6 +289,7 @@ Partial Public Class MDIForm1
         End If
         Exit Sub
 ErrorHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     Private Sub PrintingPreview1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPrintPreview.Click
         ' The grid to preview is whichever control has focus in the active child window.
@@ -611,7 +635,7 @@ errhand:
 
         If Not Main Is Nothing Then
             ' Writes XY plot headings into row 1 of the focused grid in the active child window.
-            Dim g2 As FlexCell.Grid = ActiveMDIChild.ActiveControl
+            Dim g2 As FlexCell.Grid = TryCast(ActiveMDIChild?.ActiveControl, FlexCell.Grid)
             If Not g2 Is Nothing Then
                 ' Clears the first 100 heading cells so no heading from an earlier layout is left
                 ' beyond column 7.
@@ -677,7 +701,7 @@ errhand:
 
         If Not Main Is Nothing Then
             ' Writes log plot headings into row 1 of the focused grid in the active child window.
-            Dim g1 As FlexCell.Grid = ActiveMDIChild.ActiveControl
+            Dim g1 As FlexCell.Grid = TryCast(ActiveMDIChild?.ActiveControl, FlexCell.Grid)
             If Not g1 Is Nothing Then
                 ' Clears the first 100 heading cells so no heading from an earlier layout is left
                 ' beyond column 4.
@@ -704,7 +728,7 @@ errhand:
         DefColsLog.Show()
     End Sub
     Private Sub OpenLogplotExample_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
-        ' Any failure while opening the example ends the handler with no message.
+        ' Any failure while opening the example ends the handler with its message.
         On Error GoTo errhand
         'load column definitions
         DepthCol = 1
@@ -721,6 +745,7 @@ errhand:
         Call Open1(Filename1, Delimiter1, Skip1, Filter1)
         Exit Sub
 errhand:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     Private Sub OpenDrillholeExample_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem13.Click
         ' The twin of the log plot example: the drill hole columns as Insert Drillhole Headings
@@ -740,6 +765,7 @@ errhand:
         Call Open1(Filename1, Delimiter1, Skip1, Filter1)
         Exit Sub
 errhand:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
 

@@ -163,11 +163,22 @@ Public Class SheetTests
     End Sub
 
     ' Save writes a sheet opened from a .plt back to it with no dialog; Save As (the toolbar's
-    ' Save) asks for the file and writes the chosen format.
+    ' Save) asks for the file and writes the chosen format. A Save that fails (its folder gone)
+    ' shows the error and leaves the sheet edited.
     <Fact>
     Public Sub SaveRewritesThePltAndSaveAsAsks()
-        Dim file = Path.Combine(dir, "saved.plt"), flx = Path.Combine(dir, "saved.flx")
+        Dim file = Path.Combine(dir, "saved.plt"), flx = Path.Combine(dir, "saved.flx"), gone = Path.Combine(dir, "gone")
         IO.File.Delete(flx)
+        Directory.CreateDirectory(gone)
+        Dim shown = Answering(Sub()
+                                  NewSheet()
+                                  Module1.SaveAs1(Path.Combine(gone, "s.plt"), 2)
+                                  Directory.Delete(gone, True)
+                                  FState(Val(Main.ActiveMdiChild.Tag)).Edit1 = True
+                                  Main.mnuSave.PerformClick()
+                                  Assert.True(FState(Val(Main.ActiveMdiChild.Tag)).Edit1)
+                              End Sub)
+        Assert.StartsWith("Open Error: ", Assert.Single(shown))
         Quietly(Sub()
                          NewSheet()
                          Module1.SaveAs1(file, 2)
@@ -461,6 +472,19 @@ Public Class SheetTests
                          Main.InsertXYHeadingsToolStripMenuItem.PerformClick()
                          Assert.Equal({"X", "Y", "Z"}, {g.Cell(1, 5).Text, g.Cell(1, 6).Text, g.Cell(1, 7).Text})
                          Assert.Equal("XY Plot", FState(Val(Main.ActiveMdiChild.Tag)).GraphType)
+                         ' With the sheet's log window in front they change nothing.
+                         g = Sheets.NewSheet({New String() {"Depth", "Pattern"}, New String() {"0", "10"}, New String() {"5", ""}})
+                         MyProject.Forms.Logplotopt.Show()
+                         MyProject.Forms.Logplotopt.Button1.PerformClick()
+                         Dim plot = Main.ActiveMdiChild
+                         Try
+                             Main.ToolStripMenuItem4.PerformClick()
+                             Main.InsertDiamindHeadingsToolStripMenuItem.PerformClick()
+                             Main.InsertXYHeadingsToolStripMenuItem.PerformClick()
+                             Assert.Equal({"Depth", "Pattern", ""}, Cells(g, 1, 3)(0))
+                         Finally
+                             plot.Dispose()
+                         End Try
                      End Sub)
     End Sub
 
