@@ -128,9 +128,9 @@ Partial Public Class MDIForm1
         ColSet1(1) = 0
         ' Navy
 		ColSet1(8) = RGB(0, 0, 128)
-        ' Red
+        ' Blue (colour values are blue*65536 + green*256 + red)
 		ColSet1(3) = &HFF0000
-        ' Yellow
+        ' Light cyan
 		ColSet1(6) = &HFFFF80
         ' Teal
 		ColSet1(5) = &H808000
@@ -138,7 +138,7 @@ Partial Public Class MDIForm1
 		ColSet1(2) = &H408000
         ' Purple
 		ColSet1(4) = &H800080
-        ' Aqua
+        ' Yellow
 		ColSet1(9) = &HFFFF
         ' Silver
 		ColSet1(10) = &HC0C0C0

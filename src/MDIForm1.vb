@@ -6,7 +6,7 @@ Imports NetOffice
 
 Partial Public Class MDIForm1
     Private Cn As OleDbConnection
-    Private Mydata, Mydata1, Lbplotname, Wellmarker As Object
+    Private Mydata, Mydata1, Lbplotname, Wellmarker As New List(Of String)
 
     ''' <summary>
     ''' The query needs at least four columns: column 0 fills Mydata1, column 2 fills Lbplotname and
@@ -25,14 +25,10 @@ Partial Public Class MDIForm1
             da.Fill(ds, "mytable")
             Dim dtColors1 As DataTable = ds.Tables("mytable")
 
-            Mydata1.Length = 0
-            Mydata1.RemoveAll()
+            Mydata1.Clear()
 
-            Lbplotname.Length = 0
-            Wellmarker.Length = 0
-
-            Lbplotname.RemoveAll()
-            Wellmarker.RemoveAll()
+            Lbplotname.Clear()
+            Wellmarker.Clear()
 
             Dim plotname As New List(Of String)
             Dim wellmarkername As New List(Of String)
@@ -71,8 +67,7 @@ Partial Public Class MDIForm1
             da.Fill(ds, "mytable")
             Dim dtColors As DataTable = ds.Tables("mytable")
 
-            Mydata.Length = 0
-            Mydata.RemoveAll()
+            Mydata.Clear()
 
 
             Dim index As Integer = 0

@@ -359,7 +359,10 @@ Public Class StrikeSymb1
         ' Centre alignment in both directions makes (0,0) the middle of the glyph, so the rotation
         ' and move above place it in the middle of the box.
         gr.DrawString(Chr(GlobStrikePat), fontFat, Brushes.Black, 0, 0, sf)
-
+        sf.Dispose()
+        fontFat.Dispose()
+        fontFace.Dispose()
+        fontFacebrush.Dispose()
 
         Exit Sub
 Err0:
