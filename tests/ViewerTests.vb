@@ -3,7 +3,8 @@ Imports Logplotms.My
 
 Public Class ViewerTests
 
-    ' FileViewer1 shows the curve file as plain text, and Save As writes that text back out.
+    ' FileViewer1 shows the curve file as plain text, Save As writes that text back out, and
+    ' Open shows the chosen file.
     <Fact>
     Public Sub FileViewerShowsTheCurveFileAndSavesItAs()
         Dim curve = Path.Combine(Path.GetTempPath(), "viewer-curve.las")
@@ -21,8 +22,16 @@ Public Class ViewerTests
         UiThread.Pump()
         UiThread.Xdotool("type --delay 20 " & copy)
         UiThread.Xdotool("key Return")
-        UiThread.Run(Sub() viewer.Close())
         Assert.Equal(File.ReadAllLines(curve), File.ReadAllLines(copy))
+        File.WriteAllText(copy, "opened")
+        UiThread.Run(Sub() viewer.BeginInvoke(Sub() viewer.mnuOpen.PerformClick()))
+        UiThread.Pump()
+        UiThread.Xdotool("type --delay 20 " & copy)
+        UiThread.Xdotool("key Return")
+        UiThread.Run(Sub()
+                         Assert.Equal("opened", viewer.RichTextBoxPrintCtrl1.Text)
+                         viewer.Close()
+                     End Sub)
     End Sub
 
     ' SymbLeg1's Open loads the chosen legend file as rich text.
