@@ -70,7 +70,8 @@ MainError1:
                     ' 2 is .plt, 5 is .xls and 9 is All Files, as SaveAs1 maps them.
                     Filter1 = SaveFileDialog.FilterIndex
                     Call SaveAs1(Filename1, Filter1)
-                    eventArgs.Cancel = False
+                    ' A save that failed leaves the sheet edited, and the sheet stays open.
+                    eventArgs.Cancel = FState(Val(Me.Tag)).Edit1
                 Else
                     ' Dismissing the save dialog keeps the form open, so the edits are not lost.
                     eventArgs.Cancel = True

@@ -199,7 +199,8 @@ Public Class SheetTests
                      End Sub)
     End Sub
 
-    ' Closing an edited sheet asks to save; Yes and the dialog's second entry write a .plt.
+    ' Closing an edited sheet asks to save; Yes and the dialog's second entry write a .plt. A save
+    ' that fails (no such folder) shows the error and keeps the sheet open.
     <Fact>
     Public Sub ClosingAnEditedSheetSavesInTheChosenFormat()
         Dim file = Path.Combine(dir, "closed.plt")
@@ -214,10 +215,16 @@ Public Class SheetTests
                          timer = AnswerBoxes(shown, DialogResult.Yes)
                          Main.BeginInvoke(Sub() sheet.Close())
                      End Sub)
+        AnswerFileDialog(Path.Combine(dir, "nofolder", "closed.plt"), 2)
+        UiThread.Run(Sub()
+                         Assert.False(sheet.IsDisposed)
+                         Main.BeginInvoke(Sub() sheet.Close())
+                     End Sub)
         AnswerFileDialog(file, 2)
         UiThread.Run(Sub() timer.Dispose())
-        Assert.Single(shown)
+        Assert.Equal(3, shown.Count)
         Assert.StartsWith("Save File: Save changes to Sheet", shown(0))
+        Assert.StartsWith("Open Error: ", shown(1))
         Assert.True(sheet.IsDisposed)
         Assert.Equal(String.Join(vbTab, Samples(0)) & New String(ControlChars.Tab, 93), IO.File.ReadAllLines(file)(0))
     End Sub
