@@ -53,6 +53,8 @@ Sub CheckObject1(ByVal XPix As Object, ByVal YPix As Object) 'determine if line 
             SymbolG(g).Shape.Transparent = True
             DeletePick2 = False
         Next g
+        ' A line picked before is no longer picked, whatever this click hits.
+        DeletePick1 = False
         Dim aa As Integer
 
         For aa = 1 To strtings                                'loop to check if lines are there
@@ -164,7 +166,7 @@ Sub Delete1()
         Select Case AItem
             Case "Symbol"
 
-                Vp(CheckObject) = False
+                lP2(CheckObject) = False
                 stmark1 = "Symbol-" & CStr(CheckObject)
 
 

@@ -57,10 +57,10 @@ Partial Public Class XYGraph1
                     CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape.CustomPosition = True
                     CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Text = annotationText(j)
                     CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).EndEdit()
-                    ' The position is worked out again from the stored data values, so a moved
-                    ' note stays on the same depth and value.
+                    ' The position is worked out again from the stored data values (Y is the note's
+                    ' vertical middle), so a moved note stays on the same depth and value.
                     CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Left = Points1.CalcXPosValue(annotationValueX(j))
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Top = Points1.CalcYPosValue(annotationValueY(j))
+                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Top = Points1.CalcYPosValue(annotationValueY(j)) - CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Height / 2
                 Next j
             End If
         Next i
@@ -370,6 +370,7 @@ ErrorHandler:
         Exit Sub
 ErrorHandler:
         errorMessage = Err.Description
+        If fs2 IsNot Nothing Then fs2.Close()
         MsgBox(errorMessage, MsgBoxStyle.Exclamation, Title:="Open File Error")
         Exit Sub
     End Sub

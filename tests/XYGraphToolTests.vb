@@ -38,15 +38,15 @@ Public Class XYGraphToolTests
         Mouse(map.TChart1, "OnMouseUp", 300, 200)
     End Sub
 
-    ''' <summary>The text tool (its text dialog answered with Return) places its text at (250, 120).</summary>
-    Private Shared Sub PlaceText(map As XYGraph1)
+    ''' <summary>The text tool (its text dialog answered with Return) places its text at (250, y).</summary>
+    Private Shared Sub PlaceText(map As XYGraph1, Optional y As Integer = 120)
         Dim done = UiThread.Press(map.ToolStripButton7)
         WaitForDialog(Nothing)
         UiThread.Xdotool("key Return")
         done.Wait(10000)
         UiThread.Run(Sub()
-                         Mouse(map.TChart1, "OnMouseDown", 250, 120)
-                         Mouse(map.TChart1, "OnMouseUp", 250, 120)
+                         Mouse(map.TChart1, "OnMouseDown", 250, y)
+                         Mouse(map.TChart1, "OnMouseUp", 250, y)
                      End Sub)
     End Sub
 
@@ -112,11 +112,12 @@ Public Class XYGraphToolTests
     End Sub
 
     ' With the select tool a click on a line picks it, and the Delete key takes it off; so too a
-    ' symbol.
+    ' symbol, and a text picked after a line (the line stays; the text after it keeps its place).
     <Fact>
     Public Sub DeleteKeyRemovesThePickedLineAndSymbol()
+        Dim m As XYGraph1 = Nothing
         UiThread.Run(Sub()
-                         Dim m = Map()
+                         m = Map()
                          Try
                              DrawLineAndSymbol(m)
                              m.ToolStripButton9.PerformClick()
@@ -129,6 +130,27 @@ Public Class XYGraphToolTests
                              Mouse(m.TChart1, "OnMouseDown", 302, 203)
                              GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TChart1, {New KeyEventArgs(Keys.Delete)})
                              Assert.Equal(0, CInt(Field(m, "ᙊᙂ")))
+                             DrawLineAndSymbol(m)
+                         Catch
+                             m.Dispose()
+                             Throw
+                         End Try
+                     End Sub)
+        PlaceText(m)
+        PlaceText(m, 60)
+        UiThread.Run(Sub()
+                         Try
+                             Dim second = m.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Last(Function(t) t.Active And t.Text = "Enter Text")
+                             Dim middle = second.Top + second.Height / 2
+                             m.ToolStripButton9.PerformClick()
+                             Mouse(m.TChart1, "OnMouseDown", 300, 225)
+                             Mouse(m.TChart1, "OnMouseUp", 300, 225)
+                             Mouse(m.TChart1, "OnMouseDown", 252, 120)
+                             Mouse(m.TChart1, "OnMouseUp", 252, 120)
+                             GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.TChart1, {New KeyEventArgs(Keys.Delete)})
+                             Assert.Equal(1, m.DrawLine1.Lines.Count)
+                             Dim kept = m.TChart1.Chart.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool)().Single(Function(t) t.Active And t.Text = "Enter Text")
+                             Assert.Equal(middle, kept.Top + kept.Height / 2, 0)
                          Finally
                              m.Dispose()
                          End Try
@@ -158,47 +180,53 @@ Public Class XYGraphToolTests
     End Sub
 
     ' A saved plan holds the drawn line, text and symbol; an undone text is redone; the plan opened
-    ' again gives the same objects.
+    ' again gives the same objects, also where the decimal separator is a comma.
     <Fact>
     Public Sub PlanSavedAndOpenedGivesTheSameObjects()
         Dim plan = Path.Combine(Path.GetTempPath(), "tools-map.pln")
         File.Delete(plan)
         Dim m As XYGraph1 = Nothing
         Dim x1 As Double
-        UiThread.Run(Sub()
-                         m = Map()
-                         DrawLineAndSymbol(m)
-                         x1 = DirectCast(Field(m, "ᣖ"), Double())(1)
-                     End Sub)
-        PlaceText(m)
-        UiThread.Run(Sub() Assert.Contains("Enter Text", Texts(m)))
-        UiThread.FileMenu(m.ToolStripMenuItem12, plan)
-        Dim saved = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
-        Dim at = Array.IndexOf(saved, "[Lines]")
-        Assert.Equal("1", saved(at + 1))
-        Assert.Equal(x1, Val(saved(at + 3)), 3)
-        Assert.Equal("Line", saved(at + 9))
-        Assert.Equal({"1", "Enter Text"}, {saved(Array.IndexOf(saved, "[Text]") + 1), saved(Array.IndexOf(saved, "[Text]") + 4)})
-        Assert.Equal({"1", "40"}, {saved(Array.IndexOf(saved, "[Symbols]") + 1), saved(Array.IndexOf(saved, "[Symbols]") + 4)})
-        UiThread.Run(Sub()
-                         m.UndoDrawToolStripMenuItem.PerformClick()
-                         Assert.Empty(Texts(m))
-                         m.ToolStripMenuItem11.PerformClick()
-                         Assert.Equal({"Enter Text"}, Texts(m))
-                         m.UndoDrawToolStripMenuItem.PerformClick()
-                     End Sub)
-        UiThread.FileMenu(m.ToolStripMenuItem14, plan)
-        UiThread.Run(Sub()
-                         Try
-                             Assert.Equal(1, m.DrawLine1.Lines.Count)
-                             Assert.Equal(x1, m.DrawLine1.Lines(0).StartPos.X, 3)
+        Dim comma = Globalization.CultureInfo.GetCultureInfo("de-DE"), before = Globalization.CultureInfo.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = comma
+        Try
+            UiThread.Run(Sub()
+                             m = Map()
+                             DrawLineAndSymbol(m)
+                             x1 = DirectCast(Field(m, "ᣖ"), Double())(1)
+                         End Sub)
+            PlaceText(m)
+            UiThread.Run(Sub() Assert.Contains("Enter Text", Texts(m)))
+            UiThread.FileMenu(m.ToolStripMenuItem12, plan)
+            Dim saved = File.ReadAllLines(plan).Select(Function(l) l.Trim()).ToArray()
+            Dim at = Array.IndexOf(saved, "[Lines]")
+            Assert.Equal("1", saved(at + 1))
+            Assert.Equal(x1, CDbl(saved(at + 3)), 3)
+            Assert.Equal("Line", saved(at + 9))
+            Assert.Equal({"1", "Enter Text"}, {saved(Array.IndexOf(saved, "[Text]") + 1), saved(Array.IndexOf(saved, "[Text]") + 4)})
+            Assert.Equal({"1", "40"}, {saved(Array.IndexOf(saved, "[Symbols]") + 1), saved(Array.IndexOf(saved, "[Symbols]") + 4)})
+            UiThread.Run(Sub()
+                             m.UndoDrawToolStripMenuItem.PerformClick()
+                             Assert.Empty(Texts(m))
+                             m.ToolStripMenuItem11.PerformClick()
                              Assert.Equal({"Enter Text"}, Texts(m))
-                             Assert.Equal({1, 1, 1, 1}, {CInt(Field(m, "ᢰ")), CInt(Field(m, "uo")), CInt(Field(m, "ᙊᙂ")), CInt(Field(m, "NTE"))})
-                             Assert.Equal(3, m.Points1.Count)
-                         Finally
-                             m.Dispose()
-                         End Try
-                     End Sub)
+                             m.UndoDrawToolStripMenuItem.PerformClick()
+                         End Sub)
+            UiThread.FileMenu(m.ToolStripMenuItem14, plan)
+            UiThread.Run(Sub()
+                             Try
+                                 Assert.Equal(1, m.DrawLine1.Lines.Count)
+                                 Assert.Equal(x1, m.DrawLine1.Lines(0).StartPos.X, 3)
+                                 Assert.Equal({"Enter Text"}, Texts(m))
+                                 Assert.Equal({1, 1, 1, 1}, {CInt(Field(m, "ᢰ")), CInt(Field(m, "uo")), CInt(Field(m, "ᙊᙂ")), CInt(Field(m, "NTE"))})
+                                 Assert.Equal(3, m.Points1.Count)
+                             Finally
+                                 m.Dispose()
+                             End Try
+                         End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
     End Sub
 
     ' A text stays at its place on the map when Resize Plot changes the chart's size.
@@ -225,16 +253,21 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
-    ' A plan file that does not read through ends the Open quietly and frees file number 1; the
-    ' All Files filter is refused with a message.
+    ' A plan file that does not read through ends the Open with a message and frees file number 1;
+    ' the All Files filter is refused with a message.
     <Fact>
     Public Sub OpenOfABadPlanClosesIt()
         Dim bad = Path.Combine(Path.GetTempPath(), "tools-bad.pln")
         File.WriteAllLines(bad, {"Logplotms MS Plan File", "now", "[Lines]", "1", "1", "2", "3", "4", "1", "NoSuchColour"})
         Dim m As XYGraph1 = Nothing
+        Dim shown As String = Nothing
         UiThread.Run(Sub() m = Map())
-        UiThread.FileMenu(m.ToolStripMenuItem14, bad)
+        UiThread.FileMenu(m.ToolStripMenuItem14, bad, answer:=Sub(f) UiThread.Run(Sub()
+                                                                                     shown = f?.Text
+                                                                                     f?.Close()
+                                                                                 End Sub))
         UiThread.Run(Sub()
+                         Assert.Equal("Open File Error", shown)
                          Assert.Equal(1, FreeFile())
                          m.OpenFileDialog1.FilterIndex = 2
                      End Sub)
