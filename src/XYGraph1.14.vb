@@ -264,6 +264,8 @@ File_CantSave:
             temp_line = LineInput(1) 'Skip header
             temp_line = LineInput(1)
             ' Val gives 0 for a blank or non-numeric line, and a count of 0 skips the item loop.
+            ' Positions and sizes are read with CDbl/CSng, which take the locale's decimal
+            ' separator that PrintLine wrote them with.
             PointNumber = Val(temp_line)
             For i As Integer = 1 To PointNumber
                 ' ReDim Preserve grows each array one slot at a time. Slot 0 is never filled,
@@ -278,15 +280,15 @@ File_CantSave:
                 ReDim Preserve PointWindowStyle(i)
                 ReDim Preserve PointFillStyle(i)
                 temp_line = LineInput(1)
-                PointPosT(i) = Val(temp_line)
+                PointPosT(i) = CDbl(temp_line)
                 temp_line = LineInput(1)
-                PointPosX(i) = Val(temp_line)
+                PointPosX(i) = CDbl(temp_line)
                 temp_line = LineInput(1)
-                PointPosY(i) = Val(temp_line)
+                PointPosY(i) = CDbl(temp_line)
                 temp_line = LineInput(1)
-                PointPosZ(i) = Val(temp_line)
+                PointPosZ(i) = CDbl(temp_line)
                 temp_line = LineInput(1)
-                PointSize(i) = Val(temp_line)
+                PointSize(i) = CSng(temp_line)
                 temp_line = LineInput(1)
                 ' ColorConverter parses the same text form that SavePlan wrote with
                 ' ConvertToString.
@@ -311,7 +313,7 @@ File_CantSave:
                 ReDim Preserve WindowSize(i)
                 ReDim Preserve WindowFillSolid(i)
                 temp_line = LineInput(1)
-                ' CType is culture-aware, unlike the Val calls used for most numbers here.
+                ' CType is culture-aware, as are the CDbl and CSng calls used for sizes here.
                 WindowPosX(i) = CType(temp_line, Single)
                 temp_line = LineInput(1)
                 WindowPosY(i) = CType(temp_line, Single)
@@ -325,7 +327,7 @@ File_CantSave:
                 ' Expects text that CType can turn into a Boolean, such as True or False.
                 WindowOutline(i) = CType(temp_line, Boolean)
                 temp_line = LineInput(1)
-                WindowSize(i) = Val(temp_line)
+                WindowSize(i) = CSng(temp_line)
                 temp_line = LineInput(1)
                 WindowFillSolid(i) = CStr(temp_line)
             Next
@@ -344,9 +346,9 @@ File_CantSave:
                 ReDim Preserve NoteWindowBackColor(i)
                 ReDim Preserve NoteWindowSize(i)
                 temp_line = LineInput(1)
-                NoteWindowPosX(i) = Val(temp_line)
+                NoteWindowPosX(i) = CSng(temp_line)
                 temp_line = LineInput(1)
-                NoteWindowPosY(i) = Val(temp_line)
+                NoteWindowPosY(i) = CSng(temp_line)
                 temp_line = LineInput(1)
                 NoteWindowPosCorner(i) = Val(temp_line)
                 temp_line = LineInput(1)
@@ -356,11 +358,11 @@ File_CantSave:
                 temp_line = LineInput(1)
                 NoteWindowBorder(i) = CType(temp_line, Boolean)
                 temp_line = LineInput(1)
-                NoteWindowBorderSize(i) = Val(temp_line)
+                NoteWindowBorderSize(i) = CSng(temp_line)
                 temp_line = LineInput(1)
                 NoteWindowBackColor(i) = temp_line
                 temp_line = LineInput(1)
-                NoteWindowSize(i) = Val(temp_line)
+                NoteWindowSize(i) = CSng(temp_line)
             Next
 
             'Font Data
@@ -368,7 +370,7 @@ File_CantSave:
             temp_line = LineInput(1)
             AxesTFont1 = temp_line
             temp_line = LineInput(1)
-            AxesTFontSize1 = Val(temp_line)
+            AxesTFontSize1 = CSng(temp_line)
             temp_line = LineInput(1)
             AxesTFontBold1 = CType(temp_line, Boolean)
             temp_line = LineInput(1)
@@ -383,7 +385,7 @@ File_CantSave:
             temp_line = LineInput(1)
             TitleFont1 = temp_line
             temp_line = LineInput(1)
-            TitleFontSize1 = Val(temp_line)
+            TitleFontSize1 = CSng(temp_line)
             temp_line = LineInput(1)
             TitleFontBold1 = CType(temp_line, Boolean)
             temp_line = LineInput(1)
@@ -394,13 +396,13 @@ File_CantSave:
             'Other Options
             temp_line = LineInput(1)
             temp_line = LineInput(1)
-            VerticalChartWidth = Val(temp_line)
+            VerticalChartWidth = CSng(temp_line)
             temp_line = LineInput(1)
-            XYGrahChartWidth = Val(temp_line)
+            XYGrahChartWidth = CSng(temp_line)
             temp_line = LineInput(1)
-            RTextAdjust = Val(temp_line)
+            RTextAdjust = CSng(temp_line)
             temp_line = LineInput(1)
-            LTextAdjust = Val(temp_line)
+            LTextAdjust = CSng(temp_line)
 
             ' Consumes the "[Extensions V2]" marker. For a file written by SavePlan this reaches
             ' EOF, so the loop body runs once; any lines after the marker would be read as the
@@ -418,11 +420,12 @@ File_CantSave:
         FromRedrawNames()
         Exit Sub
 
-' Any read or conversion failure lands here with no message. Arrays filled before the failure keep
+' Any read or conversion failure lands here and is reported. Arrays filled before the failure keep
 ' their new values, and RedrawPlan is not called.
 File_CantOpen:
         FileClose(1)
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, Title:="Open File Error")
 
     End Sub
 
