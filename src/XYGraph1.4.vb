@@ -640,7 +640,7 @@ err1:
     Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, InsertTextToolStripMenuItem.Click
         On Error GoTo err1
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
         ' Cancellation is read from CancelSelect, where -1 means cancelled; it is reset to 0
         ' before leaving.
         If CancelSelect = -1 Then

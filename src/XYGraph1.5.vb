@@ -264,8 +264,8 @@ ErrHandler:
 	Sub ChangeFonts()
 		On Error GoTo ErrHandler
 		FontDialog1.ShowColor = True
-		FontDialog1.ShowDialog()
-		' Cancellation is read from CancelSelect, not from the dialog result. The flag is reset so
+		If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = True
+		' Cancellation is read from CancelSelect, set from the dialog result. The flag is reset so
 		' the next dialog starts clear.
 		If CancelSelect = True Then
 			CancelSelect = False
@@ -374,7 +374,7 @@ ErrHandler:
 				Min1Comp1(Group - 1) = Min1Comp1(Group)
 				Min2Comp1(Group - 1) = Min2Comp1(Group)
 				Min3Comp1(Group - 1) = Min3Comp1(Group)
-				Min3Comp1(Group - 1) = Min3Comp1(Group)
+				Min4Comp1(Group - 1) = Min4Comp1(Group)
 				SymbolColors(Group - 1) = SymbolColors(Group)
 				SortSamples(Group - 1) = SortSamples(Group)
 				Min1Hold(Group - 1) = Min1Hold(Group)

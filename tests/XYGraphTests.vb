@@ -107,6 +107,13 @@ Public Class XYGraphTests
                          Assert.InRange(CDbl(map.XToolStripTextBox1.Text), 118, 123)
                          Assert.InRange(CDbl(map.YToolStripTextBox1.Text), 338, 342)
                      End Sub)
+        ' Closing asks first; No keeps the map, Yes closes it.
+        Dim closing = XYPlot(ArrayCount3)
+        For Each answer In {DialogResult.No, DialogResult.Yes}
+            Assert.Equal({"Close Map?: Exiting will delete all. Do you want to close the map and delete all?"}, Answering(Sub() closing.Close(), answer))
+            UiThread.Run(Sub() Assert.Equal(answer = DialogResult.No, Main.MdiChildren.Contains(closing)))
+        Next
+        UiThread.Run(Sub() Assert.True(closing.IsDisposed))
     End Sub
 
     ' GetGraphCoords: rows of one sample ID make one point, at the first row's place; symbols
@@ -327,7 +334,8 @@ Public Class XYGraphTests
     End Sub
 
     ' The text tool puts an editable "Enter Text" box in the chosen font where the chart is
-    ' clicked, and Undo takes it away again; the zoom box zooms the axes about their middle.
+    ' clicked (none when its font dialog is cancelled), and Undo takes it away again; the zoom
+    ' box zooms the axes about their middle.
     <Fact>
     Public Sub TextIsPlacedAndUndoneAndTheZoomBoxZooms()
         Dim map As XYGraph1 = Nothing
@@ -335,12 +343,15 @@ Public Class XYGraphTests
         UiThread.Run(Sub()
                          map = MapOf(Samples, Sub(o) o.CheckBox2.Checked = True)
                          map.WindowState = FormWindowState.Maximized
-                         map.BeginInvoke(Sub() map.ToolStripButton7.PerformClick())
                      End Sub)
-        UiThread.Pump()
-        UiThread.Xdotool("key Return")
-        UiThread.Run(Sub() p = New Point(map.Points1.CalcXPosValue(100), map.Points1.CalcYPosValue(320)))
-        UiThread.Click(map.TChart1, New Rectangle(p, New Size(1, 1)))
+        For Each answer In {"Escape", "Return"}
+            UiThread.Run(Sub() map.BeginInvoke(Sub() map.ToolStripButton7.PerformClick()))
+            UiThread.Pump()
+            UiThread.Xdotool("key " & answer)
+            UiThread.Run(Sub() p = New Point(map.Points1.CalcXPosValue(If(answer = "Escape", 130, 100)), map.Points1.CalcYPosValue(320)))
+            UiThread.Click(map.TChart1, New Rectangle(p, New Size(1, 1)))
+            If answer = "Escape" Then UiThread.Run(Sub() Assert.DoesNotContain("Enter Text", map.TChart1.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool).Select(Function(t) t.Text)))
+        Next
         UiThread.Run(Sub()
                          Dim text = map.TChart1.Tools.OfType(Of Steema.TeeChart.Tools.RectangleTool).Last()
                          Assert.Equal("Enter Text", text.Text)
