@@ -58,16 +58,18 @@ Partial Class XYGraph1
         Dim result As DialogResult = MessageBox.Show(MessageText, title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If result = DialogResult.Yes Then e.Cancel = False
         ' Answering No cancels the close, so the window and its chart stay open and usable. The
-        ' Else branch therefore runs only after Yes, which means the chart is released only once
-        ' the user has agreed to delete everything.
+        ' chart is released only once the user has agreed to delete everything and the close has
+        ' finished (FormClosed).
         If result = DialogResult.No Then
             e.Cancel = True
-        Else
-            ' The chart is disposed before the form's own Dispose, so nothing may touch TChart1
-            ' after a confirmed close.
-            TChart1.Dispose()
-            MyBase.Dispose()
         End If
+    End Sub
+
+    Private Sub XYGraph1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' The chart is disposed before the form's own Dispose, so nothing may touch TChart1
+        ' after a confirmed close.
+        TChart1.Dispose()
+        MyBase.Dispose()
     End Sub
 
     Private Sub XYGraph1_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
