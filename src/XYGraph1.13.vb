@@ -164,7 +164,7 @@ Err_Handler:
                     AnnotationT(count).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
                     ' In the normal window state, text labels reuse their stored pixel positions,
                     ' unlike the maximized branch, which converts data coordinates again.
-                    AnnotationT(count).Left = AnnotationT2(count) - AnnotationT(1).Bounds.Width / 4
+                    AnnotationT(count).Left = AnnotationT2(count) - AnnotationT(count).Bounds.Width / 4
                     AnnotationT(count).Top = AnnotationT3(count)
                 Next count
             End If

@@ -417,7 +417,8 @@ L5:
 
 
     Private Sub Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeToolStripMenuItem.Click
-        ' A file that cannot be loaded as an image jumps to L18, which only restores the cursor.
+        ' A file that cannot be loaded as an image jumps to L18, which restores the cursor and
+        ' reports it.
         On Error GoTo L18
 
         Me.OpenFileDialog1.Filter = "Image file (All Files (*.*)|*.*|Bitmap Files|*.bmp|Enhanced Windows MetaFile|*.emf|Exchangeable Image File|*.exif|Gif Files|*.gif|Icons|*.ico|JPEG Files|*.jpg|PNG Files|*.png|TIFF Files|*.tif|Windows MetaFile|*.wmf"
@@ -439,6 +440,7 @@ L5:
             FileName1 = OpenFileDialog1.FileName
             Dim bmp As System.Drawing.Image
             bmp = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            If ChartImage1.Image IsNot Nothing Then ChartImage1.Image.Dispose()
             ChartImage1.Image = bmp
             ' The picture is stretched to fill the chart, whatever its aspect ratio.
             ChartImage1.ImageMode = ImageMode.Stretch
@@ -450,6 +452,7 @@ L5:
 
 L18:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
 
     End Sub
 

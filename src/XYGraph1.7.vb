@@ -193,7 +193,7 @@ Partial Public Class XYGraph1
 
         On Error GoTo Error_Renamed
 
-        If e.ValueIndex < 0 Or e.ValueIndex > NumberOfPoints Then
+        If e.ValueIndex < 0 Or e.ValueIndex >= NumberOfPoints Then
             Exit Sub
         End If
 

@@ -23,7 +23,7 @@ Partial Public Class XYGraph1
     ''' anything set only on the chart outside this method is overwritten here.
     ''' </summary>
     Public Sub InitXY()
-        ' Any runtime error jumps to Err_xy and ends the sub without a message. Settings applied
+        ' Any runtime error jumps to Err_xy and ends the sub with a message. Settings applied
         ' before the failing line stay, and the rest are skipped.
         On Error GoTo Err_xy
 
@@ -247,9 +247,9 @@ Partial Public Class XYGraph1
         Points1.Chart.Axes.Bottom.Title.Text = YAxisLabels(1)
         Points1.Chart.Axes.Left.Title.Text = YAxisLabels(2)
   Exit Sub
-' The handler is empty, so an error leaves the chart partly configured and gives no sign that it
-' happened.
+' An error leaves the chart partly configured and is reported.
 Err_xy:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plot Error")
 
     End Sub
 End Class

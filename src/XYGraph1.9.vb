@@ -174,14 +174,14 @@ Partial Public Class XYGraph1
                 Points1.Chart.Axes.Bottom.Grid.Visible = True
                 Points1.Chart.Axes.Left.Grid.Visible = True
                 Points1.Chart.Axes.Top.Grid.Visible = True
-                Points1.Chart.Axes.Top.Grid.Visible = True
+                Points1.Chart.Axes.Right.Grid.Visible = True
         End Select
         Exit Sub
 EndSub:
     End Sub
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
         Dim Height1 As Single
-        Height1 = TChart1.Height
+        Height1 = TChart1.Width
         XPix1 = (XUser1 - XMin) * (Height1 / DXm)
     End Sub
     Public Sub ConvXtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef XPix1 As Single)
@@ -521,6 +521,7 @@ EndSub:
                         Path.AddEllipse(Rect)
                         Dim Region As New Region(Path)
                         E.FillRegion(Brush, Region)
+                        Brush.Dispose() : Region.Dispose()
                     Case "FilledBox"
                         Rect.Height = Heigthp
                         Rect.Width = Widthp
@@ -529,9 +530,11 @@ EndSub:
                         Path.AddRectangle(Rect)
                         Dim Region As New Region(Path)
                         E.FillRegion(Brush, Region)
+                        Brush.Dispose() : Region.Dispose()
                     ' Any other fill style draws nothing for that line.
                     Case Else
                 End Select
+                Path.Dispose()
             Next n
         End If
         ' Handles are drawn after the custom drawing so they are not covered by it. This needs at
