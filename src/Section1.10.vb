@@ -321,6 +321,9 @@ Err_Renamed:
 
     End Sub
 
+    ' The hatch of each spreadsheet row, apart from XHatchStyle's one per pattern box.
+    Private RowHatch() As HatchStyle
+
     Public Sub GetFillPattern()
         Dim k As Integer
         Dim K1 As Integer
@@ -336,13 +339,13 @@ Err_Renamed:
             ' HatchStyle values 0 to 52, for example 1 becomes 0 and 53 becomes 52. Calling this
             ' again shifts every entry again.
             GlobPattern(k) = GlobPattern(k) - 1
-            ReDim Preserve XHatchStyle(k)
+            ReDim Preserve RowHatch(k)
 
             ' Only whole numbers 0 to 52 get a hatch style here. Any other value leaves
-            ' XHatchStyle(k) at its default of 0.
+            ' RowHatch(k) at its default of 0.
             For K1 = 0 To 52
                 If CInt(GlobPattern(k)) = K1 Then
-                    XHatchStyle(k) = CType(K1, HatchStyle)
+                    RowHatch(k) = CType(K1, HatchStyle)
                 End If
             Next K1
 
@@ -368,7 +371,8 @@ Err_Renamed:
                 NumPatBoxes = NumPatBoxes + 1
                 ReDim Preserve DrawingStyle(NumPatBoxes)
                 DrawingStyle(NumPatBoxes) = "PatBox"
-                XHatchStyle(NumPatBoxes) = XHatchStyle(j)
+                ReDim Preserve XHatchStyle(NumPatBoxes)
+                XHatchStyle(NumPatBoxes) = RowHatch(j)
                 ReDim Preserve ForeColor(NumPatBoxes)
                 ForeColor(NumPatBoxes) = ColorTranslator.FromOle(ᢕ(j))
                 ReDim Preserve PBrushSize(NumPatBoxes)
@@ -472,8 +476,7 @@ Err_Renamed:
             End If
         Next j
 
-        ' Cuts XHatchStyle down to the number of pattern boxes, dropping the per-row entries past
-        ' that count.
+        ' XHatchStyle has one entry per pattern box (slot 0 alone when the sheet gives none).
         ReDim Preserve XHatchStyle(NumPatBoxes)
         ' AfterDraw paints the boxes from these names.
         CatNumber = NumPatBoxes

@@ -236,8 +236,8 @@ ErrorHandler:
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
         Dim scaleX As Single
         Dim ChartHeight1 As Single
-        ChartHeight1 = TChart1.Height
-        ' Worked example: height 500, XSize1 50, XSeparator1 100 gives a scale of 10, so XUser1
+        ChartHeight1 = TChart1.Width
+        ' Worked example: width 500, XSize1 50, XSeparator1 100 gives a scale of 10, so XUser1
         ' 120 becomes 200. XSize1 of zero makes Single division yield infinity rather than an
         ' error.
         scaleX = ChartHeight1 / XSize1

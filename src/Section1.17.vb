@@ -34,7 +34,7 @@ Partial Public Class Section1
                 ' only the newest entry is discarded.
                 DrawLineLast = DrawLineLast - 1
 
-                ReDim Preserve LineName1(MaxDrawLineLast)
+                ReDim Preserve LineName1(DrawLineLast)
                 ReDim Preserve LineText1(DrawLineLast)
                 ReDim Preserve hatchstyle4(DrawLineLast)
                 ReDim Preserve forecolor2(DrawLineLast)

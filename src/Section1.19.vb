@@ -3,7 +3,7 @@ Partial Public Class Section1
 
     Private Sub ToolStripMenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem22.Click
         ' Any failure, such as a bad cast or an index past an array bound, jumps to Open1Err. That
-        ' handler closes file 1 and restores the cursor without a message. Globals read before the
+        ' handler closes file 1, restores the cursor and shows the error. Globals read before the
         ' failure keep their new values.
         On Error GoTo Open1Err
         OpenFileDialog1.Filter = "Drill Log file (*.drl)|*.drl|All Files (*.*)|*.*"
@@ -500,9 +500,8 @@ Partial Public Class Section1
             dummy1 = LineInput(1)
             LithoSBToggle = CType(dummy1, Boolean)
             dummy1 = LineInput(1)
-            ' CSng follows the current culture and raises on non-numeric text. Val always takes
-            ' '.' as the decimal point and returns 0 instead.
-            LithoScale = CSng(dummy1)
+            ' Val, as for the other numbers here, takes '.' as the decimal point whatever the culture.
+            LithoScale = Val(dummy1)
             dummy1 = LineInput(1)
             LithoPatternsOn = CType(dummy1, Boolean)
             dummy1 = LineInput(1)
@@ -568,6 +567,7 @@ Partial Public Class Section1
 Open1Err:
         FileClose(1)
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
 
     End Sub
 

@@ -22,7 +22,7 @@ Partial Public Class Section1
 
     'PlotLogSubC with overlay function 
     Public Sub PlotSubChart1()
-        ' Any runtime error jumps to Check1 and leaves the sub without a message, keeping whatever
+        ' Any runtime error jumps to Check1, which shows it and leaves the sub, keeping whatever
         ' chart settings and points were already applied.
         On Error GoTo Check1
 2:
@@ -202,7 +202,7 @@ Partial Public Class Section1
         Call InitClassLabel(3, CInt(LeftX), CInt(LeftY), Text2)
         Exit Sub
 Check1:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
     End Sub
 
     'PlotLogSubC with overlay function 

@@ -457,7 +457,7 @@ err_Renamed:
                 Skip1 = False
             Case (3)
         End Select
-        fs = New System.IO.FileStream(HeaderFile, IO.FileMode.Open)
+        fs = New System.IO.FileStream(HeaderFile, IO.FileMode.Open, IO.FileAccess.Read)
         sr = New IO.StreamReader(fs)
 
         ' The header file starts with a count, then five lines for each fixed line (X, Y,
@@ -564,7 +564,7 @@ err_Renamed:
         PlotHeader()
         Exit Sub
 err_Renamed:
-
+        If fs IsNot Nothing Then fs.Close()
     End Sub
 
     Private Sub BlankToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BlankToolStripMenuItem.Click

@@ -148,7 +148,7 @@ bye:
         ' text item (size, rotation, colour, text, font, bold flag, hatch, underline flag). With R
         ' points and 9 text lines the file has 2 + 5R + 72 lines. A missing file or a short or
         ' non-numeric line jumps to bye.
-        fs1 = New IO.FileStream(GlobFileName1, IO.FileMode.Open)
+        fs1 = New IO.FileStream(GlobFileName1, IO.FileMode.Open, IO.FileAccess.Read)
         sr1 = New IO.StreamReader(fs1)
 
         'Read Header File into array variables.
@@ -353,7 +353,7 @@ bye:
         Dim fs1 As IO.FileStream
         Dim sr1 As IO.StreamReader
 
-        fs1 = New IO.FileStream(GlobFileName1, IO.FileMode.Open)
+        fs1 = New IO.FileStream(GlobFileName1, IO.FileMode.Open, IO.FileAccess.Read)
         sr1 = New IO.StreamReader(fs1)
 
         'Read Header File into array variables.

@@ -102,7 +102,7 @@ Partial Public Class Section1
         ' Template layout is one count line, then five lines per header band. After that comes a
         ' second count line, then eight lines per text entry. A blank or non-numeric line makes
         ' the conversion throw, which jumps to ErrHand after RemoveHeader has already run.
-        Dim FileOpen2 As New FileStream(FileName1, FileMode.Open)
+        Dim FileOpen2 As New FileStream(FileName1, FileMode.Open, FileAccess.Read)
 
         Dim StrmRead As New StreamReader(FileOpen2)
         ' HeaderNum bands are read into indices 1 to HeaderNum. Index 0 is not used.
@@ -377,7 +377,7 @@ ErrHand:
         End If
         ' Same pattern, using template 4 and eleven filled-in fields, ending with mud and Rw.
         GetHeader(4)
-        Drill1 = 9
+        Drill1 = 11
         CommentY(CurveNum + 1) = 1 'y-pos
         CommentX(CurveNum + 1) = 02  'x-pos
         CommentColor(CurveNum + 1) = ColorTranslator.ToOle(System.Drawing.Color.Black)

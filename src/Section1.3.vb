@@ -36,8 +36,8 @@ Partial Public Class Section1
     ''' places its minimum, maximum and title labels in slots 7, 8 and 9.
     ''' </summary>
     Public Sub PlotSubChart3()
-        ' ErrorHandler is empty, so any error ends the sub quietly and the steps after the failing
-        ' line do not run.
+        ' ErrorHandler shows any error and ends the sub; the steps after the failing line do not
+        ' run.
         On Error GoTo ErrorHandler
 
 
@@ -239,7 +239,7 @@ Partial Public Class Section1
 
         Exit Sub
 ErrorHandler:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
     End Sub
 
 

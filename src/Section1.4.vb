@@ -256,9 +256,9 @@ Partial Public Class Section1
 
         Exit Sub
 
-' Any error in this sub ends it silently, leaving whatever has been built so far.
+' Any error in this sub is shown and ends it, leaving whatever has been built so far.
 EH:
-
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
     End Sub
 
 

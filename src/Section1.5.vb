@@ -88,7 +88,7 @@ Partial Public Class Section1
 
         '========================== Invoke New Dialog Variables ===========================================
 
-        fs = New FileStream(TempStr, FileMode.Open)
+        fs = New FileStream(TempStr, FileMode.Open, FileAccess.Read)
         sr = New StreamReader(fs)
 
         ' Template layout: a symbol count, then five lines per symbol (start X, start Y, end X,
@@ -353,6 +353,9 @@ L0:
 
         '------------ DRAW HEADER  ------------
 L0:
+        ' A text that fails ends the header there: the error is shown, and the counts the
+        ' clean-ups loop on keep to the boxes made (1 to i).
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Header Error") : ReDim Preserve Ann4(i) : HeaderAnnot = Ann4 : NumHeader = i : NoOfHeadTxts = i : NoOfLines1 = 0
     End Sub
 
     Public Sub RemoveHeader()
@@ -400,7 +403,7 @@ L0:
         UseBear1 = UseBear
         PapSizeSect = PapSizeSec1
         SectFlag1 = False
-        LogFac = (1 = LogScale1) = 1
+        LogFac = If(LogScale1 = 1, 1, 0)
         BearingFactor = 0
         SpotCounter = 0
         NoDepthCol = 0

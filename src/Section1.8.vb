@@ -136,6 +136,7 @@ Partial Public Class Section1
                     symbolFontNames(k) = symbolFontNames(k + 1)
                     symbolBold(k) = symbolBold(k + 1)
                     symbolItalic(k) = symbolItalic(k + 1)
+                    symbolUnderline(k) = symbolUnderline(k + 1)
                     symbolLeft(k) = symbolLeft(k + 1)
                     symbolTop(k) = symbolTop(k + 1)
                     symbolSizes(k) = symbolSizes(k + 1)

@@ -275,6 +275,7 @@ line220:
         PixPCm1 = 0
         numline1 = 0
         numEdraw = 0
+        numRun = 0
         CurrentYear = 0
         FilledEllipseDraw = False
         FilledBoxDraw = False
@@ -353,6 +354,7 @@ line220:
         PixPCm1 = 0
         numline1 = 0
         numEdraw = 0
+        numRun = 0
         CurrentYear = 0
         FilledEllipseDraw = False
         FilledBoxDraw = False
@@ -396,7 +398,7 @@ line220:
 
         Me.FontDialog1.ShowColor = True
 
-        Me.FontDialog1.ShowDialog()
+        If Me.FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         ' A CancelSelect of -1 marks a cancelled choice. It is reset to 0 so the next dialog
         ' starts clear.
@@ -568,7 +570,7 @@ line220:
         ' The colour picker is hidden here because the axis text colour comes from UndoColor, not
         ' from this dialog.
         Me.FontDialog1.ShowColor = False
-        Me.FontDialog1.ShowDialog()
+        If Me.FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub

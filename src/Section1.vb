@@ -304,8 +304,10 @@ Partial Public Class Section1
                 Do While (sr2.EndOfStream <> True)
                     kr = sr2.ReadLine
 
+                    ' As with "~A" above, the line after the marker is the first data row.
                     If Strings.Left(kr, 6) = "~Ascii" Then
-                        lun = sr2.ReadLine
+                        lus = True
+                        kr = sr2.ReadLine
                     End If
                     If lus = True Then
 
@@ -388,7 +390,7 @@ Partial Public Class Section1
             kre = kre / 100
 
             If krd <> 0 Then
-                krd = krc / 100
+                krd = krd / 100
             Else
                 krd = 0
             End If
