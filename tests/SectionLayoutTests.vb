@@ -181,7 +181,8 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
-    ' A LAS file with no ~A section gives the track no rows, and the plot goes on.
+    ' A LAS file with no ~A section gives the track no rows, and the plot goes on. A comma file
+    ' (filter 5) gives the rows after its ~Ascii line.
     <Fact>
     Public Sub LasFileWithoutDataGivesAnEmptyTrack()
         UiThread.Run(Sub()
@@ -192,6 +193,11 @@ Public Class SectionLayoutTests
                              plot.PlotCurve1()
                              Assert.Equal(0.0F, DirectCast(Field(plot, "Filur"), Single())(1))
                              Assert.Equal(0, plot.SubChartTool2.Charts(0)(0).Count)
+                             CurveFile = TempFile("sechdr5.csv", "Well 5", "~Ascii", "1,45.5", "2,60.25")
+                             Filter1 = 5 : CurveCol1 = 2
+                             plot.PlotCurve1()
+                             Dim depths = DirectCast(Field(plot, "lud"), Single(,)), values = DirectCast(Field(plot, "par"), Single(,))
+                             Assert.Equal({2.0F, 1.0F, 2.0F, 45.5F, 60.25F}, {DirectCast(Field(plot, "Filur"), Single())(1), depths(1, 1), depths(1, 2), values(1, 1), values(1, 2)})
                          Finally
                              plot.Dispose()
                          End Try
@@ -294,29 +300,39 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
-    ' Environmental: EnvironEdit's fields after Enviro1.hdr's labels, the frames from its first block.
+    ' Environmental: EnvironEdit's fields after Enviro1.hdr's labels, the frames from its first
+    ' block; and Log Plot's Enviro header. Enviro1.hdr is held open by a reader that lets others
+    ' only read it, as a read-only install does (the tests run as root).
     <Fact>
     Public Sub EnvironmentalHeaderShowsItsFields()
-        Dim plot As Section1 = Nothing
-        UiThread.Run(Sub() plot = NewPlot())
-        Dim done = StartModal(plot.EnvironmentalToolStripMenuItem)
-        UiThread.Run(Sub()
-                         MyProject.Forms.EnvironEdit.TextBox1.Text = "MW-3"
-                         MyProject.Forms.EnvironEdit.TextBox9.Text = "J. Smith"
-                         MyProject.Forms.EnvironEdit.Button1.PerformClick()
-                     End Sub)
-        done.Wait(10000)
-        UiThread.Run(Sub()
-                         Try
-                             Dim shown = Texts(plot)
-                             Assert.Contains("MW-3", shown)
-                             Assert.Contains("J. Smith", shown)
-                             Assert.Contains("Logged", shown)
-                             Assert.Equal(3, DirectCast(Field(plot, "DrawLine"), Steema.TeeChart.Tools.DrawLine())(0).Lines.Count)
-                         Finally
-                             plot.Dispose()
-                         End Try
-                     End Sub)
+        Dim plot As Section1 = Nothing, again As Section1 = Nothing, head = GlobHead1
+        Dim template = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Section1).Assembly.Location), "Templates", "Enviro1.hdr")
+        Using held As New IO.FileStream(template, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            UiThread.Run(Sub() plot = NewPlot())
+            Dim done = StartModal(plot.EnvironmentalToolStripMenuItem)
+            UiThread.Run(Sub()
+                             MyProject.Forms.EnvironEdit.TextBox1.Text = "MW-3"
+                             MyProject.Forms.EnvironEdit.TextBox9.Text = "J. Smith"
+                             MyProject.Forms.EnvironEdit.Button1.PerformClick()
+                         End Sub)
+            done.Wait(10000)
+            UiThread.Run(Sub()
+                             Try
+                                 Dim shown = Texts(plot)
+                                 Assert.Contains("MW-3", shown)
+                                 Assert.Contains("J. Smith", shown)
+                                 Assert.Contains("Logged", shown)
+                                 Assert.Equal(3, DirectCast(Field(plot, "DrawLine"), Steema.TeeChart.Tools.DrawLine())(0).Lines.Count)
+                                 GlobHead1 = "Enviro"
+                                 again = NewPlot()
+                                 Assert.Contains("Logged", Texts(again))
+                             Finally
+                                 GlobHead1 = head
+                                 plot.Dispose()
+                                 If again IsNot Nothing Then again.Dispose()
+                             End Try
+                         End Sub)
+        End Using
     End Sub
 
     ' Logo: the positions Logo1.hdr and the menu give across then down; the borehole lies left of
@@ -344,7 +360,8 @@ Public Class SectionLayoutTests
                      End Sub)
     End Sub
 
-    ' Axes Label Font: the font chosen in the font dialog is the depth axis labels' font.
+    ' Axes Label Font: the font chosen in the font dialog is the depth axis labels' font. Cancel
+    ' in Axes Title Font and in Fonts keeps the axis title's and the new text's fonts.
     <Fact>
     Public Sub AxesLabelFontIsTheLabelsFont()
         Dim plot As Section1 = Nothing
@@ -352,10 +369,21 @@ Public Class SectionLayoutTests
         Dim done = StartModal(plot.AxesLabelFontToolStripMenuItem)
         UiThread.Xdotool("key Return")
         done.Wait(10000)
+        Dim title = AxesTFont1, text As Object = Nothing
+        UiThread.Run(Sub()
+                         Assert.Equal(plot.FontDialog1.Font.Name, AxesFont1)
+                         Assert.Equal(AxesFont1, plot.Points1.Chart.Axes.Left.Labels.Font.Name)
+                         plot.FontDialog1.Font = New Font("DejaVu Serif", 14)
+                         text = Field(plot, "NewTextFont")
+                     End Sub)
+        For Each item In {plot.AxesFontToolStripMenuItem, plot.FontsToolStripMenuItem}
+            done = StartModal(item)
+            UiThread.Xdotool("key Escape")
+            done.Wait(10000)
+        Next
         UiThread.Run(Sub()
                          Try
-                             Assert.Equal(plot.FontDialog1.Font.Name, AxesFont1)
-                             Assert.Equal(AxesFont1, plot.Points1.Chart.Axes.Left.Labels.Font.Name)
+                             Assert.Equal({title, text}, {AxesTFont1, Field(plot, "NewTextFont")})
                          Finally
                              plot.Dispose()
                          End Try

@@ -336,6 +336,7 @@ Public Class SectionToolTests
                              Assert.Equal(0, plot.DrawLine1.Lines.Count)
                              Assert.Empty(Texts(plot).Where(Function(t) t <> ""))
                              Assert.Equal(0, CInt(Field(plot, "gu")))
+                             Assert.Equal(0, CInt(Field(plot, "ᡄᙂ")))
                          Finally
                              plot.Dispose()
                          End Try
@@ -391,7 +392,17 @@ Public Class SectionToolTests
         End Try
     End Sub
 
-    ' Open of a file that is not a log, answered Yes, clears the drawings' records with the screen.
+    ''' <summary>File > Open of the file, its message boxes answered Yes; gives back what they showed.</summary>
+    Private Shared Function OpenAnswered(plot As Section1, file As String) As List(Of String)
+        Dim shown As New List(Of String), timer As Timer = Nothing
+        UiThread.Run(Sub() timer = AnswerBoxes(shown, DialogResult.Yes))
+        UiThread.FileMenu(plot.ToolStripMenuItem22, file)
+        UiThread.Run(Sub() timer.Dispose())
+        Return shown
+    End Function
+
+    ' Open of a file that is not a log, answered Yes, clears the drawings' records with the
+    ' screen, and tells that the file did not read.
     <Fact>
     Public Sub OpenOfANonLogFileClearsTheRecords()
         Dim notes = Path.Combine(Path.GetTempPath(), "tools-notes.drl")
@@ -401,9 +412,10 @@ Public Class SectionToolTests
                          plot = PlotLog()
                          DrawTextAndLine(plot)
                      End Sub)
-        UiThread.FileMenu(plot.ToolStripMenuItem22, notes, ok:=True)
+        Dim shown = OpenAnswered(plot, notes)
         UiThread.Run(Sub()
                          Try
+                             Assert.Contains(shown, Function(m) m.StartsWith("Open File Error: "))
                              Assert.Equal({0, 0}, {CInt(Field(plot, "gu")), CInt(Field(plot, "gv"))})
                          Finally
                              plot.Dispose()
@@ -439,16 +451,18 @@ Public Class SectionToolTests
     End Sub
 
     ' A log file that does not read through (a colour name no converter knows) ends the Open
-    ' quietly and frees file number 1.
+    ' with the error shown, and frees file number 1.
     <Fact>
     Public Sub OpenOfABadLogFileClosesIt()
         Dim bad = Path.Combine(Path.GetTempPath(), "tools-bad.drl")
         File.WriteAllLines(bad, {"Logplotms Log File", "now", "[Lines]", "1", "1", "2", "3", "4", "1", "NoSuchColour", "0", "Line", "0"})
         Dim plot As Section1 = Nothing
         UiThread.Run(Sub() plot = PlotLog())
-        UiThread.FileMenu(plot.ToolStripMenuItem22, bad, ok:=True)
+        Dim shown = OpenAnswered(plot, bad)
         UiThread.Run(Sub()
                          Try
+                             Assert.Equal(2, shown.Count)
+                             Assert.StartsWith("Open File Error: ", shown(1))
                              Assert.Equal(1, FreeFile())
                              Assert.Equal(0, plot.DrawLine1.Lines.Count)
                          Finally
