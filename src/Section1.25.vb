@@ -69,6 +69,8 @@ Partial Public Class Section1
         ToUndoNames()
         DeleteAll1_Click()
         FromUndoNames()
+        ' Drawn again with the counts handed back, so the pattern boxes go from the screen too.
+        TChart1.Draw()
     End Sub
 
     ' The tool bar buttons with no code of their own: the ellipse the Draw menu lacks and the draw

@@ -319,7 +319,7 @@ Public Class SectionToolTests
                      End Sub)
     End Sub
 
-    ' Delete All, once confirmed, clears the drawn lines and texts.
+    ' Delete All, once confirmed, clears the drawn lines, texts and pattern boxes.
     <Fact>
     Public Sub DeleteAllClearsTheDrawings()
         Dim plot As Section1 = Nothing
@@ -336,7 +336,7 @@ Public Class SectionToolTests
                              Assert.Equal(0, plot.DrawLine1.Lines.Count)
                              Assert.Empty(Texts(plot).Where(Function(t) t <> ""))
                              Assert.Equal(0, CInt(Field(plot, "gu")))
-                             Assert.Equal(0, CInt(Field(plot, "ᡄᙂ")))
+                             Assert.Equal(0, CInt(Field(plot, "CatNumber")))
                          Finally
                              plot.Dispose()
                          End Try
