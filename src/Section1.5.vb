@@ -356,7 +356,13 @@ L0:
 L0:
         ' A text that fails ends the header there: the error is shown, and the counts the
         ' clean-ups loop on keep to the boxes made (1 to i).
-        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Header Error") : i = Math.Min(i, Temp) : ReDim Preserve Ann4(i) : HeaderAnnot = Ann4 : NumHeader = i : NoOfHeadTxts = i : NoOfLines1 = 0
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Header Error")
+            i = Math.Min(i, Temp)
+            ReDim Preserve Ann4(i)
+            HeaderAnnot = Ann4
+            NumHeader = i : NoOfHeadTxts = i : NoOfLines1 = 0
+        End If
     End Sub
 
     Public Sub RemoveHeader()
