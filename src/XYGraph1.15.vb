@@ -458,8 +458,10 @@ L18:
 
 
     Private Sub RemoveImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
-        ' Turning the tool off hides the picture.
+        ' Turning the tool off hides the picture; the picture is released, and with it its file.
         ChartImage1.Active = False
+        If ChartImage1.Image IsNot Nothing Then ChartImage1.Image.Dispose()
+        ChartImage1.Image = Nothing
     End Sub
 
 End Class

@@ -281,7 +281,7 @@ Public Class XYGraphToolTests
                      End Sub)
     End Sub
 
-    ' A picture opened as background fills the chart; Remove takes it away.
+    ' A picture opened as background fills the chart; Remove takes it away and lets it go.
     <Fact>
     Public Sub BackgroundImageOpensAndIsRemoved()
         Dim png = Path.Combine(Path.GetTempPath(), "tools-map.png")
@@ -300,6 +300,7 @@ Public Class XYGraphToolTests
                              Assert.Equal(20, m.ChartImage1.Image.Width)
                              m.RemoveToolStripMenuItem.PerformClick()
                              Assert.False(m.ChartImage1.Active)
+                             Assert.Null(m.ChartImage1.Image)
                          Finally
                              m.Dispose()
                          End Try
