@@ -11,7 +11,7 @@ Imports System.Drawing.Printing
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 
-    Private Sub StrikeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripButton14.Click
+    Private Sub StrikeToolStripButton_Click(sender As Object, e As EventArgs) Handles ToolStripButton14.Click
         StrikeDraw1()
 
         If Cancel1 = -1 Then

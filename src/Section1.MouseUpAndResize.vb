@@ -422,7 +422,7 @@ bye7:
         Exit Sub
 
     End Sub
-    Private Sub DrawLine_RectangleTool1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RectangleTool1.KeyDown
+    Private Sub RectangleTool1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RectangleTool1.KeyDown
     End Sub
     ''' <summary>
     ''' Only the right button opens the editor. It edits Annotations1(CurrentTextNum2), not the

@@ -356,7 +356,7 @@ EH:
 
     End Sub
 
-    Private Sub Controls_Section1_ControlRemoved(ByVal sender As Object, ByVal e As ControlEventArgs) Handles Me.ControlRemoved
+    Private Sub Section1_ControlRemoved(ByVal sender As Object, ByVal e As ControlEventArgs) Handles Me.ControlRemoved
 
     End Sub
 
