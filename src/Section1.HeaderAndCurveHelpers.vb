@@ -1,5 +1,5 @@
-' Joins for the header, curve track and layout jobs: what one piece fills, handed on under the
-' names another piece reads.
+' Room for the header and curve records, and the hand-over of the header frames and texts, the
+' curves and the template boxes from the names that fill them to the names that draw them.
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 

@@ -1,4 +1,5 @@
-' Routines the Section1 pieces call and no piece holds, written from their callers.
+' Setting up a new log: its depth axis and title, the class labels, the pattern state, the
+' prompt before a load and the select tool.
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 

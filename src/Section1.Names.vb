@@ -1,4 +1,4 @@
-' Names the Section1 pieces read and write that no piece declares; types as their uses imply.
+' Fields of the log window that its routines share; types as their uses imply.
 Partial Class Section1
     Private ActivePage, AWMeta, AxesInverted1, AxesSelect, BHAFlag, BitDiv, BitLib, BitMul, BoxDraw, CancelPat As Boolean
     Private CircleDraw, ContLabel, CrossStatus, CrossStatus2, DrawAvibility, DrawLine1Clicked, DrawLine2Pressed As Boolean
@@ -100,7 +100,7 @@ Partial Class Section1
     Private UnDoLineRedX(), ScEnabled(5) As Boolean
     Private SNo2() As Single
     Private ColorChoice As Color = System.Drawing.Color.Black
-    ' Sized as the records Save writes them from (ko(20), ᣊᙂ(20), mr(6)), for Open to read into.
+    ' Sized as the records Save writes them from, for Open to read into.
     Private teeChart2Title(20), TeeChartTitleName(20), TeeChartTitleNUMBER(20), ColName(20), ColType(20) As String
     Private TeeChartTitleSize(20), ColLeft(20), ColTop(20), ColWidth(20), ColHeight(20), ColMin(20), ColMax(20), ColFontSize(20) As Single
     Private TeeChartTitleColor(20) As Color

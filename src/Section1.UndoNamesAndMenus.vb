@@ -1,10 +1,9 @@
 Imports Steema.TeeChart.Tools
 Imports Steema.TeeChart.Drawing
 
-' The drawn objects' records are kept under the names the mouse handlers fill (texts gu, lines
-' and shapes gv, symbols ᙚᙂ, pattern boxes ᡄᙂ, undo tags ដᙂ/ឋᙂ); these hand them to and from
-' the names Undo1, DeleteAll1_Click/DeleteAll2 and CompactObjects read, and join the menu items
-' the window's pieces leave without a handler.
+' The drawn objects' records are handed from the names the mouse handlers fill to the names
+' Undo1, DeleteAll1_Click/DeleteAll2 and CompactObjects read, and back; and the handlers of
+' the Edit, File, Options and Help items that have none elsewhere.
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 
