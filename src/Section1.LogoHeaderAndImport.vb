@@ -106,28 +106,28 @@ Partial Public Class Section1
 
         Dim StrmRead As New StreamReader(FileOpen2)
         ' HeaderNum bands are read into indices 1 to HeaderNum. Index 0 is not used.
-        HeaderNum = CType(StrmRead.ReadLine(), Integer)
+        HeaderNum = StrmRead.ReadLine()
         For i = 1 To HeaderNum
-            HeaderTopDepth(i) = CType(StrmRead.ReadLine(), Single)
-            HeaderBaseDepth(i) = CType(StrmRead.ReadLine(), Single)
-            HeaderDepth(i) = CType(StrmRead.ReadLine(), Single)
-            CurveIndex1(i) = CType(StrmRead.ReadLine(), Single)
-            CurveStart(i) = CType(StrmRead.ReadLine(), Long)
+            HeaderTopDepth(i) = StrmRead.ReadLine()
+            HeaderBaseDepth(i) = StrmRead.ReadLine()
+            HeaderDepth(i) = StrmRead.ReadLine()
+            CurveIndex1(i) = StrmRead.ReadLine()
+            CurveStart(i) = StrmRead.ReadLine()
         Next
         ' CurveNum is the number of text entries in the template. The filled-in fields are placed
         ' after it.
-        CurveNum = CType(StrmRead.ReadLine(), Integer)
+        CurveNum = StrmRead.ReadLine()
         For i = 1 To CurveNum
             Dim Conv3, Conv4 As Short
-            CommentY(i) = CType(StrmRead.ReadLine(), Single) 'Y - position
-            CommentX(i) = CType(StrmRead.ReadLine(), Single) 'X - Position
-            CommentColor(i) = CType(StrmRead.ReadLine(), Double) 'color
-            Comment1(i) = CType(StrmRead.ReadLine(), String) 'comment
-            GlobHeader(i) = CType(StrmRead.ReadLine(), String) 'font
+            CommentY(i) = StrmRead.ReadLine() 'Y - position
+            CommentX(i) = StrmRead.ReadLine() 'X - Position
+            CommentColor(i) = StrmRead.ReadLine() 'color
+            Comment1(i) = StrmRead.ReadLine() 'comment
+            GlobHeader(i) = StrmRead.ReadLine() 'font
             ' Any nonzero value counts as true, for both the bmp and bold flags.
-            Conv3 = CType(StrmRead.ReadLine(), Short) 'bmp
-            ImageYear(i) = CType(StrmRead.ReadLine(), Single) 'fontsize
-            Conv4 = CType(StrmRead.ReadLine(), Short) 'fontbold
+            Conv3 = StrmRead.ReadLine() 'bmp
+            ImageYear(i) = StrmRead.ReadLine() 'fontsize
+            Conv4 = StrmRead.ReadLine() 'fontbold
             If Conv3 = 0 Then
                 BMP1(i) = False
             Else

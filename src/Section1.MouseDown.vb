@@ -244,7 +244,7 @@ Partial Public Class Section1
             ᣧ(ᡄᙂ) = "PatBox"
 
             ReDim Preserve ᣨ(ᡄᙂ)
-            ᣨ(ᡄᙂ) = CType(hv, Drawing2D.HatchStyle)
+            ᣨ(ᡄᙂ) = hv
             ReDim Preserve ᣩ(ᡄᙂ)
             ᣩ(ᡄᙂ) = ᥳ
             ReDim Preserve ᣡ(ᡄᙂ)

@@ -98,19 +98,19 @@ Partial Public Class Section1
                 YTwoDx(i1) = Val(dummy1)
 
                 dummy1 = LineInput(1)
-                LinePenSize(i1) = CType(Val(dummy1), Single)
+                LinePenSize(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ' ConvertFromString accepts colour names and the other forms ColorConverter
                 ' understands. An unknown name raises into Open1Err.
                 LineColor(i1) = gf.ConvertFromString(dummy1)
                 dummy1 = LineInput(1)
-                LineStyle(i1) = CType(Val(dummy1), Drawing2D.DashStyle)
+                LineStyle(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 LineComment(i1) = dummy1
                 dummy1 = LineInput(1)
                 ' CType of a string to an enum only accepts numeric text; anything else raises an
                 ' error into Open1Err. Fields read through Val instead yield 0 on bad text.
-                LineHatch(i1) = CType(dummy1, Drawing2D.HatchStyle)
+                LineHatch(i1) = dummy1
 
             Next i1
 
@@ -153,11 +153,11 @@ Partial Public Class Section1
                 dummy1 = LineInput(1)
                 ' In sub-chart records the hatch comes before colour and dash style. Line records
                 ' use colour, style, comment, then hatch.
-                ScHatch(subchartnumber) = CType(dummy1, Drawing2D.HatchStyle)
+                ScHatch(subchartnumber) = dummy1
                 dummy1 = LineInput(1)
                 ScColor(subchartnumber) = gf.ConvertFromString(dummy1)
                 dummy1 = LineInput(1)
-                ScLineStyle(subchartnumber) = CType(Val(dummy1), Drawing2D.DashStyle)
+                ScLineStyle(subchartnumber) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ScComment(subchartnumber) = dummy1
 
@@ -179,9 +179,9 @@ Partial Public Class Section1
                 ReDim Preserve EvntLnLabelOn(i1)
 
                 dummy1 = LineInput(1)
-                EvntLnNumSc(i1) = CType(Val(dummy1), Single)
+                EvntLnNumSc(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                EvntLnMetSc(i1) = CType(Val(dummy1), Single)
+                EvntLnMetSc(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 EvntLnName(i1) = dummy1
                 dummy1 = LineInput(1)
@@ -189,11 +189,11 @@ Partial Public Class Section1
                 dummy1 = LineInput(1)
                 EvntLnSty(i1) = dummy1
                 dummy1 = LineInput(1)
-                EvntLnOn(i1) = CType(dummy1, Boolean)
+                EvntLnOn(i1) = dummy1
                 dummy1 = LineInput(1)
-                EvntLnWidth(i1) = CType(Val(dummy1), Single)
+                EvntLnWidth(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                EvntLnLabelOn(i1) = CType(dummy1, Boolean)
+                EvntLnLabelOn(i1) = dummy1
 
             Next
 
@@ -213,24 +213,24 @@ Partial Public Class Section1
                 ReDim Preserve LogBarLength(i1)
 
                 dummy1 = LineInput(1) 'LogBarStartx(i1)
-                LogBarStartx(i1) = CType(Val(dummy1), Single)
+                LogBarStartx(i1) = Val(dummy1)
                 dummy1 = LineInput(1) 'LogBarStartY(i1)
-                LogBarStartY(i1) = CType(Val(dummy1), Single)
+                LogBarStartY(i1) = Val(dummy1)
                 dummy1 = LineInput(1) 'LogBarWidth(i1)
-                LogBarWidth(i1) = CType(Val(dummy1), Single)
+                LogBarWidth(i1) = Val(dummy1)
 
                 dummy1 = LineInput(1) 'LogBarColor(i1)
                 LogBarColor(i1) = gf.ConvertFromString(dummy1)
                 dummy1 = LineInput(1) 'LogBarName(i1)
                 LogBarName(i1) = dummy1
                 dummy1 = LineInput(1) 'LogBarOn(i1)
-                LogBarOn(i1) = CType(dummy1, Boolean)
+                LogBarOn(i1) = dummy1
                 dummy1 = LineInput(1) 'LogBarShade(i1)
-                LogBarShade(i1) = CType(Val(dummy1), Single)
+                LogBarShade(i1) = Val(dummy1)
                 dummy1 = LineInput(1) 'LogBarShadeOn(i1)
-                LogBarShadeOn(i1) = CType(dummy1, Boolean)
+                LogBarShadeOn(i1) = dummy1
                 dummy1 = LineInput(1) 'LogBarLength(i1)
-                LogBarLength(i1) = CType(Val(dummy1), Single)
+                LogBarLength(i1) = Val(dummy1)
 
             Next i1
 
@@ -240,9 +240,9 @@ Partial Public Class Section1
             dummy1 = LineInput(1)
             AxesTFontSize1 = Val(dummy1)
             dummy1 = LineInput(1)
-            AxesTFontBold1 = CType(dummy1, Boolean)
+            AxesTFontBold1 = dummy1
             dummy1 = LineInput(1)
-            AxesTFontItalic1 = CType(dummy1, Boolean)
+            AxesTFontItalic1 = dummy1
             dummy1 = LineInput(1)
             AxesTFontColor = gf.ConvertFromString(dummy1)
 
@@ -254,9 +254,9 @@ Partial Public Class Section1
             dummy1 = LineInput(1)
             TitleFontSize1 = Val(dummy1)
             dummy1 = LineInput(1)
-            TitleFontBold1 = CType(dummy1, Boolean)
+            TitleFontBold1 = dummy1
             dummy1 = LineInput(1)
-            TitleFontItalic1 = CType(dummy1, Boolean)
+            TitleFontItalic1 = dummy1
             dummy1 = LineInput(1)
             TitleFontColor = gf.ConvertFromString(dummy1)
 
@@ -267,45 +267,45 @@ Partial Public Class Section1
             ' must fit their existing bounds.
             For i1 = 1 To SubChartNum
                 dummy1 = LineInput(1)
-                ScLeft(i1) = CType(Val(dummy1), Single)
+                ScLeft(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScTop(i1) = CType(Val(dummy1), Single)
+                ScTop(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScRight(i1) = CType(Val(dummy1), Single)
+                ScRight(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScBottom(i1) = CType(Val(dummy1), Single)
+                ScBottom(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ScScale(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScWidth(i1) = CType(Val(dummy1), Single)
+                ScWidth(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScHeight(i1) = CType(Val(dummy1), Single)
+                ScHeight(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScMinimum(i1) = CType(Val(dummy1), Single)
+                ScMinimum(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ' This slot is stored into ScHeight again, replacing the value read four lines
                 ' earlier. Both lines must still be consumed to keep the reader aligned.
-                ScHeight(i1) = CType(Val(dummy1), Single)
+                ScHeight(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScMaximum(i1) = CType(Val(dummy1), Single)
+                ScMaximum(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScNumOfPoints(i1) = CType(Val(dummy1), Single)
+                ScNumOfPoints(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ScTitle(i1) = dummy1
                 dummy1 = LineInput(1)
-                ScFontSize(i1) = CType(Val(dummy1), Single)
+                ScFontSize(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 sCOnumo(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ScLogX(i1) = CType(dummy1, Boolean)
+                ScLogX(i1) = dummy1
                 dummy1 = LineInput(1)
-                ScLogY(i1) = CType(dummy1, Boolean)
+                ScLogY(i1) = dummy1
                 dummy1 = LineInput(1)
                 ScLabel(i1) = dummy1
                 dummy1 = LineInput(1)
-                ScEnabled(i1) = CType(dummy1, Boolean)
+                ScEnabled(i1) = dummy1
                 dummy1 = LineInput(1)
-                ScGrid(i1) = CType(dummy1, Boolean)
+                ScGrid(i1) = dummy1
                 dummy1 = LineInput(1)
                 ScdefChartType(i1) = dummy1
 
@@ -328,10 +328,10 @@ Partial Public Class Section1
                         If PairText = "  " Or iPos = Len(dummy1) Then
 
                             ValueText = Microsoft.VisualBasic.Left(dummy1, (iPos - 1))
-                            ScPointX(i1, PointDummy) = CType(Val(ValueText), Single)
+                            ScPointX(i1, PointDummy) = Val(ValueText)
 
                             ValueText = Mid(dummy1, (iPos + 2))
-                            ScPointY(i1, PointDummy) = CType(Val(ValueText), Single)
+                            ScPointY(i1, PointDummy) = Val(ValueText)
                             Exit For
                         End If
                     Next
@@ -340,30 +340,30 @@ Partial Public Class Section1
                 Next
 
                 dummy1 = LineInput(1)
-                LineThick(i1) = CType(Val(dummy1), Integer)
+                LineThick(i1) = Val(dummy1)
                 ' LineThick is the number of paths. LinePath(i1, n) is the point count of path n,
                 ' and each point takes two lines, X then Y. Five text-path lines follow each
                 ' path's points.
                 For IlineDummy1 = 1 To LineThick(i1)
                     dummy1 = LineInput(1)
-                    LinePath(i1, IlineDummy1) = CType(Val(dummy1), Single)
+                    LinePath(i1, IlineDummy1) = Val(dummy1)
                     For ILineDummy2 = 1 To LinePath(i1, IlineDummy1)
                         dummy1 = LineInput(1)
-                        LineXpoint(i1, IlineDummy1, ILineDummy2) = CType(Val(dummy1), Single)
+                        LineXpoint(i1, IlineDummy1, ILineDummy2) = Val(dummy1)
                         dummy1 = LineInput(1)
-                        LineYpoint(i1, IlineDummy1, ILineDummy2) = CType(Val(dummy1), Single)
+                        LineYpoint(i1, IlineDummy1, ILineDummy2) = Val(dummy1)
                     Next
 
                     dummy1 = LineInput(1)
-                    TextPathXstart(i1, IlineDummy1) = CType(Val(dummy1), Single)
+                    TextPathXstart(i1, IlineDummy1) = Val(dummy1)
                     dummy1 = LineInput(1)
-                    TextPathYstart(i1, IlineDummy1) = CType(Val(dummy1), Single)
+                    TextPathYstart(i1, IlineDummy1) = Val(dummy1)
                     dummy1 = LineInput(1)
-                    TextPathXfinish(i1, IlineDummy1) = CType(Val(dummy1), Single)
+                    TextPathXfinish(i1, IlineDummy1) = Val(dummy1)
                     dummy1 = LineInput(1)
-                    TextPathYfinish(i1, IlineDummy1) = CType(Val(dummy1), Single)
+                    TextPathYfinish(i1, IlineDummy1) = Val(dummy1)
                     dummy1 = LineInput(1)
-                    TextXscale(i1, IlineDummy1) = CType(Val(dummy1), Single)
+                    TextXscale(i1, IlineDummy1) = Val(dummy1)
                 Next IlineDummy1
             Next
             dummy1 = LineInput(1)
@@ -379,49 +379,49 @@ Partial Public Class Section1
                 dummy1 = LineInput(1)
                 TeeChartTitleNUMBER(i1) = dummy1
                 dummy1 = LineInput(1)
-                TeeChartTitleSize(i1) = CType(Val(dummy1), Single)
+                TeeChartTitleSize(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 TeeChartTitleColor(i1) = gf.ConvertFromString(dummy1)
 
             Next
 
             dummy1 = LineInput(1)
-            TeeChartTitlesOn = CType(dummy1, Boolean)
+            TeeChartTitlesOn = dummy1
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)
-            ScaleUnits = CType(Val(dummy1), Short)
+            ScaleUnits = Val(dummy1)
 
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)
-            HeaderPositionScaled = CType(Val(dummy1), Single)
+            HeaderPositionScaled = Val(dummy1)
             dummy1 = LineInput(1)
-            HeaderPositionScaled1 = CType(Val(dummy1), Single)
+            HeaderPositionScaled1 = Val(dummy1)
             dummy1 = LineInput(1)
-            FooterPositionScaled = CType(Val(dummy1), Single)
+            FooterPositionScaled = Val(dummy1)
             dummy1 = LineInput(1)
-            FooterPositionScaled1 = CType(Val(dummy1), Single)
+            FooterPositionScaled1 = Val(dummy1)
             dummy1 = LineInput(1)
-            ManualX = CType(dummy1, Boolean)
+            ManualX = dummy1
             dummy1 = LineInput(1)
-            ManualY = CType(dummy1, Boolean)
+            ManualY = dummy1
             dummy1 = LineInput(1)
-            ManualXMin = CType(Val(dummy1), Single)
+            ManualXMin = Val(dummy1)
             dummy1 = LineInput(1)
-            ManualXMax = CType(Val(dummy1), Single)
+            ManualXMax = Val(dummy1)
             dummy1 = LineInput(1)
-            ManualYMin = CType(Val(dummy1), Single)
+            ManualYMin = Val(dummy1)
             dummy1 = LineInput(1)
-            ManualYMax = CType(Val(dummy1), Single)
+            ManualYMax = Val(dummy1)
 
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)
-            TernaryToggle = CType(dummy1, Boolean)
+            TernaryToggle = dummy1
             dummy1 = LineInput(1)
             TernaryLabel = dummy1
             dummy1 = LineInput(1)
-            TernaryAxesValue = CType(Val(dummy1), Single)
+            TernaryAxesValue = Val(dummy1)
             dummy1 = LineInput(1)
-            TernarySideValue = CType(Val(dummy1), Single)
+            TernarySideValue = Val(dummy1)
 
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)
@@ -453,57 +453,57 @@ Partial Public Class Section1
             dummy1 = LineInput(1)
             NumOfColumns = Val(dummy1)
             dummy1 = LineInput(1)
-            NumOfExtraColumns = CType(Val(dummy1), Short)
+            NumOfExtraColumns = Val(dummy1)
             ' Extra columns follow the regular ones in the same arrays, one record of twelve lines
             ' each.
             For i1 = 1 To NumOfColumns + NumOfExtraColumns
                 dummy1 = LineInput(1)
-                ColLeft(i1) = CType(Val(dummy1), Single)
+                ColLeft(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ColTop(i1) = CType(Val(dummy1), Single)
+                ColTop(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ColWidth(i1) = CType(Val(dummy1), Single)
+                ColWidth(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ColHeight(i1) = CType(Val(dummy1), Single)
+                ColHeight(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ColMin(i1) = CType(Val(dummy1), Single)
+                ColMin(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ColMax(i1) = CType(Val(dummy1), Single)
+                ColMax(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
-                ColVisible(i1) = CType(dummy1, Boolean)
+                ColVisible(i1) = dummy1
                 dummy1 = LineInput(1)
                 ' This colour is stored as a number, not parsed by ColorConverter like the other
                 ' colours.
-                ColColor(i1) = CType(Val(dummy1), Long)
+                ColColor(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ColName(i1) = dummy1
                 dummy1 = LineInput(1)
-                ColLog(i1) = CType(dummy1, Boolean)
+                ColLog(i1) = dummy1
                 dummy1 = LineInput(1)
-                ColFontSize(i1) = CType(Val(dummy1), Single)
+                ColFontSize(i1) = Val(dummy1)
                 dummy1 = LineInput(1)
                 ColType(i1) = dummy1
             Next
 
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)
-            GrainSizeLeft = CType(dummy1, Boolean)
+            GrainSizeLeft = dummy1
             dummy1 = LineInput(1)
-            MinInclusionsLeft = CType(dummy1, Boolean)
+            MinInclusionsLeft = dummy1
             dummy1 = LineInput(1)
-            WeatheringsLeft = CType(dummy1, Boolean)
+            WeatheringsLeft = dummy1
             dummy1 = LineInput(1)
-            MicroFossilsLeft = CType(dummy1, Boolean)
+            MicroFossilsLeft = dummy1
             dummy1 = LineInput(1)
-            MotleHomogeneousLeft = CType(dummy1, Boolean)
+            MotleHomogeneousLeft = dummy1
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)
-            LithoSBToggle = CType(dummy1, Boolean)
+            LithoSBToggle = dummy1
             dummy1 = LineInput(1)
             ' Val, as for the other numbers here, takes '.' as the decimal point whatever the culture.
             LithoScale = Val(dummy1)
             dummy1 = LineInput(1)
-            LithoPatternsOn = CType(dummy1, Boolean)
+            LithoPatternsOn = dummy1
             dummy1 = LineInput(1)
             ' LithoWidth is kept as text but passes through Val first, so non-numeric input
             ' becomes "0".
@@ -514,10 +514,10 @@ Partial Public Class Section1
             DepthUnits = dummy1
             For i1 = 1 To 6
                 dummy1 = LineInput(1)
-                LithoColumnsOn(i1) = CType(dummy1, Boolean)
+                LithoColumnsOn(i1) = dummy1
             Next
             dummy1 = LineInput(1)
-            LithoLegendOn = CType(dummy1, Boolean)
+            LithoLegendOn = dummy1
             ' These five trailing lines close the block and are discarded.
             dummy1 = LineInput(1)
             dummy1 = LineInput(1)

@@ -345,7 +345,7 @@ Err_Renamed:
             ' RowHatch(k) at its default of 0.
             For K1 = 0 To 52
                 If CInt(GlobPattern(k)) = K1 Then
-                    RowHatch(k) = CType(K1, HatchStyle)
+                    RowHatch(k) = K1
                 End If
             Next K1
 
