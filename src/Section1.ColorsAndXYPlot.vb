@@ -337,8 +337,8 @@ PComp:
 				Points1.Chart.Axes.Top.Maximum = ᝄᙂ
 				Points1.Chart.Axes.Top.Minimum = ᝃᙂ
 				' Example: ᢏᙂ = 100, ᝅᙂ = 0 and ln = 10 give a left and right step of 10.
-				Points1.Chart.Axes.Left.Increment = CDbl((ᢏᙂ - ᝅᙂ) / ln)
-				Points1.Chart.Axes.Right.Increment = CDbl((ᢏᙂ - ᝅᙂ) / ln)
+				Points1.Chart.Axes.Left.Increment = (ᢏᙂ - ᝅᙂ) / ln
+				Points1.Chart.Axes.Right.Increment = (ᢏᙂ - ᝅᙂ) / ln
 				Points1.Chart.Axes.Left.SetMinMax(ᝅᙂ, ᝆᙂ)
 				
 			Case autoScaleOn

@@ -262,7 +262,7 @@ L0:
         DrawLine(0).Lines.Clear()
 
         For k = 1 To NoOfHeadSym1
-            DrawLine(0).Pen.Color = System.Drawing.ColorTranslator.FromOle(CInt(HSColour(k)))
+            DrawLine(0).Pen.Color = System.Drawing.ColorTranslator.FromOle(HSColour(k))
             ReDim Preserve LineTool1(0 To Temp2)
             t3 = HeadSymX(k)
             t4 = HeadSymY(k)
@@ -309,7 +309,7 @@ L0:
             ' gives 12.
             Dim NewFont1 As Font = New Font(FName1(i), TextSize(i), FStyle1, GraphicsUnit.Pixel)
 
-            Ann4(i).Shape.Font.Color = System.Drawing.ColorTranslator.FromOle(CInt(HSTextColour(i)))
+            Ann4(i).Shape.Font.Color = System.Drawing.ColorTranslator.FromOle(HSTextColour(i))
             Ann4(i).Shape.Font.Name = NewFont1.Name
             Ann4(i).Shape.Font.Size = CInt(NewFont1.Size)
             Ann4(i).Shape.Font.Bold = NewFont1.Bold
@@ -395,7 +395,7 @@ L0:
 
         AWMeta = False
         ' Val returns 0 for text that does not start with a number instead of throwing.
-        ScaleFactor2 = CSng(Val(GlobDatum2))
+        ScaleFactor2 = Val(GlobDatum2)
 
         ' TextColour and PenSize must hold at least 16 entries.
         For i = 0 To 15

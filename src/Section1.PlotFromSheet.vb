@@ -196,7 +196,7 @@ Err_Renamed:
         GlobSymbolFont = New Font("Small Fonts", 6, c, GraphicsUnit.Pixel)
 
         HeadFont = "Arial"
-        HeadFontSize = CInt(10)
+        HeadFontSize = 10
         HeadFontBold = False
         HeadFontItalic = False
 
@@ -344,7 +344,7 @@ Err_Renamed:
             ' Only whole numbers 0 to 52 get a hatch style here. Any other value leaves
             ' RowHatch(k) at its default of 0.
             For K1 = 0 To 52
-                If CInt(GlobPattern(k)) = K1 Then
+                If GlobPattern(k) = K1 Then
                     RowHatch(k) = K1
                 End If
             Next K1
