@@ -280,10 +280,8 @@ PComp:
 		Exit Sub
 		
 PComp: 
-		Dim errorText As String
-		errorText = Err.Description
 		' Unlike the other plot routines, an error here is shown to the user.
-		MsgBox(errorText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "Template Error")
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "Template Error")
 		Exit Sub
 		
 	End Sub

@@ -87,7 +87,6 @@ Partial Public Class Section1
         Dim x As Single
         Dim y As Single
         Dim TX2 As Single
-        Dim LabelText As String
 
 
         ResizeLog1()
@@ -251,8 +250,7 @@ Partial Public Class Section1
         LabelScreenY(12) = Points1.Chart.Axes.Left.CalcYPosValue(TopDepth)
         LabelValueX(12) = Points1.XScreenToValue(LabelScreenX(12))
         LabelValueY(12) = Points1.YScreenToValue(LabelScreenY(12))
-        LabelText = LogNames(LogIndex)
-        Call InitClassLabel(12, x, y, LabelText)
+        Call InitClassLabel(12, x, y, LogNames(LogIndex))
 
         Exit Sub
 

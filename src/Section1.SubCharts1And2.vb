@@ -121,10 +121,8 @@ Partial Public Class Section1
         SubChart.Chart.Panel.Height = Points1.Chart.Height
         SubChart.Chart.Header.Visible = False
         TChart1.Chart.Panel.Gradient.Visible = False
-        Dim length_with_margin1 As Single
         ' The chart gets 225 pixels beyond the track height, e.g. TrackHeight 600 gives 825.
-        length_with_margin1 = TrackHeight + 225
-        TChart1.Height = length_with_margin1
+        TChart1.Height = TrackHeight + 225
         Points1.Chart.Panel.Transparent = False
         Points1.Chart.Panel.Color = System.Drawing.Color.White
         Points1.Chart.Zoom.Allow = False
@@ -197,9 +195,7 @@ Partial Public Class Section1
         eX_Value(3) = Points1.XScreenToValue(CInt(eX(3)))
         eY_Value(3) = Points1.YScreenToValue(CInt(eY(3)))
 
-        Dim Text2 As String
-        Text2 = LogText1(Index1)
-        Call InitClassLabel(3, CInt(LeftX), CInt(LeftY), Text2)
+        Call InitClassLabel(3, CInt(LeftX), CInt(LeftY), LogText1(Index1))
         Exit Sub
 Check1:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")
@@ -291,9 +287,7 @@ Check1:
         SubChart.Chart.Panel.Height = Points1.Chart.Height
         SubChart.Chart.Header.Visible = False
         TChart1.Chart.Panel.Gradient.Visible = False
-        Dim length_with_margin1 As Single
-        length_with_margin1 = TrackHeight + 225
-        TChart1.Height = length_with_margin1
+        TChart1.Height = TrackHeight + 225
         Points1.Chart.Panel.Transparent = False
         Points1.Chart.Panel.Color = System.Drawing.Color.White
         Points1.Chart.Zoom.Allow = False
@@ -359,9 +353,7 @@ Check1:
         eX_Value(6) = Points1.XScreenToValue(CInt(eX(6)))
         eY_Value(6) = Points1.YScreenToValue(CInt(eY(6)))
 
-        Dim Text2 As String
-        Text2 = LogText1(Index1)
-        Call InitClassLabel(6, CInt(LeftX), CInt(LeftY), Text2)
+        Call InitClassLabel(6, CInt(LeftX), CInt(LeftY), LogText1(Index1))
         Exit Sub
 Check1:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Plotting Error")

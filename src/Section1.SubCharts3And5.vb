@@ -233,9 +233,7 @@ Partial Public Class Section1
         CurveChartLabelReslinePt(9) = Points1.XScreenToValue(CurveChartLabelXPt(9))
         CurveChartLabelDepthPt(9) = Points1.YScreenToValue(CurveChartLabelYPt(9))
 
-        Dim lbl5 As String
-        lbl5 = CurveChartOverlayLabel(CurveChartIndex1)
-        Call InitClassLabel(9, CurveChartXPos3, CurveChartYpos3, lbl5)
+        Call InitClassLabel(9, CurveChartXPos3, CurveChartYpos3, CurveChartOverlayLabel(CurveChartIndex1))
 
         Exit Sub
 ErrorHandler:
@@ -418,9 +416,7 @@ ErrorHandler:
         CurveChartLabelReslinePt(15) = Points1.XScreenToValue(CurveChartLabelXPt(15))
         CurveChartLabelDepthPt(15) = Points1.YScreenToValue(CurveChartLabelYPt(15))
 
-        Dim lbl7 As String
-        lbl7 = CurveChartOverlayLabel(CurveChartIndex1)
-        Call InitClassLabel(15, CurveChartXPos5, CurveChartYpos5, lbl7)
+        Call InitClassLabel(15, CurveChartXPos5, CurveChartYpos5, CurveChartOverlayLabel(CurveChartIndex1))
 
         Exit Sub
 ErrorHandler:
