@@ -280,10 +280,8 @@ PComp:
 		Exit Sub
 		
 PComp: 
-		Dim errorText As String
-		errorText = Err.Description
 		' Unlike the other plot routines, an error here is shown to the user.
-		MsgBox(errorText, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "Template Error")
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "Template Error")
 		Exit Sub
 		
 	End Sub
@@ -337,8 +335,8 @@ PComp:
 				Points1.Chart.Axes.Top.Maximum = ᝄᙂ
 				Points1.Chart.Axes.Top.Minimum = ᝃᙂ
 				' Example: ᢏᙂ = 100, ᝅᙂ = 0 and ln = 10 give a left and right step of 10.
-				Points1.Chart.Axes.Left.Increment = CDbl((ᢏᙂ - ᝅᙂ) / ln)
-				Points1.Chart.Axes.Right.Increment = CDbl((ᢏᙂ - ᝅᙂ) / ln)
+				Points1.Chart.Axes.Left.Increment = (ᢏᙂ - ᝅᙂ) / ln
+				Points1.Chart.Axes.Right.Increment = (ᢏᙂ - ᝅᙂ) / ln
 				Points1.Chart.Axes.Left.SetMinMax(ᝅᙂ, ᝆᙂ)
 				
 			Case autoScaleOn
