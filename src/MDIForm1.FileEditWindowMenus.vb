@@ -2,8 +2,8 @@ Option Explicit On
 Imports System
 Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports System.IO
-Imports TeeChart
-Imports TeeChart.Editors
+Imports Steema.TeeChart
+Imports Steema.TeeChart.Editors
 Imports FlexCell
 Imports Logplotms.Module2
 

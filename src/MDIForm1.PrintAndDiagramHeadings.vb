@@ -1,5 +1,5 @@
 Imports FlexCell
-Imports TeeChart
+Imports Steema.TeeChart
 
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form

@@ -4,7 +4,6 @@ Imports System.Data.OleDb
 Imports System.Data.SqlClient
 
 Imports FlexCell
-Imports TeeChart
 Imports Steema.TeeChart
 Imports Steema.TeeChart.Export
 Imports System.Drawing.Drawing2D

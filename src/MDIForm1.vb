@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports Microsoft.Office.Interop
-Imports TeeChart
+Imports Steema.TeeChart
 Imports System.Deployment.Application
 Imports NetOffice
 

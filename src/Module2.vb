@@ -4,8 +4,8 @@ Imports System.IO.IsolatedStorage
 Imports Microsoft.VisualBasic.FileIO
 Imports System.Math
 Imports System.Diagnostics.Debug
-Imports TeeChart
-Imports TeeChart.Styles
+Imports Steema.TeeChart
+Imports Steema.TeeChart.Styles
 ''' <summary>
 ''' Module members are shared, so every form reads and writes this one copy, and a value set in one
 ''' form stays in place for the others.
