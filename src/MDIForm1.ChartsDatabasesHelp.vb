@@ -277,7 +277,7 @@ Partial Public Class MDIForm1
             End If
         End If
     End Sub
-    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSave.Click
+    Private Sub butSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSave.Click
         ' Any error in the dialog or in SaveAs1 jumps to the handler, which shows it.
         On Error GoTo ErrorHandler
         Dim SF As New SaveFileDialog
@@ -395,7 +395,7 @@ ErrorHandler:
 errhand:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default       'Normal Cursor
     End Sub
-    Private Sub WindowsHelpToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem14.Click
+    Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem14.Click
         On Error GoTo errhand
         Dim c As Integer
         ' Shell returns the started process ID. If the program cannot be started, the error jumps
@@ -442,7 +442,7 @@ errhand:
     Private Sub SearchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem17.Click
         SearchFor.Show()
     End Sub
-    Private Sub ReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click
+    Private Sub UpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click
         Webconn.Show()
     End Sub
     Private Sub DatabaseOptionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatabaseOptionsToolStripMenuItem.Click
@@ -622,7 +622,7 @@ errhand:
 
     End Sub
 
-    Private Sub SingleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCore.Click
+    Private Sub mnuCore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCore.Click
 
     End Sub
 
@@ -674,7 +674,7 @@ errhand:
         TrueDepth1.Show()
     End Sub
 
-    Private Sub ExitToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MenuStart
+    Private Sub MDIForm1_MenuStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MenuStart
 
     End Sub
 

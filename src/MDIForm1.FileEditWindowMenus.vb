@@ -116,7 +116,7 @@ Dang:
     Friend WithEvents MoreWindowsToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ListToolStripMenuItem As ToolStripMenuItem
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
 
         ' Closing the main window closes the sheets (each asks to save its changes), then
         ' MDIForm1_Closing saves the settings, and the program ends with its main window.

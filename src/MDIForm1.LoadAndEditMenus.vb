@@ -169,7 +169,7 @@ ErrHand:
         Skip1 = 0
         Call OpenTextFile(Filename1, Delimiter1, Skip1, Filter1)
     End Sub
-    Private Sub ToolStripMenuItem2_Click_1(sender As Object, e As EventArgs)
+    Private Sub QAPPlutonicToolStripMenuItem_Click(sender As Object, e As EventArgs)
         If Main IsNot Nothing Then
             ' The active control of the active child must be a Grid. Any other control type makes
             ' this implicit cast throw.

@@ -158,7 +158,7 @@ Partial Public Class MDIForm1
     ''' Reapplies the Metamorphic formatting without loading or resizing. The cell list must match
     ''' the Metamorphic load handler.
     ''' </summary>
-    Private Sub FormatToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem26.Click 'change Metamorphic layout
+    Private Sub FormatMetamorphicToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem26.Click 'change Metamorphic layout
         If Main Is Nothing Then Exit Sub
         Dim Gr As Grid = ActiveMdiChild.ActiveControl
         If Gr Is Nothing Then Exit Sub
@@ -217,7 +217,7 @@ Partial Public Class MDIForm1
     ''' Reapplies the Sedimentary formatting without loading or resizing. The cell list must match
     ''' the Sedimentary load handler, including both lower heading rows.
     ''' </summary>
-    Private Sub FormatToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem29.Click 'change layout
+    Private Sub FormatSedimentaryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem29.Click 'change layout
         If Main Is Nothing Then Exit Sub
         Dim Gr As Grid = ActiveMdiChild.ActiveControl
         If Gr Is Nothing Then Exit Sub
@@ -280,7 +280,7 @@ Partial Public Class MDIForm1
     ''' Reapplies the Limestones formatting without loading or resizing. The cell list must match
     ''' the Limestone load handler.
     ''' </summary>
-    Private Sub FormatToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem32.Click 'change layout
+    Private Sub FormatLimestoneToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem32.Click 'change layout
         If Main Is Nothing Then Exit Sub
         Dim Gr As Grid = ActiveMdiChild.ActiveControl
         If Gr Is Nothing Then Exit Sub
@@ -340,7 +340,7 @@ Partial Public Class MDIForm1
     ''' Reapplies the Ore formatting without loading or resizing. The cell list must match the Ore
     ''' load handler, including column 9 on row 34.
     ''' </summary>
-    Private Sub FormatToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click 'change layout
+    Private Sub FormatOreToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click 'change layout
         If Main Is Nothing Then Exit Sub
         Dim Gr As Grid = ActiveMdiChild.ActiveControl
         If Gr Is Nothing Then Exit Sub

@@ -85,15 +85,11 @@ ErrHandler:
 
     End Sub
 
-    Private Sub SymbLeg1_MenuStrip(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles MainMenu1.ItemClicked
+    Private Sub MainMenu1_ItemClicked(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles MainMenu1.ItemClicked
 
     End Sub
 
-    ''' <summary>
-    ''' This overload handles EndPrint, not PrintPage. It shares its name with the next handler but
-    ''' has a different argument type.
-    ''' </summary>
-    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
+    Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
 
     End Sub
 
@@ -164,7 +160,7 @@ ErrHandler:
 
     End Sub
 
-    Private Sub RichTextBox1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RichTextBoxPrintCtrl1.Click
+    Private Sub RichTextBoxPrintCtrl1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RichTextBoxPrintCtrl1.Click
 
     End Sub
 End Class
