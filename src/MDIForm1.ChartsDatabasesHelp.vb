@@ -214,7 +214,7 @@ Partial Public Class MDIForm1
         For n As Integer = 1 To 53
             Dim x As Integer = ((n - 1) Mod 8) * 80 + 10
             Dim y As Integer = ((n - 1) \ 8) * 70 + 22
-            g.DrawString(CStr(n), Me.Font, Brushes.Black, x, y - 18)
+            g.DrawString(n, Me.Font, Brushes.Black, x, y - 18)
             g.FillRectangle(New HatchBrush(CType(n - 1, HatchStyle), System.Drawing.Color.Black, System.Drawing.Color.White), x, y, 60, 40)
             g.DrawRectangle(Pens.Black, x, y, 60, 40)
         Next

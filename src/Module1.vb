@@ -488,8 +488,8 @@ line1:
         ' ActiveMdiChild is the form just shown, so the Tag must be set after Show.
         MDIForm1.ActiveMdiChild.Tag = ArrayCount
 
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Save1 = False
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Edit1 = False
+        FState(MDIForm1.ActiveMdiChild.Tag).Save1 = False
+        FState(MDIForm1.ActiveMdiChild.Tag).Edit1 = False
         Cursor.Current = Cursors.Default
 
         FState(Val(MDIForm1.ActiveMdiChild.Tag)).GraphType = "Not Defined"
@@ -594,8 +594,8 @@ line1:
 
 
         MDIForm1.ActiveMdiChild.Text = "Sheet" & NewFile & "-" & Filename1
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Edit1 = False
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Save1 = False 'unsave the public array
+        FState(MDIForm1.ActiveMdiChild.Tag).Edit1 = False
+        FState(MDIForm1.ActiveMdiChild.Tag).Save1 = False 'unsave the public array
         Enable1()
         OpenFile = -1
         Cursor.Current = Cursors.Default
@@ -990,7 +990,7 @@ line1:
         ' the new sheet is active only after GenNew.
         GenNew()
         Call PlaceText()
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Sort = True
+        FState(MDIForm1.ActiveMdiChild.Tag).Sort = True
         FState(Val(MDIForm1.ActiveMdiChild.Tag)).Edit1 = True
         Cursor.Current = Cursors.Default
 
@@ -1902,12 +1902,12 @@ line1:
             End Try
         End If
         ' Only tab-delimited text saves are added to the recent-files list.
-        If Filter1 = 2 Then UpDateMenu([Filename1])
+        If Filter1 = 2 Then UpDateMenu(Filename1)
 
         'Saves tag, File Has been Opened
         MDIForm1.ActiveMdiChild.Text = "Sheet" & NewFile & "-" & [Filename1]
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Edit1 = False
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Save1 = False 'unsave the public array
+        FState(MDIForm1.ActiveMdiChild.Tag).Edit1 = False
+        FState(MDIForm1.ActiveMdiChild.Tag).Save1 = False 'unsave the public array
         Enable1()
         OpenFile = -1  'just for convertx
         Cursor.Current = Cursors.Default
@@ -2030,12 +2030,12 @@ line1:
         End If
 
 
-        If Filter1 = 2 Then UpDateMenu([Filename1])
+        If Filter1 = 2 Then UpDateMenu(Filename1)
 
         'Saves tag, File Has been Opened
         MDIForm1.ActiveMdiChild.Text = "Sheet" & NewFile & "-" & [Filename1]
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Edit1 = False
-        FState(CInt(MDIForm1.ActiveMdiChild.Tag)).Save1 = False 'unsave the public array
+        FState(MDIForm1.ActiveMdiChild.Tag).Edit1 = False
+        FState(MDIForm1.ActiveMdiChild.Tag).Save1 = False 'unsave the public array
         Enable1()
         OpenFile = -1  'just for convertx
         Cursor.Current = Cursors.Default

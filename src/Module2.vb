@@ -86,14 +86,14 @@ Module Module2
             NumTicks = NumTicks1
             Dim ylenm As Single
             Dim xlenm As Single
-            ylenm = CSng(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum)
-            xlenm = CSng(Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum)
+            ylenm = Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum
+            xlenm = Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum
             ' Step = axis range / tick count. Example: 0 to 100 with 5 ticks gives a step of 20.
             ' The right and top axes use the left and bottom ranges so all four axes match.
-            Points1.Chart.Axes.Left.Increment = CDbl(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
+            Points1.Chart.Axes.Left.Increment = (Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
             Points1.Chart.Axes.Bottom.Increment = xlenm / NumTicks
-            Points1.Chart.Axes.Right.Increment = CDbl(Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
-            Points1.Chart.Axes.Top.Increment = CDbl(Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum) / NumTicks
+            Points1.Chart.Axes.Right.Increment = (Points1.Chart.Axes.Left.Maximum - Points1.Chart.Axes.Left.Minimum) / NumTicks
+            Points1.Chart.Axes.Top.Increment = (Points1.Chart.Axes.Bottom.Maximum - Points1.Chart.Axes.Bottom.Minimum) / NumTicks
             TChart1.Refresh()
         End If
 
