@@ -1,7 +1,7 @@
 Public Class StrikeSymb1
 
     'used to draw in TeeChart
-    Private Sub ChartChestrit1PageWidth_Gauge(ByVal sender As Object, ByVal e As Steema.TeeChart.Drawing.Graphics3D)
+    Private Sub DrawStrikeOnChart(ByVal sender As Object, ByVal e As Steema.TeeChart.Drawing.Graphics3D)
 
         ' Only the size comes from the settings. Face, colour and plain style are fixed.
         e.Font.Name = "DrillSymbol"
