@@ -42,7 +42,7 @@ Partial Public Class MDIForm1
                 ' Index 2 (.plt) and 3 (.txt/.dat) are both read as tab-delimited with no skipped
                 ' lines.
                 Case 2, 3
-                    Delimiter1 = Chr(9)
+                    Delimiter1 = vbTab
                     Skip1 = 0
                 Case 4
                     Delimiter1 = ","
@@ -78,7 +78,6 @@ Dang:
     Private Sub SaveAsMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveAs.Click
 
         Dim Filen As String
-        Dim Filt As Integer
 
         ' Any error, including one raised inside SaveAs1, ends the handler with its message.
         On Error GoTo Dang
@@ -93,8 +92,7 @@ Dang:
         If dlg.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
             Filename1 = dlg.FileName
-            Filt = dlg.FilterIndex
-            Filter1 = Filt
+            Filter1 = dlg.FilterIndex
             SaveAs1(Filename1, Filter1)
 
         End If
