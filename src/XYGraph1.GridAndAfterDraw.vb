@@ -287,7 +287,7 @@ EndSub:
         CalloutClass.Left = TChart1.Left
         CalloutClass.Top = TChart1.Top
     End Sub
-    Public Sub Points1__GetSeriesMark(ByVal series As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs)
+    Public Sub Points1_GetSeriesMark(ByVal series As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs)
         On Error GoTo EndSub
         ' An index equal to TotalRowNumber still passes this check. Errors from the array lookups
         ' jump to EndSub and leave the default mark text.
@@ -363,7 +363,7 @@ EndSub:
         InitXY()
         GetGraphType()
     End Sub
-    Private Sub Form1_StyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.StyleChanged
+    Private Sub XYGraph1_StyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.StyleChanged
     End Sub
     Private Sub TChart1_AfterDraw(ByVal sender As Object, ByVal E As Steema.TeeChart.Drawing.Graphics3D) Handles TChart1.AfterDraw
         ' Any runtime error jumps to EndSub and ends this handler for the current paint, so one

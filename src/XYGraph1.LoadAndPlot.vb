@@ -36,7 +36,7 @@ Partial Public Class XYGraph1
         ' Pointer style and mark text are supplied per point by these handlers when the series
         ' draws.
         AddHandler Points1.GetPointerStyle, New CustomPoint.GetPointerStyleEventHandler(AddressOf Points1_GetPointerStyle)
-        AddHandler Points1.GetSeriesMark, New Series.GetSeriesMarkEventHandler(AddressOf Points1__GetSeriesMark)
+        AddHandler Points1.GetSeriesMark, New Series.GetSeriesMarkEventHandler(AddressOf Points1_GetSeriesMark)
 
         RectangleTool1.Active = False   ' Turn off default rectangle tool of Teechart
 

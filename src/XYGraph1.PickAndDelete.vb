@@ -180,7 +180,7 @@ Exit1:
     ''' CheckObject indexes whichever array the last pick used. Each branch decrements Rcnt1 once
     ''' per deleted object.
     ''' </summary>
-    Private Sub XYGraph1_KeyDown(sender As Object, e As KeyEventArgs) Handles TChart1.KeyDown
+    Private Sub TChart1_KeyDown(sender As Object, e As KeyEventArgs) Handles TChart1.KeyDown
         On Error GoTo looexit
         If DeletePick1 And e.KeyCode = Keys.Delete Then DrawLine1.Selected = DrawLine1.Lines(CheckObject - 1)
         Select Case e.KeyCode

@@ -267,13 +267,13 @@ L5:
     Private Sub FreePlots_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub Horiz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
+    Private Sub ZoomOn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
         ' Zoom is allowed along both axes at once.
         Me.TChart1.Zoom.Allow = True
         Me.TChart1.Zoom.Direction = ZoomDirections.Both
     End Sub
 
-    Private Sub Vert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem.Click
+    Private Sub ZoomOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem.Click
         TChart1.Zoom.Allow = False
     End Sub
 

@@ -42,11 +42,11 @@ Partial Public Class XYGraph1
     Dim Annotation2m() As RectangleTool
 
 
-    Private Sub DrawLine7_NewLine(ByVal sender As DrawLine) Handles DrawLine1.NewLine
+    Private Sub DrawLine1_NewLine(ByVal sender As DrawLine) Handles DrawLine1.NewLine
 
     End Sub
 
-    Private Sub DrawLine7_Select(ByVal sender As DrawLine) Handles DrawLine1.Select
+    Private Sub DrawLine1_Select(ByVal sender As DrawLine) Handles DrawLine1.Select
 
     End Sub
     Private Sub ChartLegendToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChartLegendToolStripMenuItem.Click
@@ -239,7 +239,7 @@ Err_Handler:
             Callout1on12m = True
         End If
     End Sub
-    Private Sub XYGraph1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TChart1.Paint
+    Private Sub TChart1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TChart1.Paint
     End Sub
 
     Private Sub TChart1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.SizeChanged
@@ -401,10 +401,10 @@ Err_Handler:
         Next i
         Numg = Num6
     End Sub
-    Private Sub TChart1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Line1.Click
+    Private Sub Line1_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Line1.Click
 
     End Sub
-    Private Sub DrawLine7_Selecting(ByVal sender As Tools.DrawLine, ByVal e As Tools.DrawLineItem, ByRef b As Boolean) Handles DrawLine1.Selecting
+    Private Sub DrawLine1_Selecting(ByVal sender As Tools.DrawLine, ByVal e As Tools.DrawLineItem, ByRef b As Boolean) Handles DrawLine1.Selecting
     End Sub
     Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton12.Click
         'draw filled box on x y axis

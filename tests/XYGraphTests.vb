@@ -58,7 +58,7 @@ Public Class XYGraphTests
 
     Private Shared Function MarkText(map As XYGraph1, i As Integer) As String
         Dim e As New GetSeriesMarkEventArgs(i, "")
-        map.Points1__GetSeriesMark(map.Points1, e)
+        map.Points1_GetSeriesMark(map.Points1, e)
         Return e.MarkText
     End Function
 
