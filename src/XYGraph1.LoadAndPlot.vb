@@ -308,19 +308,19 @@ err1:
         MsgBox(cc, vbExclamation, "Template Error")
     End Sub
     ''' <summary>
-    ''' When HLogScale is False, all four axes are fixed to the stored limits with ten steps each.
+    ''' When AxesAutoScale is False, all four axes are fixed to the stored limits with ten steps each.
     ''' When it is True, TeeChart autoscales and the chosen limits are read back after the points
     ''' are added.
     ''' </summary>
     Sub PlotXY()
         Dim k As Integer
-        ' Polarity is always True, so "Case Polarity" is the HLogScale = True branch, and False
+        ' Polarity is always True, so "Case Polarity" is the AxesAutoScale = True branch, and False
         ' takes the other branch.
         Dim Polarity As Boolean = True
 
         On Error GoTo Err1
 
-        Select Case HLogScale
+        Select Case AxesAutoScale
             Case False
 
                 ' Through VMax/VMin the XLog limits go to Bottom and Top, and through HMax/HMin
@@ -333,7 +333,7 @@ err1:
             Case Polarity
         End Select
 
-        ' All axes are set linear here whatever HLogScale holds.
+        ' All axes are set linear here whatever AxesAutoScale holds.
         Points1.Chart.Axes.Bottom.Logarithmic = False
         Points1.Chart.Axes.Right.Logarithmic = False
         Points1.Chart.Axes.Left.Logarithmic = False
@@ -354,7 +354,7 @@ err1:
         Points1.Chart.Axes.Right.Labels.Style = AxisLabelStyle.Auto
         Points1.Chart.Axes.Top.Labels.Style = AxisLabelStyle.Auto
 
-        Select Case HLogScale
+        Select Case AxesAutoScale
             Case False
                 Points1.Chart.Axes.Right.AutomaticMaximum = False
                 Points1.Chart.Axes.Bottom.AutomaticMaximum = False
@@ -437,7 +437,7 @@ err1:
         ' still have a value to scale to.
         If NumOfSym = 0 Then Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
-        Select Case HLogScale
+        Select Case AxesAutoScale
             Case False
             Case Polarity
                 VMax = TChart1.Chart.Axes.Bottom.Maximum

@@ -10,7 +10,7 @@ Partial Public Class XYGraph1
     Dim XArray1(), YArray1(), SymbolArray(), ArraySymb() As Single
     Dim CachedColors(), SymbolColors() As Color
     Dim Colors() As Integer
-    Dim HLogScale, JustLoaded, PlotSample As Boolean
+    Dim AxesAutoScale, JustLoaded, PlotSample As Boolean
     Dim XLogMaxV, XLogMinV, YLogMaxV, YLogMinV As Single
     Dim HMax, HMin, VMax, VMin As Double
     Dim GraphTypeXY, GraphTitle As String
@@ -59,11 +59,11 @@ Partial Public Class XYGraph1
     Dim annotationBold(), annotationItalic(), annotationUnderline(), annotationActive(), labelBold(), labelItalic(), labelUnderline(), labelActive() As Boolean
     Dim lineDashStyle() As DashStyle
     Dim lineHatchStyle() As HatchStyle
-    Dim drawMode1, drawMode2, drawMode3, drawMode4, drawMode5 As Boolean
+    Dim lineMode, boxMode, filledBoxMode, ellipseMode, filledEllipseMode As Boolean
 
     ' Template segments and the data rows SortData orders.
     Dim templateOpened, templateCount, dataCount As Integer
-    Dim templateValue1(), templateValue2(), templateValue3(), templateValue4(), dataDepth(), dataValue(), dataWidth() As Single
+    Dim templateStartX(), templateStartY(), templateEndX(), templateEndY(), dataDepth(), dataValue(), dataWidth() As Single
     Dim dataName(), dataLabel() As String
     Dim dataColor() As Color
 

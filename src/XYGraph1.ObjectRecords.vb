@@ -103,7 +103,7 @@ Partial Public Class XYGraph1
     Private Sub ToPlanNames()
         PointNumber = ᢰ : PointPosX = ᣖ : PointPosY = ᣀ : PointPosZ = lineEndX : PointPosT = lineEndY : PointSize = ᣕ : PointColor = ᣛ : PointDash = ᣝ : PointWindowStyle = ᣞ : PointFillStyle = ᣚ
         UsedPoints = uo : NWAnnotation = zd : WindowPosX = Sng(ᝰᙂ) : WindowPosY = Sng(wz) : WindowColor = ᤊ : WindowName = ᤅ : WindowOutline = ᤇ : WindowSize = ᤆ : WindowFillSolid = ᤈ
-        NumRobberGrah = ᙊᙂ : NoteWindowPosX = Sng(zz) : NoteWindowPosY = Sng(aaa) : NoteWindowPosCorner = ᙆᙂ : NoteWindowBorderColor = ᤒ : NoteWindowCaption = ᤍ : NoteWindowBorder = ᤏ
+        PlanSymbolCount = ᙊᙂ : NoteWindowPosX = Sng(zz) : NoteWindowPosY = Sng(aaa) : NoteWindowPosCorner = ᙆᙂ : NoteWindowBorderColor = ᤒ : NoteWindowCaption = ᤍ : NoteWindowBorder = ᤏ
         NoteWindowBorderSize = ᤖ : NoteWindowBackColor = ur : NoteWindowSize = ᤎ
         PTitle = GraphTitle : AxesTForeColor = ColorTranslator.FromOle(AxesTFontColor1) : TForeColor = ColorTranslator.FromOle(TitleFontColor1)
     End Sub
@@ -112,7 +112,7 @@ Partial Public Class XYGraph1
     Private Sub ToRedrawNames()
         nlines = PointNumber : X1ep2 = PointPosX : Y1ep2 = PointPosY : X1ep3 = PointPosZ : Y1ep3 = PointPosT : LineColor1 = PointColor : LineThickness1 = PointSize : LineType1 = PointWindowStyle
         LastAnnot = UsedPoints : Comment5 = PointNames : TextFont5 = WindowName : TextFontSize5 = WindowSize : TextFontBold5 = WindowOutline : TextFontItalic5 = WindowFillSolid : TextFontColor5 = WindowColor : XLength5 = WindowPosX : YLength5 = WindowPosY
-        LastSym = NumRobberGrah : SymbXLength = NoteWindowPosX : SymbYLength = NoteWindowPosY
+        LastSym = PlanSymbolCount : SymbXLength = NoteWindowPosX : SymbYLength = NoteWindowPosY
         GraphTitle = PTitle
     End Sub
 

@@ -236,13 +236,13 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         ' The press and the shape modes as the mouse-down handler kept them; a shape that left no
         ' item on DrawLine1 (a plain click) has its record and undo tag dropped.
-        mouseDownX = ᣉ : mouseDownY = ᣊ : drawMode1 = ul : drawMode2 = uk : drawMode3 = ចᙂ : drawMode4 = ᝈᙂ : drawMode5 = ងᙂ
+        mouseDownX = ᣉ : mouseDownY = ᣊ : lineMode = ul : boxMode = uk : filledBoxMode = ចᙂ : ellipseMode = ᝈᙂ : filledEllipseMode = ងᙂ
         If (ul Or uk Or ចᙂ Or ᝈᙂ Or ងᙂ) And ᢰ > DrawLine1.Lines.Count Then ᢰ = ᢰ - 1 : ᝮᙂ = ᝮᙂ - 1 : TChart1.Draw() : Exit Sub
         lineCount = ᢰ
         ' A release on the same pixel as the press draws no line. In a draw mode the slot made for
         ' it at mouse-down is dropped and the arrays are trimmed back.
         If mouseDownX = e.X And mouseDownY = e.Y Then
-            If drawMode1 Or drawMode2 Or drawMode3 Or drawMode4 Or drawMode5 Then
+            If lineMode Or boxMode Or filledBoxMode Or ellipseMode Or filledEllipseMode Then
                 lineCount = lineCount - 1
                 ReDim Preserve textItems(textItemCount)
                 ReDim Preserve lineName(lineCount)
@@ -262,7 +262,7 @@ ErrorHandler:
             End If
         End If
         ' Otherwise the end of the line just drawn is kept in both pixels and data values.
-        If drawMode1 Or drawMode2 Or drawMode3 Or drawMode4 Or drawMode5 Then
+        If lineMode Or boxMode Or filledBoxMode Or ellipseMode Or filledEllipseMode Then
             ReDim Preserve lineEndScreenX(lineCount)
             lineEndScreenX(lineCount) = e.X
             ReDim Preserve lineEndScreenY(lineCount)
@@ -345,25 +345,25 @@ ErrorHandler:
             tempcnt = tempcnt + 1
             ' The template arrays start at 1, and a line is counted before it is read, so
             ' templateCount equals the number of lines read.
-            ReDim Preserve templateValue1(tempcnt)
-            ReDim Preserve templateValue3(tempcnt)
-            ReDim Preserve templateValue2(tempcnt)
-            ReDim Preserve templateValue4(tempcnt)
+            ReDim Preserve templateStartX(tempcnt)
+            ReDim Preserve templateEndX(tempcnt)
+            ReDim Preserve templateStartY(tempcnt)
+            ReDim Preserve templateEndY(tempcnt)
             Temp = sr2.ReadLine()
             arr1 = Split(Temp, Delimiter1)
             ' Every line needs at least four numeric fields. CSng reads them with the current
             ' culture's decimal separator. A short or non-numeric line, or an empty line, fails
             ' here and is reported by the handler below.
-            templateValue1(tempcnt) = CSng(arr1(0))
-            templateValue2(tempcnt) = CSng(arr1(1))
-            templateValue3(tempcnt) = CSng(arr1(2))
-            templateValue4(tempcnt) = CSng(arr1(3))
+            templateStartX(tempcnt) = CSng(arr1(0))
+            templateStartY(tempcnt) = CSng(arr1(1))
+            templateEndX(tempcnt) = CSng(arr1(2))
+            templateEndY(tempcnt) = CSng(arr1(3))
         Loop
         templateCount = tempcnt
         sr2.Close()
         fs2.Close()
         ' PlotTemplate draws the segments from these.
-        tempX1 = templateValue1 : tempY1 = templateValue2 : tempX2 = templateValue3 : tempY2 = templateValue4 : TempOverCount = templateCount
+        tempX1 = templateStartX : tempY1 = templateStartY : tempX2 = templateEndX : tempY2 = templateEndY : TempOverCount = templateCount
         PlotTemplate()
         ' Set only after PlotTemplate returns, so a failed load does not block another try.
         templateOpened = -1

@@ -45,7 +45,7 @@ Partial Public Class XYGraph1
     Private AxesTForeColor As Color
     Private TForeColor As Color
 
-    Dim VerticalChartWidth, XYGrahChartWidth As Single
+    Dim VerticalChartWidth, XYGraphChartWidth As Single
     Dim LTextAdjust As Single
     Dim RTextAdjust As Single
 
@@ -53,7 +53,7 @@ Partial Public Class XYGraph1
     ''' <summary>
     ''' Count of symbol entries, saved and loaded in the "[Symbols]" section.
     ''' </summary>
-    Dim NumRobberGrah As Integer
+    Dim PlanSymbolCount As Integer
     Dim NumNoteWindows As Integer
 
     Private NWAnnotation() As Steema.TeeChart.Tools.RectangleTool
@@ -156,8 +156,8 @@ Partial Public Class XYGraph1
         Next
 
         PrintLine(1, "[Symbols]")
-        PrintLine(1, NumRobberGrah)
-        For I0 As Integer = 1 To NumRobberGrah
+        PrintLine(1, PlanSymbolCount)
+        For I0 As Integer = 1 To PlanSymbolCount
             PrintLine(1, NoteWindowPosX(I0))
             PrintLine(1, NoteWindowPosY(I0))
             PrintLine(1, NoteWindowPosCorner(I0))
@@ -184,7 +184,7 @@ Partial Public Class XYGraph1
         PrintLine(1, ColorC.ConvertToString(TForeColor))
         PrintLine(1, "[Options]")
         PrintLine(1, VerticalChartWidth)
-        PrintLine(1, XYGrahChartWidth)
+        PrintLine(1, XYGraphChartWidth)
         PrintLine(1, RTextAdjust)
         PrintLine(1, LTextAdjust)
         PrintLine(1, "[Extensions V2]")
@@ -334,8 +334,8 @@ File_CantSave:
 
             temp_line = LineInput(1)
             temp_line = LineInput(1)
-            NumRobberGrah = Val(temp_line)
-            For i As Integer = 1 To NumRobberGrah
+            PlanSymbolCount = Val(temp_line)
+            For i As Integer = 1 To PlanSymbolCount
                 ReDim Preserve NoteWindowPosX(i)
                 ReDim Preserve NoteWindowPosY(i)
                 ReDim Preserve NoteWindowPosCorner(i)
@@ -398,7 +398,7 @@ File_CantSave:
             temp_line = LineInput(1)
             VerticalChartWidth = CSng(temp_line)
             temp_line = LineInput(1)
-            XYGrahChartWidth = CSng(temp_line)
+            XYGraphChartWidth = CSng(temp_line)
             temp_line = LineInput(1)
             RTextAdjust = CSng(temp_line)
             temp_line = LineInput(1)

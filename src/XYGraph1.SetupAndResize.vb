@@ -400,7 +400,7 @@ PlotError:
         MinimumY = MinYT1
         MaximumY = MaxYT1
         ' Autoscale plots every sample; fixed limits set the axes and keep the samples within them.
-        HLogScale = AutoPlotScale : XLogMinV = MinXT1 : XLogMaxV = MaxXT1 : YLogMinV = MinYT1 : YLogMaxV = MaxYT1
+        AxesAutoScale = AutoPlotScale : XLogMinV = MinXT1 : XLogMaxV = MaxXT1 : YLogMinV = MinYT1 : YLogMaxV = MaxYT1
         PlotSample = AutoPlotScale : TypMin = MinXT1 : TypMax = MaxXT1 : SampleMin = MinYT1 : SampleMax = MaxYT1
         CustomFont = New Font("MinPlotting2", 12, FontStyle.Regular, GraphicsUnit.Pixel)
         AnnotFontSize = 2
