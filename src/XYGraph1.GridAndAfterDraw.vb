@@ -427,7 +427,7 @@ EndSub:
                 Dim pointFormat As System.Drawing.PointF
                 pointFormat = New System.Drawing.PointF(10, 10)
                 Dim newFontHeight1 As Integer
-                newFontHeight1 = CInt(myFamily.GetLineSpacing(E.Font.Style) * E.Font.Size / CInt(myFamily.GetEmHeight(E.Font.Style)))
+                newFontHeight1 = CInt(myFamily.GetLineSpacing(E.Font.Style) * E.Font.Size / myFamily.GetEmHeight(E.Font.Style))
                 Dim newFontLineSpacing2 As Int32
                 newFontLineSpacing2 = Convert.ToInt32(myFamily.GetCellDescent(E.Font.Style) * E.Font.Size / myFamily.GetEmHeight(E.Font.Style))
                 Dim newFontLineSpacing1 As Int32

@@ -28,7 +28,7 @@ Partial Public Class XYGraph1
         ' Walking from the top down means the slots shifted into i have already been checked, so
         ' each removal only moves entries that are to be kept.
         For i = annotationCount To 1 Step -1
-            CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).EndEdit()
+            annotationTools(i).EndEdit()
             If Not annotationActive(i) Then
                 I1 = I1 + 1
                 For j = i To annotationCount - 1
@@ -40,7 +40,7 @@ Partial Public Class XYGraph1
                     annotationUnderline(j) = annotationUnderline(j + 1)
                     ' The text comes from the live note tool, not the stored array, so edits made
                     ' on the chart are kept when the slot moves down.
-                    annotationText(j) = CType(annotationTools(j + 1), Steema.TeeChart.Tools.Annotation).Text.ToString
+                    annotationText(j) = annotationTools(j + 1).Text.ToString
                     annotationActive(j) = annotationActive(j + 1)
                     annotationScreenX(j) = annotationScreenX(j + 1)
                     annotationScreenY(j) = annotationScreenY(j + 1)
@@ -48,33 +48,33 @@ Partial Public Class XYGraph1
                     annotationValueY(j) = annotationValueY(j + 1)
                     ' The note tools stay in place and only their contents move, so each tool
                     ' takes on the font of the slot above it.
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Color = annotationFontColor(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Name = annotationFontName(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Size = annotationFontSize(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Bold = annotationBold(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Italic = annotationItalic(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Underline = annotationUnderline(j)
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape.CustomPosition = True
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Text = annotationText(j)
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).EndEdit()
+                    annotationTools(j).Shape.Font.Color = annotationFontColor(j)
+                    annotationTools(j).Shape.Font.Name = annotationFontName(j)
+                    annotationTools(j).Shape.Font.Size = annotationFontSize(j)
+                    annotationTools(j).Shape.Font.Bold = annotationBold(j)
+                    annotationTools(j).Shape.Font.Italic = annotationItalic(j)
+                    annotationTools(j).Shape.Font.Underline = annotationUnderline(j)
+                    annotationTools(j).Shape.CustomPosition = True
+                    annotationTools(j).Text = annotationText(j)
+                    annotationTools(j).EndEdit()
                     ' The position is worked out again from the stored data values (Y is the note's
                     ' vertical middle), so a moved note stays on the same depth and value.
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Left = Points1.CalcXPosValue(annotationValueX(j))
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Top = Points1.CalcYPosValue(annotationValueY(j)) - CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Height / 2
+                    annotationTools(j).Left = Points1.CalcXPosValue(annotationValueX(j))
+                    annotationTools(j).Top = Points1.CalcYPosValue(annotationValueY(j)) - annotationTools(j).Height / 2
                 Next j
             End If
         Next i
         ' I1 counts the slots removed in this pass.
         annotationCount = annotationCount - I1
         For i = 1 To annotationCount
-            CType(annotationTools(i), Steema.TeeChart.Tools.Tool).Active = True
+            annotationTools(i).Active = True
         Next i
         ' Tools above the new count now hold no note, so they are switched off and disposed.
         If p > annotationCount Then
             For i = annotationCount + 1 To p
-                CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).EndEdit()
-                CType(annotationTools(i), Steema.TeeChart.Tools.Tool).Active = False
-                CType(annotationTools(i), System.ComponentModel.Component).Dispose()
+                annotationTools(i).EndEdit()
+                annotationTools(i).Active = False
+                annotationTools(i).Dispose()
             Next i
         End If
         p = labelCount
@@ -190,9 +190,9 @@ ErrorHandler:
         ToCompactNames()
         Dim i As Integer
         For i = 1 To annotationCount
-            annotationScreenX(i) = CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Left
+            annotationScreenX(i) = annotationTools(i).Left
             ' A note's Y is taken at its vertical middle: Top 100 with Height 20 gives 110.
-            annotationScreenY(i) = CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Top + CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Height / 2
+            annotationScreenY(i) = annotationTools(i).Top + annotationTools(i).Height / 2
             annotationValueX(i) = Points1.XScreenToValue(annotationScreenX(i))
             annotationValueY(i) = Points1.YScreenToValue(annotationScreenY(i))
         Next i
@@ -277,7 +277,7 @@ ErrorHandler:
     End Sub
 
     Function RectFormPoint1(ByVal X As Integer, ByVal Y As Integer) As Object
-        Dim cw As Integer = CInt(3)
+        Dim cw As Integer = 3
         ' Gives a square spanning 3 pixels on each side of the point: (10, 20) gives left 7, top
         ' 17, right 13, bottom 23.
         Return Utils.FromLTRB(X - cw, Y - cw, X + cw, Y + cw)

@@ -167,7 +167,7 @@ Sub Delete1()
             Case "Symbol"
 
                 lP2(CheckObject) = False
-                stmark1 = "Symbol-" & CStr(CheckObject)
+                stmark1 = "Symbol-" & CheckObject
 
 
         End Select

@@ -329,7 +329,7 @@ File_CantSave:
                 temp_line = LineInput(1)
                 WindowSize(i) = CSng(temp_line)
                 temp_line = LineInput(1)
-                WindowFillSolid(i) = CStr(temp_line)
+                WindowFillSolid(i) = temp_line
             Next
 
             temp_line = LineInput(1)

@@ -185,7 +185,7 @@ Partial Public Class XYGraph1
         Next
         ' Undo is switched off after a full redraw.
         UndoDrawToolStripMenuItem.Enabled = False
-        PointsToolStripLabel3.Text = CStr(ptexts)
+        PointsToolStripLabel3.Text = ptexts
         ' The loop left mouse drawing on; it is turned off here so a click on the chart does not
         ' start a new shape.
         Me.DrawLine1.EnableDraw = False

@@ -369,7 +369,7 @@ Err_Handler:
                 GlobIncl(i) = Val(DataB(InclCol, i))
             End If
             GlobLength(i) = Val(DataB(LengthCol, i))
-            GlobColor(i) = CInt(Color(i))
+            GlobColor(i) = Color(i)
             GlobName(i) = DataB(DataCol, i)
         Next i
         ' After the loop i is Num+1, so this gives Num holes; when Num is 0 the loop is skipped

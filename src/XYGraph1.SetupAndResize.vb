@@ -130,26 +130,26 @@ PlotError:
     ''' </summary>
     Public Sub InitClassLabel(ByVal LabelIndex As Integer, ByVal LabelX As Integer, ByVal LabelY As Integer, ByVal LabelT As String)
         ClassAnnotIndex(LabelIndex).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).AutoSize = True
+        ClassAnnotIndex(LabelIndex).Shape.AutoSize = True
         ClassAnnotIndex(LabelIndex).AllowResize = False
         ClassAnnotIndex(LabelIndex).AllowEdit = False
         ClassAnnotIndex(LabelIndex).AllowDrag = False
 
         ClassAnnotIndex(LabelIndex).AutoSize = True
         ClassAnnotIndex(LabelIndex).Shape.Transparent = True
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).Font.Color = FontColor
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).Font.Name = "MS Sans Serif"
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).Font.Size = 6
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).Font.Bold = False
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).Font.Italic = False
-        CType(ClassAnnotIndex(LabelIndex).Shape, TextShape).Font.Underline = False
+        ClassAnnotIndex(LabelIndex).Shape.Font.Color = FontColor
+        ClassAnnotIndex(LabelIndex).Shape.Font.Name = "MS Sans Serif"
+        ClassAnnotIndex(LabelIndex).Shape.Font.Size = 6
+        ClassAnnotIndex(LabelIndex).Shape.Font.Bold = False
+        ClassAnnotIndex(LabelIndex).Shape.Font.Italic = False
+        ClassAnnotIndex(LabelIndex).Shape.Font.Underline = False
         ClassAnnotIndex(LabelIndex).Shape.CustomPosition = True
         ClassAnnotIndex(LabelIndex).Text = LabelT
         ClassAnnotIndex(LabelIndex).Active = True
 
         ' The text is assigned before this line, and the label is moved left by a quarter of its
         ' bounds width. A width of 40 with LabelX 200 gives Left 190.
-        ClassAnnotIndex(LabelIndex).Left = CInt(LabelX - (CType(ClassAnnotIndex(LabelIndex).Bounds.Width / 4, Double)))
+        ClassAnnotIndex(LabelIndex).Left = CInt(LabelX - (ClassAnnotIndex(LabelIndex).Bounds.Width / 4))
         ClassAnnotIndex(LabelIndex).Top = LabelY
         ClassAnnotIndex(LabelIndex).Shape.Visible = True
     End Sub

@@ -31,7 +31,7 @@ Partial Public Class XYGraph1
 L10: 
 			' Steps back past text entries whose annotation is no longer active, so a single undo
 			' always removes something still visible.
-			If UndoObjType(Undo) = "UndoText" AndAlso Not CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Tool).Active Then
+			If UndoObjType(Undo) = "UndoText" AndAlso Not TextCollection(TextNumber).Active Then
 				Undo = Undo - 1
 				If Undo <= 0 Then
 L7: 
@@ -101,9 +101,9 @@ L15:
 					' removed. EndEdit runs before the tool is deactivated and disposed.
 					TextNumber = TextNumber - 1
 					Undo = Undo - 1
-					CType(TextCollection(TextNumber + 1), Steema.TeeChart.Tools.Annotation).EndEdit()
-					CType(TextCollection(TextNumber + 1), Steema.TeeChart.Tools.Tool).Active = False
-					CType(TextCollection(TextNumber + 1), System.ComponentModel.Component).Dispose()
+					TextCollection(TextNumber + 1).EndEdit()
+					TextCollection(TextNumber + 1).Active = False
+					TextCollection(TextNumber + 1).Dispose()
 					UndoType = "UndoText"
 					ReDim Preserve TextColor(TextNumber)
 					ReDim Preserve TextString(TextNumber)
@@ -185,10 +185,10 @@ L1:
 		Dim I As Integer
 		' Text annotations are indexed from 1 to TextNumber.
 		For I = 1 To TextNumber
-			CType(TextCollection(I), Steema.TeeChart.Tools.Annotation).EndEdit()
-			CType(TextCollection(I), Steema.TeeChart.Tools.Tool).Active = False
-			CType(TextCollection(I), System.ComponentModel.Component).Dispose()
-			CType(TextCollection(I), Steema.TeeChart.Drawing.TeeBase).Invalidate()
+			TextCollection(I).EndEdit()
+			TextCollection(I).Active = False
+			TextCollection(I).Dispose()
+			TextCollection(I).Invalidate()
 		Next I
 		' Goes from the highest index down so the remaining indices stay valid while lines are
 		' removed.
@@ -524,9 +524,9 @@ ErrHandler:
 			TChart1.Refresh()
 			Exit Sub
 		ElseIf UndoObjType(Undo) = "UndoText" And TextNumber > 0 Then 
-			CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Annotation).EndEdit()
-			CType(TextCollection(TextNumber), Steema.TeeChart.Tools.Tool).Active = False
-			CType(TextCollection(TextNumber), System.ComponentModel.Component).Dispose()
+			TextCollection(TextNumber).EndEdit()
+			TextCollection(TextNumber).Active = False
+			TextCollection(TextNumber).Dispose()
 			TextNumber = TextNumber - 1
 			UndoType = "UndoText"
 			ToolStripButton2.Enabled = False
