@@ -62,7 +62,7 @@ Partial Class XYGraph1
     Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ShowGridToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
-    ''' <summary>The view in its plainest working form: the menu and the tool bar, the chart with
+    ''' <summary>Builds the view: the menu and the tool bar, the chart with
     ''' Points1 and its tools (Rotate1 is Tools(5)), the scroll bars and the dialogs.</summary>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()

@@ -1,4 +1,4 @@
-' Routines the XYGraph1 pieces call and no piece holds, written from their callers.
+' The map title, the point marker and list, the pattern window, and the Options, Edit, File and Help commands.
 Imports System.Drawing.Drawing2D
 Imports Steema.TeeChart.Drawing
 Imports Steema.TeeChart.Tools

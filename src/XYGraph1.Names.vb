@@ -1,4 +1,4 @@
-' Names the XYGraph1 pieces use and no piece declares, typed from their uses.
+' Fields of the map window: the plotted points, the drawing modes, the undo log and the drawn objects' records.
 Imports System.Drawing.Drawing2D
 Imports Steema.TeeChart.Tools
 

@@ -4,7 +4,7 @@ Imports Steema.TeeChart.Drawing
 ' The drawn objects' records are kept under the names the mouse-down handler fills (texts uo/zd,
 ' symbols ᙊᙂ, lines and shapes ᢰ with their ends in lineEnd*, undo tags ᝮᙂ/wy); these hand them
 ' to and from the names CompactObjects, Undo1, Redo1, AfterDraw, the pick, the plan file and its
-' redraw read, and join the menu items the window's pieces leave without a handler.
+' redraw read, and handle the Symbol Descriptions and Rock Classification Wizard items.
 Partial Public Class XYGraph1
     Inherits System.Windows.Forms.Form
 
