@@ -180,9 +180,7 @@ Partial Public Class XYGraph1
 EndSub:
     End Sub
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
-        Dim Height1 As Single
-        Height1 = TChart1.Width
-        XPix1 = (XUser1 - XMin) * (Height1 / DXm)
+        XPix1 = (XUser1 - XMin) * (TChart1.Width / DXm)
     End Sub
     Public Sub ConvXtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef XPix1 As Single)
         ' Draw runs first so that CalcXPosValue uses the current axis layout.
@@ -193,9 +191,7 @@ EndSub:
         a = 2
     End Sub
     Public Sub ConvYtoPix(ByRef YUser1 As Single, ByRef YPix1 As Single)
-        Dim Height1 As Single
-        Height1 = TChart1.Height
-        YPix1 = (YUser1 - YMin) * (Height1 / DYm)
+        YPix1 = (YUser1 - YMin) * (TChart1.Height / DYm)
     End Sub
     Public Sub ConvYtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef YPix1 As Single)
         ' Unlike ConvXtoPix2, this does not redraw, so it relies on the axis layout from the last

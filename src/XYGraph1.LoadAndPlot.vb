@@ -197,9 +197,7 @@ err1:
         On Error GoTo err1
 
         Dim i As Integer
-        Dim Count2 As Integer
-        Count2 = NumOfSym
-        For i = 1 To Count2
+        For i = 1 To NumOfSym
 
             ' check that we dont have a wrong value
             ReDim Preserve Colors(i) 'redim the array
@@ -277,20 +275,15 @@ err1:
 
         DrawLine5.Pen.Style = DashStyle.Solid
 
-        Dim p1, p2, p3, p4 As Single
         Dim j As Integer, X1, Y1, X2, Y2 As Single
 
         If GraphTypeXY = "XY Plot" Then
             For j = 1 To TempOverCount  'top line co-ordinates
                 ReDim Preserve SingleLine2(j)
-                p1 = tempX1(j)
-                p2 = tempY1(j)
-                p3 = tempX2(j)
-                p4 = tempY2(j)
-                X1 = p1
-                Y1 = p2
-                X2 = p3
-                Y2 = p4
+                X1 = tempX1(j)
+                Y1 = tempY1(j)
+                X2 = tempX2(j)
+                Y2 = tempY2(j)
                 ' SingleLine2 is local, so only what DrawLine5 holds outlives this method.
                 SingleLine2(j) = New Tools.DrawLineItem(DrawLine5)
 

@@ -431,9 +431,7 @@ L5:
         Filter1 = OpenFileDialog1.FilterIndex
         Dim FileName1 As String
         If Filter1 = 1 Then
-            Dim msgi As String
-            msgi = "Unable to Open this File Format"
-            MsgBox(msgi, MsgBoxStyle.Exclamation, "Open File Error")
+            MsgBox("Unable to Open this File Format", MsgBoxStyle.Exclamation, "Open File Error")
             Cursor.Current = Cursors.Default
             Exit Sub
         Else
