@@ -309,7 +309,7 @@ EndSub:
         Dim Xpos1 As Integer
         Dim YPos1 As Integer
         c = e.KeyChar
-        If c = ChrW(13) Then
+        If c = ChrW(Keys.Enter) Then
             ' The previous highlight is restored before the entry is checked, so an out-of-range
             ' or non-numeric entry leaves no point highlighted. A non-numeric entry makes CInt
             ' throw and exits through EndSub.
