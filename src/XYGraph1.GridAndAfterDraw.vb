@@ -337,7 +337,7 @@ EndSub:
     End Sub
     Private Sub FlexCell1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     End Sub
-    Private Sub FlexCell1_RowColChange(ByVal sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs)
+    Private Sub PointList_RowColChange(ByVal sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs)
         Dim cc As Integer
         On Error GoTo EndSub
         Points1.Item(Tempg).Color = SymbolColor(Tempg)

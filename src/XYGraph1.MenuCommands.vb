@@ -49,7 +49,7 @@ L0:
     End Sub
 
     ''' <summary>The point list: number, ID, name, X and Y of each point; the point of the chosen row
-    ''' turns red (FlexCell1_RowColChange).</summary>
+    ''' turns red (PointList_RowColChange).</summary>
     Public Sub PopupPoints()
         Dim f As New Form With {.Text = "Points - " & Me.Text, .Size = New Size(460, 320), .ShowInTaskbar = False}
         Dim g As New FlexCell.Grid With {.Dock = DockStyle.Fill, .Cols = 5, .Rows = NumOfSym + 1}
@@ -58,7 +58,7 @@ L0:
             g.Cell(i + 1, 1).Text = SortSamples(i) : g.Cell(i + 1, 2).Text = SortNames(i)
             g.Cell(i + 1, 3).Text = XArray1(i) : g.Cell(i + 1, 4).Text = YArray1(i)
         Next
-        AddHandler g.RowColChange, AddressOf FlexCell1_RowColChange
+        AddHandler g.RowColChange, AddressOf PointList_RowColChange
         f.Controls.Add(g)
         f.Show()
     End Sub
