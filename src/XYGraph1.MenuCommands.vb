@@ -140,7 +140,7 @@ L0:
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click, ToolStripButton11.Click
         CompactObjects() : ToUndoNames()
-        ToolMenuItemDeleteAll_Click()
+        DeleteAllDrawings()
         FromUndoNames()
     End Sub
 

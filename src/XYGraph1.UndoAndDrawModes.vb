@@ -165,7 +165,7 @@ L17:
 ErrHandler: 
 	End Sub
 	
-	Private Sub ToolMenuItemDeleteAll_Click()
+	Private Sub DeleteAllDrawings()
 		On Error GoTo ErrHandler
 		TempString = "This will delete all. Do you want to delete all drawings and text?"
 		Dim title As String = "Delete All?"
