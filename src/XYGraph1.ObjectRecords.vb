@@ -4,7 +4,7 @@ Imports Steema.TeeChart.Drawing
 ' The drawn objects' records are kept under the names the mouse-down handler fills (texts uo/zd,
 ' symbols ᙊᙂ, lines and shapes ᢰ with their ends in lineEnd*, undo tags ᝮᙂ/wy); these hand them
 ' to and from the names CompactObjects, Undo1, Redo1, AfterDraw, the pick, the plan file and its
-' redraw read, and join the menu items the window's pieces leave without a handler.
+' redraw read, and handle the Symbol Descriptions and Rock Classification Wizard items.
 Partial Public Class XYGraph1
     Inherits System.Windows.Forms.Form
 
@@ -103,7 +103,7 @@ Partial Public Class XYGraph1
     Private Sub ToPlanNames()
         PointNumber = ᢰ : PointPosX = ᣖ : PointPosY = ᣀ : PointPosZ = lineEndX : PointPosT = lineEndY : PointSize = ᣕ : PointColor = ᣛ : PointDash = ᣝ : PointWindowStyle = ᣞ : PointFillStyle = ᣚ
         UsedPoints = uo : NWAnnotation = zd : WindowPosX = Sng(ᝰᙂ) : WindowPosY = Sng(wz) : WindowColor = ᤊ : WindowName = ᤅ : WindowOutline = ᤇ : WindowSize = ᤆ : WindowFillSolid = ᤈ
-        NumRobberGrah = ᙊᙂ : NoteWindowPosX = Sng(zz) : NoteWindowPosY = Sng(aaa) : NoteWindowPosCorner = ᙆᙂ : NoteWindowBorderColor = ᤒ : NoteWindowCaption = ᤍ : NoteWindowBorder = ᤏ
+        PlanSymbolCount = ᙊᙂ : NoteWindowPosX = Sng(zz) : NoteWindowPosY = Sng(aaa) : NoteWindowPosCorner = ᙆᙂ : NoteWindowBorderColor = ᤒ : NoteWindowCaption = ᤍ : NoteWindowBorder = ᤏ
         NoteWindowBorderSize = ᤖ : NoteWindowBackColor = ur : NoteWindowSize = ᤎ
         PTitle = GraphTitle : AxesTForeColor = ColorTranslator.FromOle(AxesTFontColor1) : TForeColor = ColorTranslator.FromOle(TitleFontColor1)
     End Sub
@@ -112,7 +112,7 @@ Partial Public Class XYGraph1
     Private Sub ToRedrawNames()
         nlines = PointNumber : X1ep2 = PointPosX : Y1ep2 = PointPosY : X1ep3 = PointPosZ : Y1ep3 = PointPosT : LineColor1 = PointColor : LineThickness1 = PointSize : LineType1 = PointWindowStyle
         LastAnnot = UsedPoints : Comment5 = PointNames : TextFont5 = WindowName : TextFontSize5 = WindowSize : TextFontBold5 = WindowOutline : TextFontItalic5 = WindowFillSolid : TextFontColor5 = WindowColor : XLength5 = WindowPosX : YLength5 = WindowPosY
-        LastSym = NumRobberGrah : SymbXLength = NoteWindowPosX : SymbYLength = NoteWindowPosY
+        LastSym = PlanSymbolCount : SymbXLength = NoteWindowPosX : SymbYLength = NoteWindowPosY
         GraphTitle = PTitle
     End Sub
 

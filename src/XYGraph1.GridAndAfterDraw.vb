@@ -180,9 +180,7 @@ Partial Public Class XYGraph1
 EndSub:
     End Sub
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
-        Dim Height1 As Single
-        Height1 = TChart1.Width
-        XPix1 = (XUser1 - XMin) * (Height1 / DXm)
+        XPix1 = (XUser1 - XMin) * (TChart1.Width / DXm)
     End Sub
     Public Sub ConvXtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef XPix1 As Single)
         ' Draw runs first so that CalcXPosValue uses the current axis layout.
@@ -193,9 +191,7 @@ EndSub:
         a = 2
     End Sub
     Public Sub ConvYtoPix(ByRef YUser1 As Single, ByRef YPix1 As Single)
-        Dim Height1 As Single
-        Height1 = TChart1.Height
-        YPix1 = (YUser1 - YMin) * (Height1 / DYm)
+        YPix1 = (YUser1 - YMin) * (TChart1.Height / DYm)
     End Sub
     Public Sub ConvYtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef YPix1 As Single)
         ' Unlike ConvXtoPix2, this does not redraw, so it relies on the axis layout from the last
@@ -287,7 +283,7 @@ EndSub:
         CalloutClass.Left = TChart1.Left
         CalloutClass.Top = TChart1.Top
     End Sub
-    Public Sub Points1__GetSeriesMark(ByVal series As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs)
+    Public Sub Points1_GetSeriesMark(ByVal series As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs)
         On Error GoTo EndSub
         ' An index equal to TotalRowNumber still passes this check. Errors from the array lookups
         ' jump to EndSub and leave the default mark text.
@@ -313,7 +309,7 @@ EndSub:
         Dim Xpos1 As Integer
         Dim YPos1 As Integer
         c = e.KeyChar
-        If c = ChrW(13) Then
+        If c = ChrW(Keys.Enter) Then
             ' The previous highlight is restored before the entry is checked, so an out-of-range
             ' or non-numeric entry leaves no point highlighted. A non-numeric entry makes CInt
             ' throw and exits through EndSub.
@@ -341,7 +337,7 @@ EndSub:
     End Sub
     Private Sub FlexCell1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     End Sub
-    Private Sub FlexCell1_RowColChange(ByVal sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs)
+    Private Sub PointList_RowColChange(ByVal sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs)
         Dim cc As Integer
         On Error GoTo EndSub
         Points1.Item(Tempg).Color = SymbolColor(Tempg)
@@ -363,7 +359,7 @@ EndSub:
         InitXY()
         GetGraphType()
     End Sub
-    Private Sub Form1_StyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.StyleChanged
+    Private Sub XYGraph1_StyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.StyleChanged
     End Sub
     Private Sub TChart1_AfterDraw(ByVal sender As Object, ByVal E As Steema.TeeChart.Drawing.Graphics3D) Handles TChart1.AfterDraw
         ' Any runtime error jumps to EndSub and ends this handler for the current paint, so one
@@ -427,7 +423,7 @@ EndSub:
                 Dim pointFormat As System.Drawing.PointF
                 pointFormat = New System.Drawing.PointF(10, 10)
                 Dim newFontHeight1 As Integer
-                newFontHeight1 = CInt(myFamily.GetLineSpacing(E.Font.Style) * E.Font.Size / CInt(myFamily.GetEmHeight(E.Font.Style)))
+                newFontHeight1 = CInt(myFamily.GetLineSpacing(E.Font.Style) * E.Font.Size / myFamily.GetEmHeight(E.Font.Style))
                 Dim newFontLineSpacing2 As Int32
                 newFontLineSpacing2 = Convert.ToInt32(myFamily.GetCellDescent(E.Font.Style) * E.Font.Size / myFamily.GetEmHeight(E.Font.Style))
                 Dim newFontLineSpacing1 As Int32

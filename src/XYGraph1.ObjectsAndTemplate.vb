@@ -28,7 +28,7 @@ Partial Public Class XYGraph1
         ' Walking from the top down means the slots shifted into i have already been checked, so
         ' each removal only moves entries that are to be kept.
         For i = annotationCount To 1 Step -1
-            CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).EndEdit()
+            annotationTools(i).EndEdit()
             If Not annotationActive(i) Then
                 I1 = I1 + 1
                 For j = i To annotationCount - 1
@@ -40,7 +40,7 @@ Partial Public Class XYGraph1
                     annotationUnderline(j) = annotationUnderline(j + 1)
                     ' The text comes from the live note tool, not the stored array, so edits made
                     ' on the chart are kept when the slot moves down.
-                    annotationText(j) = CType(annotationTools(j + 1), Steema.TeeChart.Tools.Annotation).Text.ToString
+                    annotationText(j) = annotationTools(j + 1).Text.ToString
                     annotationActive(j) = annotationActive(j + 1)
                     annotationScreenX(j) = annotationScreenX(j + 1)
                     annotationScreenY(j) = annotationScreenY(j + 1)
@@ -48,33 +48,33 @@ Partial Public Class XYGraph1
                     annotationValueY(j) = annotationValueY(j + 1)
                     ' The note tools stay in place and only their contents move, so each tool
                     ' takes on the font of the slot above it.
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Color = annotationFontColor(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Name = annotationFontName(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Size = annotationFontSize(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Bold = annotationBold(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Italic = annotationItalic(j)
-                    CType(CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape, Steema.TeeChart.Drawing.TextShape).Font.Underline = annotationUnderline(j)
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Shape.CustomPosition = True
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Text = annotationText(j)
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).EndEdit()
+                    annotationTools(j).Shape.Font.Color = annotationFontColor(j)
+                    annotationTools(j).Shape.Font.Name = annotationFontName(j)
+                    annotationTools(j).Shape.Font.Size = annotationFontSize(j)
+                    annotationTools(j).Shape.Font.Bold = annotationBold(j)
+                    annotationTools(j).Shape.Font.Italic = annotationItalic(j)
+                    annotationTools(j).Shape.Font.Underline = annotationUnderline(j)
+                    annotationTools(j).Shape.CustomPosition = True
+                    annotationTools(j).Text = annotationText(j)
+                    annotationTools(j).EndEdit()
                     ' The position is worked out again from the stored data values (Y is the note's
                     ' vertical middle), so a moved note stays on the same depth and value.
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Left = Points1.CalcXPosValue(annotationValueX(j))
-                    CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Top = Points1.CalcYPosValue(annotationValueY(j)) - CType(annotationTools(j), Steema.TeeChart.Tools.Annotation).Height / 2
+                    annotationTools(j).Left = Points1.CalcXPosValue(annotationValueX(j))
+                    annotationTools(j).Top = Points1.CalcYPosValue(annotationValueY(j)) - annotationTools(j).Height / 2
                 Next j
             End If
         Next i
         ' I1 counts the slots removed in this pass.
         annotationCount = annotationCount - I1
         For i = 1 To annotationCount
-            CType(annotationTools(i), Steema.TeeChart.Tools.Tool).Active = True
+            annotationTools(i).Active = True
         Next i
         ' Tools above the new count now hold no note, so they are switched off and disposed.
         If p > annotationCount Then
             For i = annotationCount + 1 To p
-                CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).EndEdit()
-                CType(annotationTools(i), Steema.TeeChart.Tools.Tool).Active = False
-                CType(annotationTools(i), System.ComponentModel.Component).Dispose()
+                annotationTools(i).EndEdit()
+                annotationTools(i).Active = False
+                annotationTools(i).Dispose()
             Next i
         End If
         p = labelCount
@@ -190,9 +190,9 @@ ErrorHandler:
         ToCompactNames()
         Dim i As Integer
         For i = 1 To annotationCount
-            annotationScreenX(i) = CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Left
+            annotationScreenX(i) = annotationTools(i).Left
             ' A note's Y is taken at its vertical middle: Top 100 with Height 20 gives 110.
-            annotationScreenY(i) = CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Top + CType(annotationTools(i), Steema.TeeChart.Tools.Annotation).Height / 2
+            annotationScreenY(i) = annotationTools(i).Top + annotationTools(i).Height / 2
             annotationValueX(i) = Points1.XScreenToValue(annotationScreenX(i))
             annotationValueY(i) = Points1.YScreenToValue(annotationScreenY(i))
         Next i
@@ -236,13 +236,13 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         ' The press and the shape modes as the mouse-down handler kept them; a shape that left no
         ' item on DrawLine1 (a plain click) has its record and undo tag dropped.
-        mouseDownX = ᣉ : mouseDownY = ᣊ : drawMode1 = ul : drawMode2 = uk : drawMode3 = ចᙂ : drawMode4 = ᝈᙂ : drawMode5 = ងᙂ
+        mouseDownX = ᣉ : mouseDownY = ᣊ : lineMode = ul : boxMode = uk : filledBoxMode = ចᙂ : ellipseMode = ᝈᙂ : filledEllipseMode = ងᙂ
         If (ul Or uk Or ចᙂ Or ᝈᙂ Or ងᙂ) And ᢰ > DrawLine1.Lines.Count Then ᢰ = ᢰ - 1 : ᝮᙂ = ᝮᙂ - 1 : TChart1.Draw() : Exit Sub
         lineCount = ᢰ
         ' A release on the same pixel as the press draws no line. In a draw mode the slot made for
         ' it at mouse-down is dropped and the arrays are trimmed back.
         If mouseDownX = e.X And mouseDownY = e.Y Then
-            If drawMode1 Or drawMode2 Or drawMode3 Or drawMode4 Or drawMode5 Then
+            If lineMode Or boxMode Or filledBoxMode Or ellipseMode Or filledEllipseMode Then
                 lineCount = lineCount - 1
                 ReDim Preserve textItems(textItemCount)
                 ReDim Preserve lineName(lineCount)
@@ -262,7 +262,7 @@ ErrorHandler:
             End If
         End If
         ' Otherwise the end of the line just drawn is kept in both pixels and data values.
-        If drawMode1 Or drawMode2 Or drawMode3 Or drawMode4 Or drawMode5 Then
+        If lineMode Or boxMode Or filledBoxMode Or ellipseMode Or filledEllipseMode Then
             ReDim Preserve lineEndScreenX(lineCount)
             lineEndScreenX(lineCount) = e.X
             ReDim Preserve lineEndScreenY(lineCount)
@@ -277,7 +277,7 @@ ErrorHandler:
     End Sub
 
     Function RectFormPoint1(ByVal X As Integer, ByVal Y As Integer) As Object
-        Dim cw As Integer = CInt(3)
+        Dim cw As Integer = 3
         ' Gives a square spanning 3 pixels on each side of the point: (10, 20) gives left 7, top
         ' 17, right 13, bottom 23.
         Return Utils.FromLTRB(X - cw, Y - cw, X + cw, Y + cw)
@@ -345,25 +345,25 @@ ErrorHandler:
             tempcnt = tempcnt + 1
             ' The template arrays start at 1, and a line is counted before it is read, so
             ' templateCount equals the number of lines read.
-            ReDim Preserve templateValue1(tempcnt)
-            ReDim Preserve templateValue3(tempcnt)
-            ReDim Preserve templateValue2(tempcnt)
-            ReDim Preserve templateValue4(tempcnt)
+            ReDim Preserve templateStartX(tempcnt)
+            ReDim Preserve templateEndX(tempcnt)
+            ReDim Preserve templateStartY(tempcnt)
+            ReDim Preserve templateEndY(tempcnt)
             Temp = sr2.ReadLine()
             arr1 = Split(Temp, Delimiter1)
             ' Every line needs at least four numeric fields. CSng reads them with the current
             ' culture's decimal separator. A short or non-numeric line, or an empty line, fails
             ' here and is reported by the handler below.
-            templateValue1(tempcnt) = CSng(arr1(0))
-            templateValue2(tempcnt) = CSng(arr1(1))
-            templateValue3(tempcnt) = CSng(arr1(2))
-            templateValue4(tempcnt) = CSng(arr1(3))
+            templateStartX(tempcnt) = CSng(arr1(0))
+            templateStartY(tempcnt) = CSng(arr1(1))
+            templateEndX(tempcnt) = CSng(arr1(2))
+            templateEndY(tempcnt) = CSng(arr1(3))
         Loop
         templateCount = tempcnt
         sr2.Close()
         fs2.Close()
         ' PlotTemplate draws the segments from these.
-        tempX1 = templateValue1 : tempY1 = templateValue2 : tempX2 = templateValue3 : tempY2 = templateValue4 : TempOverCount = templateCount
+        tempX1 = templateStartX : tempY1 = templateStartY : tempX2 = templateEndX : tempY2 = templateEndY : TempOverCount = templateCount
         PlotTemplate()
         ' Set only after PlotTemplate returns, so a failed load does not block another try.
         templateOpened = -1

@@ -185,7 +185,7 @@ Partial Public Class XYGraph1
         Next
         ' Undo is switched off after a full redraw.
         UndoDrawToolStripMenuItem.Enabled = False
-        PointsToolStripLabel3.Text = CStr(ptexts)
+        PointsToolStripLabel3.Text = ptexts
         ' The loop left mouse drawing on; it is turned off here so a click on the chart does not
         ' start a new shape.
         Me.DrawLine1.EnableDraw = False
@@ -267,13 +267,13 @@ L5:
     Private Sub FreePlots_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub Horiz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
+    Private Sub ZoomOn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
         ' Zoom is allowed along both axes at once.
         Me.TChart1.Zoom.Allow = True
         Me.TChart1.Zoom.Direction = ZoomDirections.Both
     End Sub
 
-    Private Sub Vert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem.Click
+    Private Sub ZoomOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem.Click
         TChart1.Zoom.Allow = False
     End Sub
 
@@ -431,9 +431,7 @@ L5:
         Filter1 = OpenFileDialog1.FilterIndex
         Dim FileName1 As String
         If Filter1 = 1 Then
-            Dim msgi As String
-            msgi = "Unable to Open this File Format"
-            MsgBox(msgi, MsgBoxStyle.Exclamation, "Open File Error")
+            MsgBox("Unable to Open this File Format", MsgBoxStyle.Exclamation, "Open File Error")
             Cursor.Current = Cursors.Default
             Exit Sub
         Else

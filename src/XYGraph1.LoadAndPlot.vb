@@ -36,7 +36,7 @@ Partial Public Class XYGraph1
         ' Pointer style and mark text are supplied per point by these handlers when the series
         ' draws.
         AddHandler Points1.GetPointerStyle, New CustomPoint.GetPointerStyleEventHandler(AddressOf Points1_GetPointerStyle)
-        AddHandler Points1.GetSeriesMark, New Series.GetSeriesMarkEventHandler(AddressOf Points1__GetSeriesMark)
+        AddHandler Points1.GetSeriesMark, New Series.GetSeriesMarkEventHandler(AddressOf Points1_GetSeriesMark)
 
         RectangleTool1.Active = False   ' Turn off default rectangle tool of Teechart
 
@@ -197,9 +197,7 @@ err1:
         On Error GoTo err1
 
         Dim i As Integer
-        Dim Count2 As Integer
-        Count2 = NumOfSym
-        For i = 1 To Count2
+        For i = 1 To NumOfSym
 
             ' check that we dont have a wrong value
             ReDim Preserve Colors(i) 'redim the array
@@ -277,20 +275,15 @@ err1:
 
         DrawLine5.Pen.Style = DashStyle.Solid
 
-        Dim p1, p2, p3, p4 As Single
         Dim j As Integer, X1, Y1, X2, Y2 As Single
 
         If GraphTypeXY = "XY Plot" Then
             For j = 1 To TempOverCount  'top line co-ordinates
                 ReDim Preserve SingleLine2(j)
-                p1 = tempX1(j)
-                p2 = tempY1(j)
-                p3 = tempX2(j)
-                p4 = tempY2(j)
-                X1 = p1
-                Y1 = p2
-                X2 = p3
-                Y2 = p4
+                X1 = tempX1(j)
+                Y1 = tempY1(j)
+                X2 = tempX2(j)
+                Y2 = tempY2(j)
                 ' SingleLine2 is local, so only what DrawLine5 holds outlives this method.
                 SingleLine2(j) = New Tools.DrawLineItem(DrawLine5)
 
@@ -308,19 +301,19 @@ err1:
         MsgBox(cc, vbExclamation, "Template Error")
     End Sub
     ''' <summary>
-    ''' When HLogScale is False, all four axes are fixed to the stored limits with ten steps each.
+    ''' When AxesAutoScale is False, all four axes are fixed to the stored limits with ten steps each.
     ''' When it is True, TeeChart autoscales and the chosen limits are read back after the points
     ''' are added.
     ''' </summary>
     Sub PlotXY()
         Dim k As Integer
-        ' Polarity is always True, so "Case Polarity" is the HLogScale = True branch, and False
+        ' Polarity is always True, so "Case Polarity" is the AxesAutoScale = True branch, and False
         ' takes the other branch.
         Dim Polarity As Boolean = True
 
         On Error GoTo Err1
 
-        Select Case HLogScale
+        Select Case AxesAutoScale
             Case False
 
                 ' Through VMax/VMin the XLog limits go to Bottom and Top, and through HMax/HMin
@@ -333,7 +326,7 @@ err1:
             Case Polarity
         End Select
 
-        ' All axes are set linear here whatever HLogScale holds.
+        ' All axes are set linear here whatever AxesAutoScale holds.
         Points1.Chart.Axes.Bottom.Logarithmic = False
         Points1.Chart.Axes.Right.Logarithmic = False
         Points1.Chart.Axes.Left.Logarithmic = False
@@ -354,7 +347,7 @@ err1:
         Points1.Chart.Axes.Right.Labels.Style = AxisLabelStyle.Auto
         Points1.Chart.Axes.Top.Labels.Style = AxisLabelStyle.Auto
 
-        Select Case HLogScale
+        Select Case AxesAutoScale
             Case False
                 Points1.Chart.Axes.Right.AutomaticMaximum = False
                 Points1.Chart.Axes.Bottom.AutomaticMaximum = False
@@ -437,7 +430,7 @@ err1:
         ' still have a value to scale to.
         If NumOfSym = 0 Then Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
-        Select Case HLogScale
+        Select Case AxesAutoScale
             Case False
             Case Polarity
                 VMax = TChart1.Chart.Axes.Bottom.Maximum
