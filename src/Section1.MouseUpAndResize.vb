@@ -109,11 +109,11 @@ Partial Public Class Section1
     ''' Returns a 6 by 6 pixel hit box around the point. For example, (100, 50) gives left 97, top
     ''' 47, right 103 and bottom 53.
     ''' </summary>
-    Public Function RectFormPoint1(ByVal X As Integer, ByVal Y As Integer)
+    Public Function RectFromPoint1(ByVal X As Integer, ByVal Y As Integer)
 
         Const TOLERANCE As Integer = 3
 
-        RectFormPoint1 = Steema.TeeChart.Utils.FromLTRB(X - TOLERANCE, Y - TOLERANCE,
+        RectFromPoint1 = Steema.TeeChart.Utils.FromLTRB(X - TOLERANCE, Y - TOLERANCE,
                                       X + TOLERANCE, Y + TOLERANCE)
 
     End Function

@@ -21,7 +21,7 @@ Partial Public Class XYGraph1
     ''' and position in the callout, its arrow at the click (x, y).</summary>
     Public Sub MarkSquareDataPoint(ByVal i As Integer, ByVal x As Integer, ByVal y As Integer)
         On Error GoTo L0
-        Dim r As Rectangle = RectFormPoint1(Points1.CalcXPos(i), Points1.CalcYPos(i))
+        Dim r As Rectangle = RectFromPoint1(Points1.CalcXPos(i), Points1.CalcYPos(i))
         r.Inflate(CInt(SymSize / 2), CInt(SymSize / 2))
         DrawLine6.Lines.Clear()
         DrawLine6.Active = True

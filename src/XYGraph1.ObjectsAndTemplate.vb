@@ -276,7 +276,7 @@ ErrorHandler:
 ErrorHandler:
     End Sub
 
-    Function RectFormPoint1(ByVal X As Integer, ByVal Y As Integer) As Object
+    Function RectFromPoint1(ByVal X As Integer, ByVal Y As Integer) As Object
         Dim cw As Integer = 3
         ' Gives a square spanning 3 pixels on each side of the point: (10, 20) gives left 7, top
         ' 17, right 13, bottom 23.
