@@ -132,7 +132,7 @@ bye:
         Filter1 = 2
         Select Case Filter1
             Case 1
-                Delimiter1 = Chr(9)
+                Delimiter1 = vbTab
                 Skip1 = 0
             Case 2
                 Delimiter1 = ","
@@ -342,7 +342,7 @@ bye:
         Filter1 = 2
         Select Case Filter1
             Case 1
-                Delimiter1 = Chr(9)
+                Delimiter1 = vbTab
                 Skip1 = 0
             Case 2
                 Delimiter1 = ","

@@ -449,7 +449,7 @@ err_Renamed:
         Filter1 = 2
         Select Case Filter1
             Case (1)
-                Delimiter1 = Chr(9)
+                Delimiter1 = vbTab
                 Skip1 = False
 
             Case (2)

@@ -92,7 +92,7 @@ Partial Public Class Section1
         Filter1 = 2
         Select Case Filter1
             Case 1
-                Delimiter1 = Chr(9)
+                Delimiter1 = vbTab
                 Skip1 = 0
             Case 2
                 Delimiter1 = ","
@@ -524,7 +524,7 @@ ErrHand:
             ' gives no delimiter, so it is refused.
             Select Case Filter1
                 Case 1
-                    Delimiter1 = Chr(9)
+                    Delimiter1 = vbTab
                 Case 2
                     Delimiter1 = ","
                 Case 3
